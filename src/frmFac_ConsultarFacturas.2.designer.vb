@@ -1,0 +1,4 @@
+Partial Class frmFac_ConsultarFacturas
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,597 @@
+Imports System.Data.SqlClient
+Imports System.Text
+Imports System.Math
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.ReportSource
+
+Partial Public Class frmFac_Facturar
+
+    Inherits System.Windows.Forms.Form
+
+#Region "Declaraciones"
+
+#End Region
+
+    ''' <summary>
+    ''' Loads the settings row with key "0001" from OpePrm into the module fields. Because the query
+    ''' is SELECT *, every read is by column position, so the indexes must follow the table's column
+    ''' order. If no row matches, no field is assigned and each keeps its previous value.
+    ''' </summary>
+    Private Sub Leer_ParametrosGrl()
+
+        Try
+            bolExisteRegistro = False
+            ' Reassigned on every call because the Finally block disposes this connection.
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+
+            strPrm = "SELECT * FROM OpePrm WHERE OpePrm_Cve = " + PreparaStr("0001")
+            cmdOpe = New SqlCommand(strPrm, cnnBDOpe)
+            dapOpe.SelectCommand() = New SqlCommand(strPrm, cnnBDOpe)
+            darOpe = cmdOpe.ExecuteReader()
+
+            If darOpe.HasRows Then
+                If darOpe.Read Then
+
+                    ' Each column is read in its own Try, so a NULL or wrong-typed column only
+                    ' falls back to its own default and the remaining columns are still read.
+                    Try
+                        modMesOpe = darOpe.GetString(7).Trim
+                        ' Left-pads the month to two digits, e.g. "3" becomes "03". A value longer
+                        ' than two characters gives StrDup a negative count, which throws and
+                        ' falls back to "01".
+                        modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") + modMesOpe.Trim
+                    Catch ex As Exception
+                        modMesOpe = "01"
+                    End Try
+                    Try
+                        modDom = darOpe.GetString(9).Trim
+                    Catch ex As Exception
+                        modDom = ""
+                    End Try
+
+                    Try
+                        modCol = darOpe.GetString(10).Trim
+                    Catch ex As Exception
+                        modCol = ""
+                    End Try
+
+                    Try
+                        modCiu = darOpe.GetString(11).Trim
+                    Catch ex As Exception
+                        modCiu = ""
+                    End Try
+
+                    Try
+                        modRfc = darOpe.GetString(12).Trim
+                    Catch ex As Exception
+                        modRfc = ""
+                    End Try
+
+                    Try
+                        modCp = darOpe.GetString(91).Trim
+                    Catch ex As Exception
+                        modCp = ""
+                    End Try
+
+                    Try
+                        modTca = darOpe.GetDecimal(13)
+                    Catch ex As Exception
+                        modTca = 1
+                    End Try
+
+                    Try
+                        modMensaje = darOpe.GetString(14).Trim
+                    Catch ex As Exception
+                        modMensaje = ""
+                    End Try
+
+                    Try
+                        modInteres = darOpe.GetDecimal(15)
+                    Catch ex As Exception
+                        modInteres = 0
+                    End Try
+
+                    Try
+                        modRevAut = darOpe.GetString(16).Trim
+                    Catch ex As Exception
+                        modRevAut = ""
+                    End Try
+
+                    Try
+
+                        ' Columns 18 to 34 are not trimmed, so trailing spaces stored in them stay
+                        ' in the values.
+                        modAlmCom = darOpe.GetString(18)
+                    Catch ex As Exception
+                        modAlmCom = "001"
+                    End Try
+
+                    Try
+
+                        modAlmVta = darOpe.GetString(19)
+                    Catch ex As Exception
+                        modAlmVta = "001"
+                    End Try
+
+                    Try
+
+                        modAdu = darOpe.GetString(20)
+                    Catch ex As Exception
+                        modAdu = ""
+                    End Try
+
+                    Try
+                        modCtaIva = darOpe.GetString(21)
+                    Catch ex As Exception
+                        modCtaIva = ""
+                    End Try
+
+                    Try
+                        modNomCtaIva = darOpe.GetString(22)
+                    Catch ex As Exception
+                        modNomCtaIva = ""
+                    End Try
+
+                    Try
+                        modTipo = darOpe.GetString(23)
+                    Catch ex As Exception
+                        modTipo = ""
+                    End Try
+
+                    Try
+                        modCtaComPrv = darOpe.GetString(24)
+                    Catch ex As Exception
+                        modCtaComPrv = ""
+                    End Try
+
+                    Try
+                        modNomComPrv = darOpe.GetString(25)
+                    Catch ex As Exception
+                        modNomComPrv = ""
+                    End Try
+
+                    Try
+                        ' Falls back to 250 "0" characters. Leer_ParametrosOpe uses the same
+                        ' default for this column and for column 32, so the two methods should
+                        ' change together.
+                        modVecCom = darOpe.GetString(26)
+                    Catch ex As Exception
+                        modVecCom = StrDup(250, "0")
+                    End Try
+
+                    Try
+                        modCtaIvaF = darOpe.GetString(27)
+                    Catch ex As Exception
+                        modCtaIvaF = ""
+                    End Try
+
+                    Try
+                        modNomCtaIvaF = darOpe.GetString(28)
+                    Catch ex As Exception
+                        modNomCtaIvaF = ""
+                    End Try
+
+                    Try
+                        modTipoF = darOpe.GetString(29)
+                    Catch ex As Exception
+                        modTipoF = ""
+                    End Try
+
+                    Try
+                        modCtaComCliF = darOpe.GetString(30)
+                    Catch ex As Exception
+                        modCtaComCliF = ""
+                    End Try
+
+                    Try
+                        modNomComCliF = darOpe.GetString(31)
+                    Catch ex As Exception
+                        modNomComCliF = ""
+                    End Try
+
+                    Try
+                        modVecFac = darOpe.GetString(32)
+                    Catch ex As Exception
+                        modVecFac = StrDup(250, "0")
+                    End Try
+
+                    Try
+                        modCtaVta = darOpe.GetString(33)
+                    Catch ex As Exception
+                        modCtaVta = ""
+                    End Try
+
+                    Try
+                        modCtaVtaNom = darOpe.GetString(34)
+                    Catch ex As Exception
+                        modCtaVtaNom = ""
+                    End Try
+
+
+                    Try
+                        mLugExp = darOpe.GetString(39).Trim
+                    Catch ex As Exception
+                        mLugExp = ""
+                    End Try
+                    ' Copied after the Try, so mLugExp2 also receives the empty fallback.
+                    mLugExp2 = mLugExp
+
+                    Try
+                        modMensaje2 = darOpe.GetString(40).Trim
+                    Catch ex As Exception
+                        modMensaje2 = ""
+                    End Try
+
+                    Try
+                        modImpNot = darOpe.GetString(41).Trim
+                    Catch ex As Exception
+                        modImpNot = ""
+                    End Try
+
+                    Try
+                        modCliPub = darOpe.GetString(42).Trim
+                    Catch ex As Exception
+                        modCliPub = ""
+                    End Try
+
+                    Try
+                        modComent = darOpe.GetString(43).Trim
+                    Catch ex As Exception
+                        modComent = ""
+                    End Try
+
+                    Try
+                        modForFac = darOpe.GetString(44).Trim
+                    Catch ex As Exception
+                        modForFac = ""
+                    End Try
+
+                    Try
+                        modForPre = darOpe.GetString(45).Trim
+                    Catch ex As Exception
+                        modForPre = ""
+                    End Try
+
+                    Try
+                        modForNot = darOpe.GetString(46).Trim
+                    Catch ex As Exception
+                        modForNot = ""
+                    End Try
+
+                    Try
+                        ModAge = darOpe.GetString(47).Trim
+                    Catch ex As Exception
+                        ModAge = ""
+                    End Try
+
+                    Try
+                        modCarLin = darOpe.GetString(64).Trim
+                    Catch ex As Exception
+                        modCarLin = ""
+                    End Try
+
+                    '****************************************************************
+
+                    bolExisteRegistro = True
+
+                    ' This flag is set only after a row has been read. Any columns that fail to
+                    ' read after this point still leave it True.
+                    Try
+                        modLinFac = darOpe.GetString(65).Trim
+                    Catch ex As Exception
+                        modLinFac = ""
+                    End Try
+
+                    Try
+                        ' A missing or non-integer value falls back to 8.
+                        modintDigFac = darOpe.GetInt32(72)
+                    Catch ex As Exception
+                        modintDigFac = 8
+                    End Try
+
+
+                    '****************************************************************
+                    Try
+                        mFeSer = darOpe.GetString(82).Trim
+                    Catch ex As Exception
+                        mFeSer = ""
+                    End Try
+                    Try
+                        mFeRutSel = darOpe.GetString(83).Trim
+                    Catch ex As Exception
+                        mFeRutSel = ""
+                    End Try
+                    Try
+                        mFeSelPsw = darOpe.GetString(84).Trim
+                    Catch ex As Exception
+                        mFeSelPsw = ""
+                    End Try
+                    Try
+                        mFeRutCer = darOpe.GetString(85).Trim
+                    Catch ex As Exception
+                        mFeRutCer = ""
+                    End Try
+                    Try
+                        mFeNumCer = darOpe.GetString(86).Trim
+                    Catch ex As Exception
+                        mFeNumCer = ""
+                    End Try
+                    Try
+                        mFeCadCer = darOpe.GetString(87).Trim
+                    Catch ex As Exception
+                        mFeCadCer = ""
+                    End Try
+                    Try
+                        mFeNumApr = darOpe.GetString(88).Trim
+                    Catch ex As Exception
+                        mFeNumApr = ""
+                    End Try
+                    Try
+                        mFeAnoApr = darOpe.GetString(89).Trim
+                    Catch ex As Exception
+                        mFeAnoApr = ""
+                    End Try
+
+                    Try
+                        modNum = darOpe.GetString(90).Trim
+                    Catch ex As Exception
+                        modNum = ""
+                    End Try
+                    Try
+                        modCodPos = darOpe.GetString(91).Trim
+                    Catch ex As Exception
+                        modCodPos = ""
+                    End Try
+                    Try
+                        modMun = darOpe.GetString(92).Trim
+                    Catch ex As Exception
+                        modMun = ""
+                    End Try
+                    Try
+                        strCveCiu = darOpe.GetString(93).Trim
+                        modCveCiu = strCveCiu
+                    Catch ex As Exception
+                        ' When column 93 cannot be read, the city read from column 11 is cleared
+                        ' along with modEdo and modPai. modCveCiu is not assigned here and keeps
+                        ' its earlier value.
+                        strCveCiu = ""
+                        modCiu = ""
+                        modEdo = ""
+                        modPai = ""
+                    End Try
+                    Try
+                        mSvrSmtp = darOpe.GetString(94).Trim
+
+                    Catch ex As Exception
+                        mSvrSmtp = "smtp.live.com"
+
+                    End Try
+
+                    Try
+                        mCveSmtp = darOpe.GetString(95).Trim
+
+                    Catch ex As Exception
+                        mCveSmtp = ""
+
+                    End Try
+
+                    Try
+                        mSegSmtp = darOpe.GetString(96).Trim
+
+                    Catch ex As Exception
+                        mSegSmtp = "0"
+
+                    End Try
+
+                    Try
+                        mPtoSmtp = darOpe.GetString(97).Trim
+
+                    Catch ex As Exception
+                        mPtoSmtp = "587"
+
+                    End Try
+
+
+                    Try
+                        mDeEmi = darOpe.GetString(98).Trim
+
+                    Catch ex As Exception
+                        mDeEmi = ""
+
+                    End Try
+
+                    Try
+                        mPswEmi = darOpe.GetString(99).Trim
+
+                    Catch ex As Exception
+                        mPswEmi = ""
+
+                    End Try
+
+                    Try
+                        mAsuEmi = darOpe.GetString(100).Trim
+
+                    Catch ex As Exception
+                        mAsuEmi = ""
+
+                    End Try
+
+                    Try
+                        mMsgEmi = darOpe.GetString(101).Trim
+
+                    Catch ex As Exception
+                        mMsgEmi = ""
+
+                    End Try
+
+                    Try
+                        mCopia = darOpe.GetString(102).Trim
+
+                    Catch ex As Exception
+                        mCopia = ""
+
+                    End Try
+
+
+                    ' Columns 103 to 106 fall back to 16, 11, 0 and 0 in that order.
+                    Try
+                        mIva0 = darOpe.GetDecimal(103)
+
+                    Catch ex As Exception
+                        mIva0 = 16
+
+                    End Try
+
+                    Try
+                        mIva1 = darOpe.GetDecimal(104)
+
+                    Catch ex As Exception
+                        mIva1 = 11
+
+                    End Try
+
+                    Try
+
+                        mIva2 = darOpe.GetDecimal(105)
+
+                    Catch ex As Exception
+                        mIva2 = 0
+
+                    End Try
+
+                    Try
+
+                        mIva3 = darOpe.GetDecimal(106)
+
+                    Catch ex As Exception
+                        mIva3 = 0
+
+                    End Try
+
+                    Try
+                        ' Also used as the list index for cmbRegFis below, so a missing value
+                        ' selects the first item.
+                        intRegFisEmp = darOpe.GetInt32(116)
+                    Catch ex As Exception
+                        intRegFisEmp = "0"
+                    End Try
+
+                    ' cmbRegFis must already hold items before this runs. An index outside its
+                    ' item count throws here, which the outer Catch reports, and the fields after
+                    ' this point are then not read.
+                    cmbRegFis.SelectedIndex = intRegFisEmp
+                    ' Keeps the first three characters of the selected item's text, e.g. an item
+                    ' "ABC Name" gives "ABC". The full text goes to mRegFisEmpNom.
+                    mRegFisEmp = Mid(cmbRegFis.SelectedItem, 1, 3)
+                    mRegFisEmpNom = cmbRegFis.SelectedItem
+
+                    Try
+                        mTipFac = darOpe.GetString(123)
+                    Catch ex As Exception
+                        mTipFac = "0"
+                    End Try
+
+                    Try
+                        mdecPorDes = darOpe.GetDecimal(134)
+
+                    Catch ex As Exception
+                        mdecPorDes = 0
+
+                    End Try
+
+                    Try
+                        mdecPorRecRes = darOpe.GetDecimal(135)
+
+                    Catch ex As Exception
+                        mdecPorRecRes = 0
+
+                    End Try
+
+                    Try
+                        mdecPorFle = darOpe.GetDecimal(136)
+
+                    Catch ex As Exception
+                        mdecPorFle = 0
+
+                    End Try
+                    Try
+                        mRfcPac = darOpe.GetString(147).Trim
+                    Catch ex As Exception
+                        mRfcPac = "SFE0807172W8"
+                    End Try
+
+                End If
+            End If
+
+            ' Finally still runs after this Return, so the reader and connection are closed on
+            ' every path.
+            Return
+
+        Catch ex As Exception
+            ' Errors are shown to the user and not rethrown. Callers cannot tell a failed read
+            ' from a missing row except through bolExisteRegistro, and fields not reached keep
+            ' their earlier values.
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' The reader is closed before the connection. The connection is also disposed, which
+            ' is why each call assigns its connection string again before Open.
+            cmdOpe.Dispose()
+            dapOpe.Dispose()
+            darOpe.Close()
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Rereads only columns 26 and 32 of the same settings row, with the same defaults as
+    ''' Leer_ParametrosGrl. It resets bolExisteRegistro to False and never sets it True.
+    ''' </summary>
+    Private Sub Leer_ParametrosOpe()
+
+        Try
+            bolExisteRegistro = False
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+
+            '************************************************
+            strPrm = "SELECT * FROM OpePrm WHERE OpePrm_Cve = " + PreparaStr("0001")
+            cmdOpe = New SqlCommand(strPrm, cnnBDOpe)
+            dapOpe.SelectCommand() = New SqlCommand(strPrm, cnnBDOpe)
+            darOpe = cmdOpe.ExecuteReader()
+            '************************************************
+            If darOpe.HasRows Then
+                ' With no matching row, modVecCom and modVecFac keep whatever values they held
+                ' before.
+                If darOpe.Read Then
+                    Try
+                        modVecCom = darOpe.GetString(26)
+                    Catch ex As Exception
+                        modVecCom = StrDup(250, "0")
+                    End Try
+                    Try
+                        modVecFac = darOpe.GetString(32)
+                    Catch ex As Exception
+                        modVecFac = StrDup(250, "0")
+                    End Try
+
+                End If
+            End If
+            Return
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            cmdOpe.Dispose()
+            dapOpe.Dispose()
+            darOpe.Close()
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
+
+    End Sub
+
+
+End Class

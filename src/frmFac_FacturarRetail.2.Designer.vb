@@ -1,0 +1,51 @@
+Partial Class frmFac_FacturarRetail
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmsSaldoDisp As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ConsultarSaldoActualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblDemo As System.Windows.Forms.Label
+    Friend WithEvents picCfd As System.Windows.Forms.PictureBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtTipIns As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents lblTitTotal As System.Windows.Forms.Label
+    Friend WithEvents btnImpTkt As System.Windows.Forms.Button
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtCtaPag As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMetPag As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cmbForPag As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents cmbRegFis As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuardarToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ImprimirToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NuevaFacturaToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ConsultarPdfStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MasOpcionesToolStripDropDownButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ValidarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidarcorreoElectrónicoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidarComprobanteFiscalDigitalEnSATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValidarComprobanteFiscalDigitalPorInternetEnSATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaComoVerificarRfcEnSATToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerificarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistrarDllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents ValidarRfcEInformaciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FacturaElectronicaToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblCad As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmFac_ManCancRecElePag
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtFactura As System.Windows.Forms.TextBox
+    Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
+    Friend WithEvents Fec As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Fac As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Num As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Nom As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Subt As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Facx As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Descx As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Clix As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Uuidx As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Pagox As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents NumOpe As LorvaTo.DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents lblPol As System.Windows.Forms.Label
+    Friend WithEvents PBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents lblNumFac As System.Windows.Forms.Label
+    Friend WithEvents PicFacEle As System.Windows.Forms.PictureBox
+    Friend WithEvents lblTit As System.Windows.Forms.Label
+    Friend WithEvents lblDemo As System.Windows.Forms.Label
+    Friend WithEvents lblCertSat As System.Windows.Forms.Label
+    Friend WithEvents lblUuid As System.Windows.Forms.Label
+    Friend WithEvents lblMsgBD As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmsConFacAnoAnt As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ConsultarFacturasAñoAnteriorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblFacAnoAnt As System.Windows.Forms.Label
+    Friend WithEvents cmbMetPag As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbForPag As System.Windows.Forms.ComboBox
+    Friend WithEvents fraIsr As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRetIsr As System.Windows.Forms.Label
+    Friend WithEvents lblRetIsrTit As System.Windows.Forms.Label
+    Friend WithEvents fraIva As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRetIva As System.Windows.Forms.Label
+    Friend WithEvents lblRetIvaTit As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblTotalTit As System.Windows.Forms.Label
+    Friend WithEvents lblFac As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents LblIvaTit As System.Windows.Forms.Label
+    Friend WithEvents txtIva As System.Windows.Forms.Label
+    Friend WithEvents lblSub As System.Windows.Forms.Label
+    Friend WithEvents cmbTipRel As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFacCxc As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BorrarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ImprimirToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConsultarPdfStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents cmbRegFis As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,60 @@
+Partial Class frmFac_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PicCfd As System.Windows.Forms.PictureBox
+    Friend WithEvents picNet As System.Windows.Forms.PictureBox
+    Friend WithEvents cmbMetPag As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbForPag As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbRegFis As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbUsoCfdi As System.Windows.Forms.ComboBox
+    Friend WithEvents lblVersion As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblVer As System.Windows.Forms.Label
+    Friend WithEvents lblNomMes As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents AltasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltFacturarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltPresupuestarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AltInsumosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltClientesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltAlmacenesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltCiudadesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltTablasDeIvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AltGruposToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltSeleccionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltAgrupacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CatálogosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepInsumosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepClientesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RepAlmacenesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepCiudadesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepTablasDeIvaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RepGruposToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepSeleccionesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepAgrupacionesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RepFacturasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepPorImporteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepPorFechaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepPorClienteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepPorInsumoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepPorDocumentoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConcentradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepConPorGrupoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepConPorClasificaciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepConPorTipoDeIvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepAnuPorInsumoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepAnuPorClienteToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepAnuPorGrupoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepAnuPorTiponToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+
+End Class

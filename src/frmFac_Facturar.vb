@@ -83,49 +83,6 @@ Partial Public Class frmFac_Facturar
 
     'Para controlar aplicaciones
 
-    'Conexión del módulo hacia la B.D.
-    Dim cnnBDOpeCli As SqlConnection
-    Dim cnnBDOpeCli2 As SqlConnection
-    Dim cnnBDOpeSal As SqlConnection
-    Dim cnnBDOpeOpe As SqlConnection
-    Dim cnnBDOpeFec As SqlConnection
-    Dim cnnBDOpePrv As SqlConnection
-    Dim cnnBDOpeFeFol As SqlConnection
-    Dim cnnBDOpeIns As SqlConnection
-    Dim cnnBDPolSerie As SqlConnection
-    Dim cnnBDOpePre As SqlConnection
-    Dim cnnBDOpeCoc As SqlConnection
-    Dim cnnBDPol As SqlConnection
-    Dim cnnBDPolHse As SqlConnection
-    Dim cnnBDOpe2 As SqlConnection
-    Dim cnnBDOpeTri As SqlConnection
-    Dim cnnBDOpePed As SqlConnection
-    Dim cnnBDOpeMov As SqlConnection
-    Dim cnnBDOpeReg As SqlConnection
-    Dim cnnBDOpeIni As SqlConnection
-    Dim cnnBDOpeAge As SqlConnection
-    Dim cnnBDOpeFol As SqlConnection
-    Dim cnnBDOpeCom As SqlConnection
-    Dim cnnBDOpeDoc As SqlConnection
-    Dim cnnBDOpeCiu As SqlConnection
-    Dim cnnBDOpeCdx As SqlConnection
-    Dim cnnBDOpeCdx3 As SqlConnection
-    Dim cnnBDOpeCdxIns As SqlConnection
-    Dim cnnBDOpePorIva As SqlConnection
-    Dim cnnBDCxc As SqlConnection
-    Dim cnnBDOpeUpc As SqlConnection
-    Dim cnnBDOpeImg As SqlConnection
-    Dim cnnBDOpeDoc2 As SqlConnection
-    Dim cnnBDCveSat As SqlConnection
-    Dim cnnBDUniSat As SqlConnection
-    Dim cnnBDInsExp As SqlConnection
-    Dim cnnBDCdxUb As SqlConnection
-    Dim cnnBDOpeIva As SqlConnection
-    Dim cnnBDCnt As SqlConnection
-    Dim cnnBDCnt2 As SqlConnection
-    Dim cnnBDCntCdx As SqlConnection
-    Dim cnnBDCntNomCta As SqlConnection
-    Dim cnnBDCntfolio As SqlConnection
 
     'Para el nombre de las Cuentas Contables
 

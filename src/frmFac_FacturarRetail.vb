@@ -252,9 +252,6 @@ Partial Public Class frmFac_FacturarRetail
 
     Private decPco As Decimal 'Porcentaje de comision
 
-    Private strNumPed As String
-    Private strFecPed As String
-    Private strAduPed As String
 
     ''' <summary>
     ''' This is held as text, so it compares as a string and "10" sorts before "9". Convert it to a

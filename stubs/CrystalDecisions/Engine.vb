@@ -118,7 +118,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Dim siguiente = 0
             Using impresion As New PrintDocument, letra As New Font(FontFamily.GenericMonospace, 9)
                 If Not String.IsNullOrEmpty(PrintOptions.PrinterName) Then impresion.PrinterSettings.PrinterName = PrintOptions.PrinterName
-                If Not impresion.PrinterSettings.IsValid Then Throw New InvalidPrinterException(impresion.PrinterSettings)
                 impresion.PrinterSettings.Copies = CShort(nCopies)
                 impresion.PrinterSettings.Collate = collated
                 impresion.DocumentName = Titulo

@@ -6,7 +6,7 @@ Imports System.IO.Path
 Imports ClassConector5
 Imports ClaseFac
 Imports LorvaTo.Module1
-Imports Interop.SF_ConectorWS_TypeLib
+Imports SF_ConectorWS_TypeLib
 Imports ClsSeguridad
 #End Region
 Public Class frmFac_AltaTabRef

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports Interop
 Imports CrystalDecisions
 Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine

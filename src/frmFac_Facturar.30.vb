@@ -3,7 +3,6 @@ Imports System.Data.SqlClient
 Imports System.Text
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
-Imports Interop
 Imports System.Drawing.Imaging
 Imports ZXing
 Imports System.Drawing

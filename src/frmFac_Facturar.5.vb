@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports System.Data.SqlTypes
 Imports System.Math
 Imports System.Xml.XPath
-Imports Interop.SF_ConectorWS_TypeLib
+Imports SF_ConectorWS_TypeLib
 #End Region
 
 Partial Public Class frmFac_Facturar

@@ -2,7 +2,6 @@ Imports System.Diagnostics.Process
 Imports System.IO.StreamWriter
 Imports LorvaTo.CFD
 Imports System.Xml
-Imports Interop
 Imports System.Text
 Imports iTextSharp.text.pdf
 

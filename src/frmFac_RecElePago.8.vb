@@ -6,7 +6,7 @@ Imports System.IO
 Imports System.Net.NetworkInformation
 Imports System.Security.Cryptography
 Imports System.Security.Cryptography.X509Certificates
-Imports Interop.SF_ConectorWS_TypeLib
+Imports SF_ConectorWS_TypeLib
 
 
 Partial Public Class frmFac_RecElePago

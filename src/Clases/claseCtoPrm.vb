@@ -1,0 +1,2 @@
+Public Class claseCtoPrm
+End Class

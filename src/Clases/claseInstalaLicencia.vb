@@ -1,0 +1,2 @@
+Public Class claseInstalaLicencia
+End Class

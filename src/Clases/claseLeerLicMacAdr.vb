@@ -1,0 +1,2 @@
+Public Class claseLeerLicMacAdr
+End Class

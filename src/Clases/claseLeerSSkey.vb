@@ -1,0 +1,2 @@
+Public Class claseLeerSSkey
+End Class

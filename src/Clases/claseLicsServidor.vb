@@ -1,0 +1,2 @@
+Public Class claseLicsServidor
+End Class

@@ -1,0 +1,2 @@
+Public Class claseValidaUtiKeyDoc
+End Class

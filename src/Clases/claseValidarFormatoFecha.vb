@@ -1,0 +1,2 @@
+Public Class claseValidarFormatoFecha
+End Class

@@ -1,0 +1,2 @@
+Public Class claseVersionAutorizada
+End Class

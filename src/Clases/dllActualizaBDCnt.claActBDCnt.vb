@@ -1,0 +1,4 @@
+Namespace dllActualizaBDCnt
+    Public Class claActBDCnt
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace dllActualizaBDCxc
+    Public Class claActBDCxc
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace dllActualizaBDOpe
+    Public Class claActBDOpe
+    End Class
+End Namespace

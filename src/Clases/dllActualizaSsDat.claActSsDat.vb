@@ -1,0 +1,4 @@
+Namespace dllActualizaSsDat
+    Public Class claActSsDat
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace dllActualizaSsKey
+    Public Class claActSsKey
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace dllInstServSierra
+    Public Class claInstServSierra
+    End Class
+End Namespace

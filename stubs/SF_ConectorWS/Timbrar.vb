@@ -40,3 +40,9 @@ Namespace SF_ConectorWS_TypeLib
         Inherits Timbrar
     End Class
 End Namespace
+
+' Some files import the connector under its interop assembly's name.
+Namespace Interop.SF_ConectorWS_TypeLib
+    Public Module Conector
+    End Module
+End Namespace

@@ -24,7 +24,7 @@ Public Class CertificadoPrueba
         For Each args In {"req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 30 -subj /CN=EMPRESA_PRUEBA/x500UniqueIdentifier=EKU9003173C9/serialNumber=EKU9003173C9",
                           "x509 -in c.pem -outform DER -out csd.cer",
                           "pkcs8 -topk8 -in k.pem -outform DER -out csd.key -v2 des3 -passout pass:" & Password,
-                          "pkcs12 -export -in c.pem -inkey k.pem -out csd.pfx -passout pass:" & Password}
+                          "pkcs12 -export -in c.pem -inkey k.pem -out csd.pfx -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 -passout pass:" & Password}
             Dim p = Process.Start(New ProcessStartInfo("openssl", args) With {.WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardError = True})
             p.StandardError.ReadToEnd() : p.WaitForExit()
             If p.ExitCode <> 0 Then Throw New InvalidOperationException("openssl " & args)

@@ -40,6 +40,15 @@ Namespace My
                 Return CType(Me("ServidorLicencias"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8085/timbrado")> _
+        Public ReadOnly Property UrlBuzonFiscal() As String
+            Get
+                Return CType(Me("UrlBuzonFiscal"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _

@@ -1,5 +1,5 @@
 ' Stand-in stamping service (shared by the SF_ConectorWS and Buzón Fiscal stand-ins): checks the issuer's
-' seal of a CFDI 4.0 over its cadena original, stamps it with a TimbreFiscalDigital 1.1 signed by a test
+' seal of a CFDI 4.0 or 3.2 over its cadena original, stamps it with a TimbreFiscalDigital 1.1 / 1.0 signed by a test
 ' key the stand-in makes with openssl at first use (in %TEMP%/SF_ConectorWS, never a product key), keeps
 ' a register of stamped UUIDs there, and cancels from it.
 Imports System.Security.Cryptography
@@ -15,7 +15,7 @@ Namespace SF_ConectorWSLocal
     End Class
 
     Public NotInheritable Class Timbrado
-        Const NsCfdi = "http://www.sat.gob.mx/cfd/4", NsTfd = "http://www.sat.gob.mx/TimbreFiscalDigital"
+        Const NsCfdi = "http://www.sat.gob.mx/cfd/4", NsCfdi32 = "http://www.sat.gob.mx/cfd/3", NsTfd = "http://www.sat.gob.mx/TimbreFiscalDigital"
         Const RfcPac = "AAA010101AAA", ClavePfx = "timbrado"
         Public Shared ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "SF_ConectorWS")
         Private Shared ReadOnly Candado As New Object()
@@ -34,6 +34,14 @@ Namespace SF_ConectorWSLocal
             {"InformacionAduanera", {"NumeroPedimento"}}, {"CuentaPredial", {"Numero"}},
             {"Parte", {"ClaveProdServ", "NoIdentificacion", "Cantidad", "Unidad", "Descripcion", "ValorUnitario", "Importe"}},
             {"Impuestos", {}}, {"Conceptos", {}}, {"Traslados", {}}, {"Retenciones", {}}, {"Complemento", {}}, {"ComplementoConcepto", {}}}
+        Private Shared ReadOnly Domicilio As String() = {"calle", "noExterior", "noInterior", "colonia", "localidad", "referencia", "municipio", "estado", "pais", "codigoPostal"}
+        ' The same for CFDI 3.2 (namespace cfd/3).
+        Private Shared ReadOnly Orden32 As New Dictionary(Of String, String()) From {
+            {"Comprobante", {"version", "serie", "folio", "fecha", "tipoDeComprobante", "formaDePago", "condicionesDePago", "subTotal", "descuento", "TipoCambio", "Moneda", "total", "metodoDePago", "LugarExpedicion", "NumCtaPago", "FolioFiscalOrig", "SerieFolioFiscalOrig", "FechaFolioFiscalOrig", "MontoFolioFiscalOrig"}},
+            {"Emisor", {"rfc", "nombre"}}, {"Receptor", {"rfc", "nombre"}}, {"DomicilioFiscal", Domicilio}, {"ExpedidoEn", Domicilio}, {"Domicilio", Domicilio},
+            {"RegimenFiscal", {"Regimen"}}, {"Concepto", {"cantidad", "unidad", "noIdentificacion", "descripcion", "valorUnitario", "importe"}},
+            {"InformacionAduanera", {"numero", "fecha", "aduana"}}, {"CuentaPredial", {"numero"}}, {"Retencion", {"impuesto", "importe"}}, {"Traslado", {"impuesto", "tasa", "importe"}},
+            {"Impuestos", {}}, {"Conceptos", {}}, {"Traslados", {}}, {"Retenciones", {}}, {"Complemento", {}}, {"ComplementoConcepto", {}}}
 
         Public Shared Function CadenaOriginal(doc As XmlDocument) As String
             Dim v As New List(Of String)
@@ -43,15 +51,16 @@ Namespace SF_ConectorWSLocal
 
         Private Shared Sub Agregar(e As XmlElement, v As List(Of String))
             If e.NamespaceURI = NsTfd OrElse e.LocalName = "Addenda" Then Return
-            If e.NamespaceURI = NsCfdi AndAlso e.LocalName = "Impuestos" AndAlso e.ParentNode.LocalName = "Comprobante" Then
-                For Each r As XmlElement In e.GetElementsByTagName("Retencion", NsCfdi) : Agregar(r, v) : Next
-                Valor(e, "TotalImpuestosRetenidos", v)
-                For Each t As XmlElement In e.GetElementsByTagName("Traslado", NsCfdi) : Agregar(t, v) : Next
-                Valor(e, "TotalImpuestosTrasladados", v)
+            Dim tabla = If(e.NamespaceURI = NsCfdi, Orden, If(e.NamespaceURI = NsCfdi32, Orden32, Nothing))
+            If tabla IsNot Nothing AndAlso e.LocalName = "Impuestos" AndAlso e.ParentNode.LocalName = "Comprobante" Then
+                For Each r As XmlElement In e.GetElementsByTagName("Retencion", e.NamespaceURI) : Agregar(r, v) : Next
+                Valor(e, If(tabla Is Orden, "T", "t") & "otalImpuestosRetenidos", v)
+                For Each t As XmlElement In e.GetElementsByTagName("Traslado", e.NamespaceURI) : Agregar(t, v) : Next
+                Valor(e, If(tabla Is Orden, "T", "t") & "otalImpuestosTrasladados", v)
                 Return
             End If
-            If e.NamespaceURI = NsCfdi AndAlso Orden.ContainsKey(e.LocalName) Then
-                For Each a In Orden(e.LocalName) : Valor(e, a, v) : Next
+            If tabla IsNot Nothing AndAlso tabla.ContainsKey(e.LocalName) Then
+                For Each a In tabla(e.LocalName) : Valor(e, a, v) : Next
             Else
                 For Each a As XmlAttribute In e.Attributes
                     If a.Prefix <> "xmlns" AndAlso a.Name <> "xmlns" AndAlso a.NamespaceURI <> "http://www.w3.org/2001/XMLSchema-instance" Then Valor(e, a.Name, v)
@@ -64,8 +73,8 @@ Namespace SF_ConectorWSLocal
             If e.HasAttribute(nombre) Then v.Add(String.Join(" ", e.GetAttribute(nombre).Split({" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)))
         End Sub
 
-        ''' <summary>Stamps a signed CFDI 4.0: 200 stamped, 307 stamped before (the earlier stamp),
-        ''' 301 not a CFDI 4.0, 302 seal that does not verify with the certificate in the CFDI.</summary>
+        ''' <summary>Stamps a signed CFDI 4.0 (TimbreFiscalDigital 1.1) or 3.2 (1.0): 200 stamped, 307 stamped
+        ''' before (the earlier stamp), 301 not such a CFDI, 302 seal that does not verify with its certificate.</summary>
         Public Shared Function TimbrarXml(xml As String) As TimbreResultado
             Dim doc As New XmlDocument
             Try
@@ -74,14 +83,16 @@ Namespace SF_ConectorWSLocal
                 Return New TimbreResultado With {.Status = 301, .Mensaje = "XML mal formado: " & ex.Message}
             End Try
             Dim c = doc.DocumentElement
-            If c.NamespaceURI <> NsCfdi OrElse c.LocalName <> "Comprobante" OrElse c.GetAttribute("Version") <> "4.0" Then
-                Return New TimbreResultado With {.Status = 301, .Mensaje = "El documento no es un CFDI 4.0"}
+            Dim v4 = c.NamespaceURI = NsCfdi AndAlso c.GetAttribute("Version") = "4.0"
+            If c.LocalName <> "Comprobante" OrElse Not (v4 OrElse (c.NamespaceURI = NsCfdi32 AndAlso c.GetAttribute("version") = "3.2")) Then
+                Return New TimbreResultado With {.Status = 301, .Mensaje = "El documento no es un CFDI 4.0 ni 3.2"}
             End If
-            Dim sello = c.GetAttribute("Sello")
+            Dim hash = If(v4, "SHA256", "SHA1")
+            Dim sello = Atr(c, "Sello")
             Try
-                Dim cert As New X509Certificate2(Convert.FromBase64String(c.GetAttribute("Certificado")))
+                Dim cert As New X509Certificate2(Convert.FromBase64String(Atr(c, "Certificado")))
                 Dim rsa = CType(cert.PublicKey.Key, RSACryptoServiceProvider)
-                If Not rsa.VerifyData(Encoding.UTF8.GetBytes(CadenaOriginal(doc)), "SHA256", Convert.FromBase64String(sello)) Then Throw New CryptographicException()
+                If Not rsa.VerifyData(Encoding.UTF8.GetBytes(CadenaOriginal(doc)), hash, Convert.FromBase64String(sello)) Then Throw New CryptographicException()
             Catch ex As Exception
                 Return New TimbreResultado With {.Status = 302, .Mensaje = "Sello del emisor no válido"}
             End Try
@@ -96,31 +107,42 @@ Namespace SF_ConectorWSLocal
                 Dim sat = CertificadoPac()
                 Dim uuid = Guid.NewGuid().ToString().ToUpperInvariant()
                 Dim tfd = doc.CreateElement("tfd", "TimbreFiscalDigital", NsTfd)
-                tfd.SetAttribute("schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", NsTfd & " http://www.sat.gob.mx/sitio_internet/cfd/TimbreFiscalDigital/TimbreFiscalDigitalv11.xsd")
-                For Each par In {"Version", "1.1", "UUID", uuid, "FechaTimbrado", Date.Now.ToString("yyyy-MM-ddTHH:mm:ss"), "RfcProvCertif", RfcPac, "SelloCFD", sello, "NoCertificadoSAT", NoCertificado(sat)}.Select(Function(x, i) New With {x, i}).GroupBy(Function(p) p.i \ 2)
-                    tfd.SetAttribute(par.First().x, par.Last().x)
-                Next
+                tfd.SetAttribute("schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", NsTfd & If(v4, " http://www.sat.gob.mx/sitio_internet/cfd/TimbreFiscalDigital/TimbreFiscalDigitalv11.xsd", " http://www.sat.gob.mx/sitio_internet/TimbreFiscalDigital/TimbreFiscalDigital.xsd"))
+                Dim campos = If(v4, {"Version", "1.1", "UUID", uuid, "FechaTimbrado", "", "RfcProvCertif", RfcPac, "SelloCFD", sello, "NoCertificadoSAT", ""},
+                                    {"version", "1.0", "UUID", uuid, "FechaTimbrado", "", "selloCFD", sello, "noCertificadoSAT", ""})
+                campos(5) = Date.Now.ToString("yyyy-MM-ddTHH:mm:ss") : campos(campos.Length - 1) = NoCertificado(sat)
+                For i = 0 To campos.Length - 1 Step 2 : tfd.SetAttribute(campos(i), campos(i + 1)) : Next
                 Dim csp As New RSACryptoServiceProvider()
                 csp.ImportParameters(CType(sat.PrivateKey, RSA).ExportParameters(True))
-                tfd.SetAttribute("SelloSAT", Convert.ToBase64String(csp.SignData(Encoding.UTF8.GetBytes(CadenaTimbre(tfd)), "SHA256")))
-                Dim comp = CType(c.GetElementsByTagName("Complemento", NsCfdi)(0), XmlElement)
+                tfd.SetAttribute(If(v4, "SelloSAT", "selloSAT"), Convert.ToBase64String(csp.SignData(Encoding.UTF8.GetBytes(CadenaTimbre(tfd)), hash)))
+                Dim comp = Hijo(c, "Complemento")
                 If comp Is Nothing Then
-                    comp = doc.CreateElement("cfdi", "Complemento", NsCfdi)
-                    Dim adenda = c.GetElementsByTagName("Addenda", NsCfdi)(0)
+                    comp = doc.CreateElement("cfdi", "Complemento", c.NamespaceURI)
+                    Dim adenda = Hijo(c, "Addenda")
                     If adenda Is Nothing Then c.AppendChild(comp) Else c.InsertBefore(comp, adenda)
                 End If
                 comp.AppendChild(tfd)
                 Directory.CreateDirectory(Carpeta)
                 File.WriteAllText(Path.Combine(Carpeta, uuid & ".xml"), doc.OuterXml)
-                File.AppendAllLines(Path.Combine(Carpeta, "timbrados.txt"), {uuid & "|" & CType(c.GetElementsByTagName("Emisor", NsCfdi)(0), XmlElement).GetAttribute("Rfc") & "|" & huella & "|V"})
+                File.AppendAllLines(Path.Combine(Carpeta, "timbrados.txt"), {uuid & "|" & Atr(Hijo(c, "Emisor"), "Rfc") & "|" & huella & "|V"})
                 Dim res = Resultado(doc.OuterXml)
                 res.Status = 200 : res.Mensaje = "Comprobante timbrado satisfactoriamente"
                 Return res
             End SyncLock
         End Function
 
+        ''' <summary>An attribute under its CFDI 4.0 name or its 3.2 spelling (first letter lower case).</summary>
+        Private Shared Function Atr(e As XmlElement, nombre As String) As String
+            Return If(e.HasAttribute(nombre), e.GetAttribute(nombre), e.GetAttribute(Char.ToLowerInvariant(nombre(0)) & nombre.Substring(1)))
+        End Function
+
+        Private Shared Function Hijo(c As XmlElement, nombre As String) As XmlElement
+            Return CType(c.GetElementsByTagName(nombre, c.NamespaceURI)(0), XmlElement)
+        End Function
+
         Private Shared Function CadenaTimbre(tfd As XmlElement) As String
-            Return "||" & String.Join("|", {"Version", "UUID", "FechaTimbrado", "RfcProvCertif", "Leyenda", "SelloCFD", "NoCertificadoSAT"}.Where(Function(a) tfd.HasAttribute(a)).Select(Function(a) tfd.GetAttribute(a))) & "||"
+            Dim campos = If(tfd.HasAttribute("Version"), {"Version", "UUID", "FechaTimbrado", "RfcProvCertif", "Leyenda", "SelloCFD", "NoCertificadoSAT"}, {"version", "UUID", "FechaTimbrado", "selloCFD", "noCertificadoSAT"})
+            Return "||" & String.Join("|", campos.Where(Function(a) tfd.HasAttribute(a)).Select(Function(a) tfd.GetAttribute(a))) & "||"
         End Function
 
         ''' <summary>The stamp data of a stamped CFDI, with the QR code of the SAT's verification address.</summary>
@@ -130,12 +152,10 @@ Namespace SF_ConectorWSLocal
             Dim tfd = CType(doc.GetElementsByTagName("TimbreFiscalDigital", NsTfd)(0), XmlElement)
             Dim c = doc.DocumentElement
             Dim r As New TimbreResultado With {.Uuid = tfd.GetAttribute("UUID"), .FechaTimbrado = tfd.GetAttribute("FechaTimbrado"), .RfcProvCertif = tfd.GetAttribute("RfcProvCertif"),
-                .SelloCFD = tfd.GetAttribute("SelloCFD"), .NoCertificadoSAT = tfd.GetAttribute("NoCertificadoSAT"), .SelloSAT = tfd.GetAttribute("SelloSAT"),
+                .SelloCFD = Atr(tfd, "SelloCFD"), .NoCertificadoSAT = Atr(tfd, "NoCertificadoSAT"), .SelloSAT = Atr(tfd, "SelloSAT"),
                 .CadenaOriginal = CadenaTimbre(tfd), .CertificadoSAT = Convert.ToBase64String(CertificadoPac().Export(X509ContentType.Cert)), .Cfdi = cfdi}
-            Dim texto = "https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx?id=" & r.Uuid &
-                "&re=" & CType(c.GetElementsByTagName("Emisor", NsCfdi)(0), XmlElement).GetAttribute("Rfc") &
-                "&rr=" & CType(c.GetElementsByTagName("Receptor", NsCfdi)(0), XmlElement).GetAttribute("Rfc") &
-                "&tt=" & c.GetAttribute("Total") & "&fe=" & Right(r.SelloCFD, 8)
+            Dim texto = "https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx?id=" & r.Uuid & "&re=" & Atr(Hijo(c, "Emisor"), "Rfc") &
+                "&rr=" & Atr(Hijo(c, "Receptor"), "Rfc") & "&tt=" & Atr(c, "Total") & "&fe=" & Right(r.SelloCFD, 8)
             Dim escritor As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.QR_CODE, .Options = New ZXing.Common.EncodingOptions With {.Width = 300, .Height = 300, .Margin = 1}}
             Using bmp = escritor.Write(texto), ms As New MemoryStream()
                 bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Png)

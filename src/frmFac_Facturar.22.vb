@@ -264,7 +264,7 @@ Partial Public Class frmFac_Facturar
             obj_request.Documento.Tipo = DocumentoTypeTipo.XML
             obj_request.Documento.Version = "3.0"
 
-            tim_btf.Url = "https://demotf.buzonfiscal.com/timbrado"
+            tim_btf.Url = My.Settings.UrlBuzonFiscal
 
             tim_btf.ClientCertificates.Add(cert2)
 

@@ -42,7 +42,7 @@ int RSA_ReadEncPrivateKey(char *sbOutput, int nOutputLen, const char *strPVKFile
         unsigned char *b64 = OPENSSL_malloc(len + 1);
         EVP_EncodeBlock(b64, der, n);
         memcpy(sbOutput, b64, len);
-        if (nOutputLen > len) sbOutput[len] = 0;
+        sbOutput[len] = 0; /* the marshalled StringBuilder buffer holds capacity + 1 */
         OPENSSL_free(b64);
     }
     OPENSSL_clear_free(der, n);

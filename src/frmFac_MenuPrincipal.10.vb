@@ -141,7 +141,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub RepConsPedimentosPedimentosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RepConsPedimentosPedimentosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepConsPedimentosPedimentosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ConsultarPedimentos
         Fac.ShowDialog()
@@ -346,7 +346,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManConsultarCorreosEnviadosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManConsultarCorreosEnviadosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManConsultarCorreosEnviadosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ConEnv
         Fac.ShowDialog()

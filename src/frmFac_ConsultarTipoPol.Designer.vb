@@ -1,0 +1,14 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFac_ConsultarTipoPol
+    Inherits frmFac_ConsultaCatalogo
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        Me.Label2.Text = "Descripción"
+        Me.Name = "frmFac_ConsultarTipoPol"
+        Me.Text = "Consulta de tipos de póliza"
+        Me.ResumeLayout(False)
+    End Sub
+End Class

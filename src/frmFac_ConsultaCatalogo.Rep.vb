@@ -1,5 +1,5 @@
 Partial Public Class frmFac_ConsultaCatalogo
-    Private Sub Muestra_reporte()
+    Private Shared Sub Muestra_reporte()
         Dim frmImpRep As New frmFac_ImpReportes
         frmImpRep.ShowDialog()
         frmImpRep.Dispose()

@@ -65,14 +65,7 @@ Partial Public Class frmFac_ConsultaCatalogo
 
     Protected Sub Exhibe_grid()
         Try
-            Using cnnBD As New SqlConnection(strCnn)
-                cmdCat.CommandText = strCat
-                cmdCat.Connection = cnnBD
-                datCat = New DataTable("tabCat")
-                Using dapCat As New SqlDataAdapter(cmdCat)
-                    dapCat.Fill(datCat)
-                End Using
-            End Using
+            Carga_datos()
             davCat = datCat.DefaultView
             Procesa_grid()
         Catch ex As Exception
@@ -82,11 +75,30 @@ Partial Public Class frmFac_ConsultaCatalogo
         lblReg.Text = davCat.Count.ToString
     End Sub
 
+    ''' <summary>Fills datCat from strCat.</summary>
+    Protected Overridable Sub Carga_datos()
+        Using cnnBD As New SqlConnection(strCnn)
+            cmdCat.CommandText = strCat
+            cmdCat.Connection = cnnBD
+            datCat = New DataTable("tabCat")
+            Using dapCat As New SqlDataAdapter(cmdCat)
+                dapCat.Fill(datCat)
+            End Using
+        End Using
+    End Sub
+
     Private Sub Procesa_grid()
         Dim strFiltro As String = strFilFijo
         If strColDes = "" AndAlso datCat.Columns.Count > intColDes Then strColDes = datCat.Columns(intColDes).ColumnName
         If txtNombre.Text <> "" AndAlso strColDes <> "" Then
-            strFiltro = IIf(strFiltro = "", "", strFiltro & " AND ") & "(Convert([" & strColDes & "], 'System.String') LIKE '*" & EscapaFiltro(txtNombre.Text) & "*')"
+            ' strColDes "*" searches every column.
+            Dim strCond As String = ""
+            For Each colCat As DataColumn In datCat.Columns
+                If strColDes = "*" OrElse colCat.ColumnName = strColDes Then
+                    strCond &= IIf(strCond = "", "", " OR ") & "Convert([" & colCat.ColumnName & "], 'System.String') LIKE '*" & EscapaFiltro(txtNombre.Text) & "*'"
+                End If
+            Next
+            strFiltro = IIf(strFiltro = "", "", strFiltro & " AND ") & "(" & strCond & ")"
         End If
         davCat.RowFilter = strFiltro
         modStrFiltro = strFiltro
@@ -143,9 +155,9 @@ Partial Public Class frmFac_ConsultaCatalogo
         End If
     End Sub
 
-    ''' <summary>In report mode (modStaRep = 1) nothing is picked.</summary>
+    ''' <summary>In report mode (modStaRep = 1) and in the forms that pick nothing, Insertar is off.</summary>
     Protected Sub Selecciona()
-        If modStaRep = 1 OrElse Renglon() Is Nothing Then Exit Sub
+        If Not InsertarToolStripButton.Enabled OrElse Renglon() Is Nothing Then Exit Sub
         Asigna_campos()
         Close()
     End Sub
@@ -165,16 +177,21 @@ Partial Public Class frmFac_ConsultaCatalogo
             Prepara_reporte()
             ' The report receives the filtered view as shown.
             modDataView = davCat
-            Muestra_reporte()
-            strTipo = "R"
-            strActividad = "Reporte: " & strRep
-            Registra_seguridad()
+            Imprime_reporte(strRep)
         Catch ex As Exception
         End Try
         Cursor.Current = Cursors.Default
     End Sub
 
+    ''' <summary>Shows the report modRep names and logs it.</summary>
+    Friend Shared Sub Imprime_reporte(ByVal strRep As String)
+        Muestra_reporte()
+        strTipo = "R"
+        strActividad = "Reporte: " & strRep
+        Registra_seguridad()
+    End Sub
+
     ''' <summary>Opens frmFac_ImpReportes; written in frmFac_ConsultaCatalogo.Rep.vb.</summary>
-    Partial Private Sub Muestra_reporte()
+    Partial Private Shared Sub Muestra_reporte()
     End Sub
 End Class

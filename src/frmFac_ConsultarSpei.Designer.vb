@@ -1,0 +1,14 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFac_ConsultarSpei
+    Inherits frmFac_ConsultaCatalogo
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        Me.Label2.Text = "Buscar"
+        Me.Name = "frmFac_ConsultarSpei"
+        Me.Text = "Consulta de transferencias SPEI"
+        Me.ResumeLayout(False)
+    End Sub
+End Class

@@ -51,7 +51,8 @@ Public Class frmFac_ConsultarSpei
     Private Function Atributo(ByVal xmlNod As XElement, ByVal strNom As String) As String
         If xmlNod Is Nothing Then Return ""
         Dim xatVal As XAttribute = xmlNod.Attributes.FirstOrDefault(Function(a) String.Equals(a.Name.LocalName, strNom, StringComparison.OrdinalIgnoreCase))
-        Return IIf(xatVal Is Nothing, "", xatVal.Value.Trim)
+        If xatVal Is Nothing Then Return ""
+        Return xatVal.Value.Trim
     End Function
 
     Protected Overrides Sub Asigna_campos()

@@ -106,7 +106,7 @@ Public Class frmFac_ManEmail2
     End Sub
 
     Private Sub btnCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCli.Click
-        Dim frm As New frmFac_ConsultaClientes
+        Dim frm As New frmFac_ConsultarProv
         frm.ShowDialog()
         ' An empty key means the lookup dialog closed without a selection, so the current
         ' addresses are kept.

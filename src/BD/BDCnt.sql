@@ -45,15 +45,25 @@ CREATE TABLE CntTipPol (
     CONSTRAINT PK_CntTipPol PRIMARY KEY (CntTipPol_Clave)
 )
 GO
--- Policies: INSERT ... VALUES (Clave, type, folio, 'FAC', Uuid, description, rate, nat/ext) (names guessed but Clave, Uuid).
+-- Policies: INSERT ... VALUES with 17 values (key, type, month, folio, date, 'FAC', payment banks and accounts,
+-- beneficiary, Uuid, description, rate, payment method, nat/ext). Names other than Clave and Uuid guessed.
 CREATE TABLE CntPol (
     CntPol_Clave char(10) NULL,
     CntPol_Tip char(2) NULL,
+    CntPol_Mes varchar(2) NULL,
     CntPol_Fol varchar(20) NULL,
+    CntPol_Fec datetime NULL,
     CntPol_Ori char(3) NULL,
+    CntPol_BcoOri varchar(50) NULL,
+    CntPol_CtaOri varchar(50) NULL,
+    CntPol_BcoDes varchar(50) NULL,
+    CntPol_CtaDes varchar(50) NULL,
+    CntPol_RfcBen varchar(20) NULL,
+    CntPol_NomBen varchar(250) NULL,
     CntPol_Uuid varchar(50) NULL,
     CntPol_Des varchar(250) NULL,
     CntPol_Tca decimal(18,6) NULL,
+    CntPol_MetPag varchar(50) NULL,
     CntPol_Nal char(1) NULL
 )
 GO

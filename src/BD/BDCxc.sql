@@ -73,6 +73,9 @@ CREATE TABLE CxcVersion (
     CxcVersion_Vec varchar(250) NULL
 )
 GO
+-- Receivable documents by client and document (frmFac_RecElePago reads by position: 5 date, 7 amount, 14 policy).
+CREATE VIEW vwDoc AS SELECT CxcDoc.CxcDoc_Cve AS aCve, CxcDoc.CxcDoc_Cli AS aCli, CxcDoc.CxcDoc_Doc AS aDoc, CxcDoc.CxcDoc_Num AS aNum, CxcDoc.CxcDoc_Nom AS aNom, CxcDoc.CxcDoc_Fec AS aFec, CxcDoc.CxcDoc_Ven AS aVen, CxcDoc.CxcDoc_Imp AS aImp, CxcDoc.CxcDoc_LimCre AS aLimCre, CxcDoc.CxcDoc_Tca AS aTca, CxcDoc.CxcDoc_Tip AS aTip, CxcDoc.CxcDoc_Ori AS aOri, CxcDoc.CxcDoc_Sta AS aSta, 0.00 AS aSal, CxcDoc.CxcDoc_Pol AS aPol FROM CxcDoc
+GO
 -- Receivable movements (charges aDeb, payments aHab) by document.
 CREATE VIEW vwCdx AS SELECT CxcCdx.CxcCdx_Cve AS aCve, CxcCdx.CxcCdx_Doc AS aDoc, CxcCdx.CxcCdx_Num AS aNum, CxcCdx.CxcCdx_Cli AS aCli, CxcCdx.CxcCdx_Nom AS aNom, CxcCdx.CxcCdx_Nat AS aNat, CxcCdx.CxcCdx_Deb AS aDeb, CxcCdx.CxcCdx_Hab AS aHab, CxcCdx.CxcCdx_Fec AS aFec, CxcCdx.CxcCdx_Ven AS aVen, CxcCdx.CxcCdx_Des AS aDes, CxcCdx.CxcCdx_Tca AS aTca, CxcCdx.CxcCdx_Fol AS aFol, CxcCdx.CxcCdx_Doc AS aFac FROM CxcCdx
 GO

@@ -995,6 +995,94 @@ CREATE TABLE OpeMpp (
     CONSTRAINT PK_OpeMpp PRIMARY KEY (OpeMpp_Con)
 )
 GO
+-- Combo rows read through vwCmb (kind 01 tax regime, 02 payment form, 03 payment method; the stored parameter is the
+-- position in the list): the same items, in the same order, that frmFac_MenuPrincipal.7.vb (Carga_Combos) adds itself.
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 0, '601', '601 General de Ley Personas Morales')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 1, '603', '603 Personas Morales con Fines no Lucrativos')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 2, '605', '605 Sueldos y Salarios e Ingresos Asimilables a Salarios')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 3, '606', '606 Arrendamiento')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 4, '607', '607 Régimen de Enajenacion o Adquisición de Bienes')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 5, '608', '608 Demás ingresos')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 6, '609', '609 Consolidación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 7, '610', '610 Residentes en el Extranjero sin Establecimiento Permanente en México')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 8, '611', '611 Ingresos por Dividendos (socios y accionistas)')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 9, '612', '612 Personas Físicas con Actividades Empresariales y Profesionales')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 10, '614', '614 Ingresos por intereses')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 11, '615', '615 Régimen de los ingresos por obtencion de premios')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 12, '616', '616 Sin obligaciones fiscales')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 13, '620', '620 Sociedades Cooperativas de Producción que optan por diferir sus ingresos')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 14, '621', '621 Incorporación Fiscal')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 15, '622', '622 Actividades Agrícolas, Ganaderas, Silvícolas y Pequeras')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 16, '623', '623 Opcional para Grupos de Sociedades')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 17, '624', '624 Coordinados')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 18, '625', '625 Régimen de las Actividades Empresariales con ingresos a través de Plataformas Tecnológicas')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('01', 19, '626', '626 Régimen Simplificado de Confianza')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 0, '01', '01 Efectivo')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 1, '02', '02 Cheque nominativo')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 2, '03', '03 Transferencia electrónica de fondos')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 3, '04', '04 Tarjeta de crédito')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 4, '05', '05 Monedero electrónico')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 5, '06', '06 Dinero electrónico')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 6, '08', '08 Vales de despensa')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 7, '12', '12 Dación en pago')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 8, '13', '13 Pago por subrogación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 9, '14', '14 Pago por consignación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 10, '15', '15 Condonación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 11, '17', '17 Compensación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 12, '23', '23 Novación')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 13, '24', '24 Confusión')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 14, '25', '25 Remisión de deuda')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 15, '26', '26 Prescripción o caducidad')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 16, '27', '27 A satisfacción del acreedor')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 17, '28', '28 Tarjeta de débito')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 18, '29', '29 Tarjeta de servicios')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 19, '30', '30 Aplicacion de anticipos')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('02', 20, '99', '99 Por Definir')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('03', 0, 'PUE', 'PUE Pago en una sola exhibición')
+GO
+INSERT INTO OpeCmb (OpeCmb_Cve, OpeCmb_Ord, OpeCmb_Fac, OpeCmb_Des) VALUES ('03', 1, 'PPD', 'PPD Pago en parcialidades o diferido')
+GO
 -- ---------------------------------------------------------------- views
 -- Documents: the same definition Verifica_Version drops and creates again at start.
 CREATE VIEW vwDoc AS SELECT OpeDoc.OpeDoc_Cve AS aCve, OpeDoc.OpeDoc_Tip AS aTip, OpeDoc.OpeDoc_Num AS aNum, OpeDoc.OpeDoc_Fac AS aFac, OpeDoc.OpeDoc_Nom AS aNom, OpeDoc.OpeDoc_Alo AS aAlo, OpeDoc.OpeDoc_Ald AS aAld, OpeDoc.OpeDoc_Fec AS aFec, OpeDoc.OpeDoc_Dsc AS aDsc, OpeDoc.OpeDoc_Tca AS aTca, OpeDoc.OpeDoc_Ies AS aIes, OpeDoc.OpeDoc_Iva AS aIva, OpeDoc.OpeDoc_Mon AS aMon, OpeDoc.OpeDoc_Ped AS aPed, OpeDoc.OpeDoc_Fei AS aFei, OpeDoc.OpeDoc_Adu AS aAdu, 0.00 AS aSub, 0.00 AS aTot, OpeDoc.OpeDoc_Tiv AS aTiv, OpePrv.OpePrv_Gpo AS aGpo, OpePrv.OpePrv_Sel AS aSel, OpeDoc.OpeDoc_Pol AS aPol, OpePrv.OpePrv_Cta AS aCta, OpePrv.OpePrv_CtaNom AS aNoc, OpeDoc.OpeDoc_Hoj AS aHoj, OpeDoc.OpeDoc_Ord AS aOrd, OpeDoc.OpeDoc_Age AS aAge, OpeDoc.OpeDoc_Cc AS aCc, OpeAge.OpeAge_Nom AS aNag, OpeAlm.OpeAlm_Desc AS aNalm, OpeDoc.OpeDoc_FePed AS aFePed, OpeDoc.OpeDoc_FeFei AS aFeFei, OpeDoc.OpeDoc_FeAdu AS aFeAdu, OpeDoc.OpeDoc_FeCadOri AS aCadOri, OpeDoc.OpeDoc_FeSelDig AS aSelDig, OpeDoc.OpeDoc_FeFec AS aFeFec, OpeDoc.OpeDoc_FeNumCer AS aFeNumCer, OpeDoc.OpeDoc_FeNumApr AS aFeNumApr, OpeDoc.OpeDoc_FeAnoApr AS aFeAnoApr, OpeDoc.OpeDoc_FeSer AS aFeSer, OpeDoc.OpeDoc_FeImp AS aFeImp, OpeDoc.OpeDoc_FeSta AS aFeSta, OpeDoc.OpeDoc_FeCanc AS aFeCanc, OpeDoc.OpeDoc_Uuid AS aUuid, OpeDoc.OpeDoc_FecCert AS aFecCert, OpeDoc.OpeDoc_Qrc AS aQrc, OpeDoc.OpeDoc_CadOriCerSat AS aCadOriCerSat, OpeDoc.OpeDoc_SelloSat AS aSelloSat, OpeDoc.OpeDoc_CertSat AS aCertSat, 0.00 AS aSubFac, 0.00 AS aSubNc, 0.00 AS aIvaDif, 0.00 AS aTotFacNc, OpeDoc.OpeDoc_RegFis AS aRegFis, OpeDoc.OpeDoc_ForPag AS aForPag, OpeDoc.OpeDoc_MetPag AS aMetPag, OpeDoc.OpeDoc_CtaPag AS aCtaPag, OpeDoc.OpeDoc_NumSuc AS aNumSuc, OpeDoc.OpeDoc_StaRem AS aStaRem, OpeDoc.OpeDoc_StaPagRem AS aStaPagRem, OpeDoc.OpeDoc_FacPagRem AS aFacPagRem, OpeDoc.OpeDoc_FecPagRem AS aFecPagRem, OpeDoc.OpeDoc_SubTot AS aSubTot, OpeDoc.OpeDoc_RetIsr AS aRetIsr, OpeDoc.OpeDoc_RetIva AS aRetIva, OpeDoc.OpeDoc_TipFac AS aTipFac, OpeDoc.OpeDoc_Cms AS aCms, 0 AS aNumPag, 0.00 AS aSumPag, 0.00 AS aSalPag FROM OpeDoc INNER JOIN OpeAlm ON OpeDoc.OpeDoc_Alo = OpeAlm.OpeAlm_Clave LEFT OUTER JOIN OpeAge ON OpeDoc.OpeDoc_Age = OpeAge.OpeAge_Cve LEFT OUTER JOIN OpePrv ON OpeDoc.OpeDoc_Num = OpePrv.OpePrv_Cve

@@ -607,9 +607,11 @@ CREATE TABLE OpePrv (
     CONSTRAINT PK_OpePrv PRIMARY KEY (OpePrv_Cve)
 )
 GO
--- Products, read by position: 1 Des, 2 unit, 4/6 costs (dec), 13 vector, 14 VAT table, 19-21 and 24-26 prices (dec),
+-- Products, read by position: 1 Des, 2 unit, 4/6 costs (dec), 13 vector, 14 VAT table, 19-21 price lists 0-2 (Pve, Pre, Pes,
+-- as frmFac_AltaPrecios2 writes them), 24-26 the margins of those lists (dec),
 -- 39 selection vector, 41/42 accounts, 45-47 commissions (dec), 48-52 SAT keys and descriptions, property account.
--- Column 2 (OpeIns_Uco) is the unit text. Names of 5, 6, 20-38, 40-47, 50, 51 guessed.
+-- Column 2 (OpeIns_Uco) is the unit text. Positions of the named columns not read by number, and the
+-- names of 6, 22-38, 40-47, 50, 51, are guessed.
 CREATE TABLE OpeIns (
     OpeIns_Cve char(6) NOT NULL,
     OpeIns_Des varchar(250) NULL,
@@ -622,22 +624,22 @@ CREATE TABLE OpeIns (
     OpeIns_Tip char(1) NULL,
     OpeIns_Ped varchar(50) NULL,
     OpeIns_Emp varchar(50) NULL,
-    OpeIns_Pve decimal(18,6) NULL,
     OpeIns_Tca decimal(18,6) NULL,
+    OpeIns_Fec datetime NULL,
     OpeIns_Vec varchar(250) NULL,
     OpeIns_Iva char(2) NULL,
-    OpeIns_Pes decimal(18,6) NULL,
-    OpeIns_Upc decimal(18,6) NULL,
-    OpeIns_Fec datetime NULL,
     OpeIns_Fam char(3) NULL,
-    OpeIns_Pre decimal(18,6) NULL,
-    OpeIns_Pr2 decimal(18,6) NULL,
-    OpeIns_Pr3 decimal(18,6) NULL,
-    OpeIns_Res22 varchar(50) NULL,
-    OpeIns_Res23 varchar(50) NULL,
+    OpeIns_Upc decimal(18,6) NULL,
     OpeIns_Pr4 decimal(18,6) NULL,
     OpeIns_Pr5 decimal(18,6) NULL,
-    OpeIns_Pr6 decimal(18,6) NULL,
+    OpeIns_Pve decimal(18,6) NULL,
+    OpeIns_Pre decimal(18,6) NULL,
+    OpeIns_Pes decimal(18,6) NULL,
+    OpeIns_Res22 varchar(50) NULL,
+    OpeIns_Res23 varchar(50) NULL,
+    OpeIns_Ut1 decimal(18,6) NULL,
+    OpeIns_Ut2 decimal(18,6) NULL,
+    OpeIns_Ut3 decimal(18,6) NULL,
     OpeIns_Res27 varchar(50) NULL,
     OpeIns_Res28 varchar(50) NULL,
     OpeIns_Res29 varchar(50) NULL,

@@ -48,7 +48,7 @@ GO
 -- Policies: INSERT ... VALUES with 17 values (key, type, month, folio, date, 'FAC', payment banks and accounts,
 -- beneficiary, Uuid, description, rate, payment method, nat/ext). Names other than Clave and Uuid guessed.
 CREATE TABLE CntPol (
-    CntPol_Clave char(10) NULL,
+    CntPol_Clave varchar(20) NULL,
     CntPol_Tip char(2) NULL,
     CntPol_Mes varchar(2) NULL,
     CntPol_Fol varchar(20) NULL,
@@ -70,7 +70,7 @@ GO
 -- Policy lines (INSERT with a column list; SELECT * reads GetDecimal(7) = Hab, so an IDENTITY column comes first; its name is guessed).
 CREATE TABLE CntCdx (
     CntCdx_Con int IDENTITY(1,1) NOT NULL,
-    CntCdx_Clave char(10) NULL,
+    CntCdx_Clave varchar(20) NULL,
     CntCdx_Cta varchar(20) NULL,
     CntCdx_Nom varchar(100) NULL,
     CntCdx_Des varchar(250) NULL,

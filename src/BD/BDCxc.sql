@@ -5,7 +5,7 @@ GO
 -- Receivable documents: INSERT ... VALUES (Cve, Doc, '01', Cli, Nom, amount, credit limit, date, due date, rate,
 -- type, policy, 'FAC', 0). Names other than Doc, Num, Cli guessed.
 CREATE TABLE CxcDoc (
-    CxcDoc_Cve char(10) NULL,
+    CxcDoc_Cve varchar(20) NULL,
     CxcDoc_Doc char(15) NULL,
     CxcDoc_Num char(2) NULL,
     CxcDoc_Cli char(5) NULL,
@@ -16,14 +16,14 @@ CREATE TABLE CxcDoc (
     CxcDoc_Ven datetime NULL,
     CxcDoc_Tca decimal(18,6) NULL,
     CxcDoc_Tip char(2) NULL,
-    CxcDoc_Pol char(10) NULL,
+    CxcDoc_Pol varchar(20) NULL,
     CxcDoc_Ori char(3) NULL,
     CxcDoc_Sta int NULL
 )
 GO
 -- Receivable movements: INSERT ... VALUES with 16 values in this order (Deb/Hab summed, Ven compared with dates).
 CREATE TABLE CxcCdx (
-    CxcCdx_Cve char(10) NULL,
+    CxcCdx_Cve varchar(20) NULL,
     CxcCdx_Doc char(15) NULL,
     CxcCdx_Num char(2) NULL,
     CxcCdx_Cli char(5) NULL,
@@ -36,7 +36,7 @@ CREATE TABLE CxcCdx (
     CxcCdx_Des varchar(250) NULL,
     CxcCdx_Tca decimal(18,6) NULL,
     CxcCdx_Tip char(2) NULL,
-    CxcCdx_Pol char(10) NULL,
+    CxcCdx_Pol varchar(20) NULL,
     CxcCdx_Fol varchar(20) NULL,
     CxcCdx_Sta int NULL
 )

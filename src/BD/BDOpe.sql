@@ -397,7 +397,7 @@ GO
 -- positions 2-55 (Tip=2 ... TipFac=55). DBCC CHECKIDENT(OpeDoc) in the year-end close. Name of column 0 guessed.
 CREATE TABLE OpeDoc (
     OpeDoc_Con int IDENTITY(1,1) NOT NULL,
-    OpeDoc_Cve char(10) NULL,
+    OpeDoc_Cve varchar(30) NULL,
     OpeDoc_Tip char(1) NULL,
     OpeDoc_Num char(5) NULL,
     OpeDoc_Fac char(15) NULL,
@@ -415,10 +415,10 @@ CREATE TABLE OpeDoc (
     OpeDoc_Fei datetime NULL,
     OpeDoc_Adu varchar(100) NULL,
     OpeDoc_Tiv char(2) NULL,
-    OpeDoc_Pol char(10) NULL,
+    OpeDoc_Pol varchar(20) NULL,
     OpeDoc_Hoj varchar(50) NULL,
     OpeDoc_Ord varchar(50) NULL,
-    OpeDoc_Age char(3) NULL,
+    OpeDoc_Age varchar(4) NULL,
     OpeDoc_Cc varchar(50) NULL,
     OpeDoc_FePed varchar(50) NULL,
     OpeDoc_FeFei varchar(50) NULL,
@@ -461,7 +461,7 @@ GO
 -- Document lines: INSERT ... VALUES (Cve, Ins, Can, Uni, Cto, Iva, Pes, Txt) after the IDENTITY.
 CREATE TABLE OpeMov (
     OpeMov_Con int IDENTITY(1,1) NOT NULL,
-    OpeMov_Cve char(10) NULL,
+    OpeMov_Cve varchar(30) NULL,
     OpeMov_Ins char(6) NULL,
     OpeMov_Can decimal(18,6) NULL,
     OpeMov_Uni decimal(18,6) NULL,
@@ -506,7 +506,7 @@ CREATE TABLE OpeDocPag (
     OpeDocPag_FeFec varchar(50) NULL,
     OpeDocPag_Uuid varchar(50) NULL,
     OpeDocPag_Des varchar(250) NULL,
-    OpeDocPag_Pol char(10) NULL,
+    OpeDocPag_Pol varchar(20) NULL,
     OpeDocPag_strFol varchar(20) NULL
 )
 GO
@@ -567,7 +567,7 @@ CREATE TABLE OpeCli (
     OpeCli_BcoSat char(3) NULL,
     OpeCli_CtaBanSat varchar(50) NULL,
     OpeCli_Res36 varchar(50) NULL,
-    OpeCli_Age char(3) NULL,
+    OpeCli_Age varchar(4) NULL,
     OpeCli_UsoCfdi int NULL,
     OpeCli_Cli char(5) NULL,
     CONSTRAINT PK_OpeCli PRIMARY KEY (OpeCli_Cve)
@@ -680,7 +680,7 @@ CREATE TABLE OpeAlm (
 )
 GO
 CREATE TABLE OpeAge (
-    OpeAge_Cve char(3) NOT NULL,
+    OpeAge_Cve varchar(4) NOT NULL,
     OpeAge_Nom varchar(100) NULL,
     OpeAge_Ema varchar(100) NULL,
     CONSTRAINT PK_OpeAge PRIMARY KEY (OpeAge_Cve)
@@ -751,7 +751,7 @@ GO
 -- Quotations, read by position 1-23 (3 and 21 DateTime, 4-6 and 23 Decimal). DBCC CHECKIDENT(OpePre).
 CREATE TABLE OpePre (
     OpePre_Con int IDENTITY(1,1) NOT NULL,
-    OpePre_Cve char(10) NULL,
+    OpePre_Cve varchar(20) NULL,
     OpePre_Num char(5) NULL,
     OpePre_Fec datetime NULL,
     OpePre_Tca decimal(18,6) NULL,
@@ -762,7 +762,7 @@ CREATE TABLE OpePre (
     OpePre_Sta char(1) NULL,
     OpePre_Hoj varchar(50) NULL,
     OpePre_Ord varchar(50) NULL,
-    OpePre_Age char(3) NULL,
+    OpePre_Age varchar(4) NULL,
     OpePre_Cc varchar(50) NULL,
     OpePre_Sfa char(1) NULL,
     OpePre_DocFac char(15) NULL,
@@ -780,7 +780,7 @@ GO
 -- Quotation lines (GetDecimal(5) Sur). DBCC CHECKIDENT(OpeMpr).
 CREATE TABLE OpeMpr (
     OpeMpr_Con int IDENTITY(1,1) NOT NULL,
-    OpeMpr_Cve char(10) NULL,
+    OpeMpr_Cve varchar(20) NULL,
     OpeMpr_Ins char(6) NULL,
     OpeMpr_Can decimal(18,6) NULL,
     OpeMpr_Uni decimal(18,6) NULL,
@@ -900,26 +900,26 @@ CREATE TABLE OpeTip (
 GO
 -- Tables the year-end close truncates (and reseeds when DBCC CHECKIDENT is run on them); no column is named by the code.
 CREATE TABLE OpeAnv (
-    OpeAnv_Cve char(10) NULL,
+    OpeAnv_Cve varchar(30) NULL,
     OpeAnv_Ins char(6) NULL,
     OpeAnv_Can decimal(18,6) NULL
 )
 GO
 CREATE TABLE OpeRot (
-    OpeRot_Cve char(10) NULL,
+    OpeRot_Cve varchar(30) NULL,
     OpeRot_Ins char(6) NULL,
     OpeRot_Can decimal(18,6) NULL
 )
 GO
 CREATE TABLE OpeRen (
-    OpeRen_Cve char(10) NULL,
+    OpeRen_Cve varchar(30) NULL,
     OpeRen_Ins char(6) NULL,
     OpeRen_Can decimal(18,6) NULL
 )
 GO
 CREATE TABLE OpeCon (
     OpeCon_Con int IDENTITY(1,1) NOT NULL,
-    OpeCon_Cve char(10) NULL,
+    OpeCon_Cve varchar(30) NULL,
     OpeCon_Ins char(6) NULL,
     OpeCon_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeCon PRIMARY KEY (OpeCon_Con)
@@ -927,7 +927,7 @@ CREATE TABLE OpeCon (
 GO
 CREATE TABLE OpeMco (
     OpeMco_Con int IDENTITY(1,1) NOT NULL,
-    OpeMco_Cve char(10) NULL,
+    OpeMco_Cve varchar(30) NULL,
     OpeMco_Ins char(6) NULL,
     OpeMco_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeMco PRIMARY KEY (OpeMco_Con)
@@ -935,7 +935,7 @@ CREATE TABLE OpeMco (
 GO
 CREATE TABLE OpePco (
     OpePco_Con int IDENTITY(1,1) NOT NULL,
-    OpePco_Cve char(10) NULL,
+    OpePco_Cve varchar(30) NULL,
     OpePco_Ins char(6) NULL,
     OpePco_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpePco PRIMARY KEY (OpePco_Con)
@@ -943,7 +943,7 @@ CREATE TABLE OpePco (
 GO
 CREATE TABLE OpeCco (
     OpeCco_Con int IDENTITY(1,1) NOT NULL,
-    OpeCco_Cve char(10) NULL,
+    OpeCco_Cve varchar(30) NULL,
     OpeCco_Ins char(6) NULL,
     OpeCco_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeCco PRIMARY KEY (OpeCco_Con)
@@ -951,7 +951,7 @@ CREATE TABLE OpeCco (
 GO
 CREATE TABLE OpeCot (
     OpeCot_Con int IDENTITY(1,1) NOT NULL,
-    OpeCot_Cve char(10) NULL,
+    OpeCot_Cve varchar(30) NULL,
     OpeCot_Ins char(6) NULL,
     OpeCot_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeCot PRIMARY KEY (OpeCot_Con)
@@ -959,7 +959,7 @@ CREATE TABLE OpeCot (
 GO
 CREATE TABLE OpeMct (
     OpeMct_Con int IDENTITY(1,1) NOT NULL,
-    OpeMct_Cve char(10) NULL,
+    OpeMct_Cve varchar(30) NULL,
     OpeMct_Ins char(6) NULL,
     OpeMct_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeMct PRIMARY KEY (OpeMct_Con)
@@ -967,7 +967,7 @@ CREATE TABLE OpeMct (
 GO
 CREATE TABLE OpeOco (
     OpeOco_Con int IDENTITY(1,1) NOT NULL,
-    OpeOco_Cve char(10) NULL,
+    OpeOco_Cve varchar(30) NULL,
     OpeOco_Ins char(6) NULL,
     OpeOco_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeOco PRIMARY KEY (OpeOco_Con)
@@ -975,7 +975,7 @@ CREATE TABLE OpeOco (
 GO
 CREATE TABLE OpeMoc (
     OpeMoc_Con int IDENTITY(1,1) NOT NULL,
-    OpeMoc_Cve char(10) NULL,
+    OpeMoc_Cve varchar(30) NULL,
     OpeMoc_Ins char(6) NULL,
     OpeMoc_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeMoc PRIMARY KEY (OpeMoc_Con)
@@ -983,7 +983,7 @@ CREATE TABLE OpeMoc (
 GO
 CREATE TABLE OpePdp (
     OpePdp_Con int IDENTITY(1,1) NOT NULL,
-    OpePdp_Cve char(10) NULL,
+    OpePdp_Cve varchar(30) NULL,
     OpePdp_Ins char(6) NULL,
     OpePdp_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpePdp PRIMARY KEY (OpePdp_Con)
@@ -991,7 +991,7 @@ CREATE TABLE OpePdp (
 GO
 CREATE TABLE OpeMpp (
     OpeMpp_Con int IDENTITY(1,1) NOT NULL,
-    OpeMpp_Cve char(10) NULL,
+    OpeMpp_Cve varchar(30) NULL,
     OpeMpp_Ins char(6) NULL,
     OpeMpp_Can decimal(18,6) NULL,
     CONSTRAINT PK_OpeMpp PRIMARY KEY (OpeMpp_Con)

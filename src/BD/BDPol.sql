@@ -6,7 +6,7 @@ GO
 -- are named by the code; the rest are the columns the forms read through vwHse (names guessed).
 CREATE TABLE PolHse (
     PolHse_Con int IDENTITY(1,1) NOT NULL,
-    PolHse_Cve char(10) NULL,
+    PolHse_Cve varchar(20) NULL,
     PolHse_Cli char(5) NULL,
     PolHse_Ase varchar(100) NULL,
     PolHse_Nse varchar(100) NULL,

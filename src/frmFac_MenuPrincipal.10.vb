@@ -107,7 +107,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub RepFacturasYCostoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RepFacturasYCostoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepFacturasYCostoToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ConsultarFacCto
         Fac.ShowDialog()
@@ -141,7 +141,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub RepConsPedimentosPedimentosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RepConsPedimentosPedimentosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepConsPedimentosPedimentosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ConsultarPedimentos
         Fac.ShowDialog()
@@ -290,7 +290,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManDatosgeneralesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManDatosgeneralesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManDatosgeneralesToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManDatGrl
         Fac.ShowDialog()
@@ -298,7 +298,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManAltadeFoliosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManAltadeFoliosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManAltadeFoliosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManAltaFolios
         Fac.ShowDialog()
@@ -306,7 +306,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManInformeMensualDeComprobantesEmitidosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManInformeMensualDeComprobantesEmitidosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManInformeMensualDeComprobantesEmitidosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ReimprimeFactura
         mSta = "1"
@@ -317,20 +317,20 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManValidarComprobanteFiscalDigitalSATToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManValidarComprobanteFiscalDigitalSATToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManValidarComprobanteFiscalDigitalSATToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         ' Process.Start with a URL opens it in the default browser.
         System.Diagnostics.Process.Start("https://www.consulta.sat.gob.mx/SICOFI_WEB/ModuloECFD_Plus/ValidadorComprobantes/Validador.html")
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManSolicitarFoliosYEnviarIMCEAlSATToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManSolicitarFoliosYEnviarIMCEAlSATToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManSolicitarFoliosYEnviarIMCEAlSATToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         System.Diagnostics.Process.Start("https://www.consulta.sat.gob.mx/SICOFI_WEB/moduloECFD_Plus/acceso.asp")
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManAltaDeSrvidorSmtpEmisorYMensajeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManAltaDeSrvidorSmtpEmisorYMensajeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManAltaDeSrvidorSmtpEmisorYMensajeToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManEmail
         Fac.ShowDialog()
@@ -338,7 +338,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManReEnviarDocumentosAClientesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManReEnviarDocumentosAClientesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManReEnviarDocumentosAClientesToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManEmail2
         Fac.ShowDialog()
@@ -346,7 +346,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManConsultarCorreosEnviadosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManConsultarCorreosEnviadosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManConsultarCorreosEnviadosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ConEnv
         Fac.ShowDialog()
@@ -354,7 +354,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ManCierreAnualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManCierreAnualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManCierreAnualToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManCierreAnual
         ' Reset before the dialog, so a 1 left by an earlier run cannot close the menu. The value
@@ -375,7 +375,7 @@ Partial Public Class frmFac_MenuPrincipal
         End If
     End Sub
 
-    Private Sub ManMensajesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManMensajesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManMensajesToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_Mensaje
         Fac.ShowDialog()

@@ -12,7 +12,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmFac_MenuPrincipal
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim frmCerrarSesion As New frmFac_CerrarSesion
         frmCerrarSesion.ShowDialog()
@@ -42,6 +42,9 @@ Partial Public Class frmFac_MenuPrincipal
 
         Me.Visible = False
         Call Beep()
+        Dim frmFin As New frmFac_Fin
+        frmFin.ShowDialog()
+        frmFin.Dispose()
     End Sub
 
     Private Sub Autoriza_botones()

@@ -1,7 +1,6 @@
 #Region "Imports"
 
 Imports System.Data.SqlClient
-Imports Interop
 Imports VB = Microsoft.VisualBasic
 Imports System.Net.Mail
 Imports CrystalDecisions

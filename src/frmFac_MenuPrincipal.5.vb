@@ -89,7 +89,7 @@ Partial Public Class frmFac_MenuPrincipal
     ''' Rotates the logo one more degree per tick around its centre and shows it in PicLogo. intIr
     ''' is the angle in degrees; after drawing 360 the timer stops and the angle restarts at 1.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Hace perder 5 grados de declinacion al logo de la oficina
 
         Dim NewBitmap As Bitmap
@@ -180,7 +180,7 @@ Partial Public Class frmFac_MenuPrincipal
     ''' restarts at 1, so later waits take intSegundos - 1 ticks. A value the count has already
     ''' passed is never matched again.
     ''' </summary>
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         intJr = intJr + 1
         If intJr = intSegundos Then
             Me.Timer1.Enabled = True

@@ -483,7 +483,7 @@ sigue:
     ''' is modal, and it is disposed explicitly because ShowDialog does not dispose the form on
     ''' close.
     ''' </summary>
-    Private Sub PicLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         Beep()
         Respuesta = MessageBox.Show("Para uso exclusivo de Zentara." _
                                        & Chr(13) & "Modificar precios en dólares." _

@@ -59,7 +59,7 @@ Partial Public Class frmFac_MenuPrincipal
         End Try
     End Sub
 
-    Private Sub PicFacEle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PicFacEle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicFacEle.Click
 
     End Sub
 
@@ -404,7 +404,7 @@ Partial Public Class frmFac_MenuPrincipal
 
     End Sub
 
-    Private Sub FacturarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FacturarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturarToolStripMenuItem.Click
         Registrar_Facturas()
 
     End Sub

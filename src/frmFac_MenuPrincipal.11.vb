@@ -1,0 +1,114 @@
+Imports System.Data.SqlClient
+
+Partial Public Class frmFac_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Private Sub frmFac_MenuPrincipal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        cnnBDSEG = New SqlConnection : cnnBDOpe = New SqlConnection : cnnBDOpePrm = New SqlConnection : cnnBDOpeCiu = New SqlConnection
+        cnnBDOpeCdx = New SqlConnection : cnnBDOpeSat = New SqlConnection : cnnBDPdv = New SqlConnection : cnnBDCnt = New SqlConnection
+        cnnBDCxc = New SqlConnection : cnnBDBan = New SqlConnection : cnnBDAut = New SqlConnection
+        dapOpe = New SqlDataAdapter : dapCnt = New SqlDataAdapter : dapCiudades = New SqlDataAdapter : dapCdx = New SqlDataAdapter
+        dapVersion = New SqlDataAdapter : dapBco = New SqlDataAdapter : dapBan = New SqlDataAdapter : dapBanSat = New SqlDataAdapter
+        dapLic = New SqlDataAdapter : dapPdv = New SqlDataAdapter : dapParametros = New SqlDataAdapter
+        cmdDatos = New SqlCommand : cmdOpe = New SqlCommand : cmdCnt = New SqlCommand : cmdCiudades = New SqlCommand
+        cmdVersion = New SqlCommand : cmdBan = New SqlCommand : cmdBanSat = New SqlCommand : cmdLic = New SqlCommand
+        cmdPdv = New SqlCommand : cmdParametros = New SqlCommand : cmdNvaTab = New SqlCommand
+        FuncCls = New EncDecMD5
+        claLic = New claseLicenciamiento
+        claLicMacAdr = New claseMacAdr
+        claLicMacAdrVista = New claseMacAdrVista
+        claManUsu = New claseManualUsuario
+
+        'Rutas, sistema y claves de los registros de parámetros
+        strPF = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        strDirSie = modPathDirSie
+        strDirUti = modPathDirUti & "\"
+        strVerSO = Environment.OSVersion.Version.Major.ToString
+        strSis = modSistema
+        intMaxOpc = 66
+        strClaveAnos = "0001"
+        strClaveCnt = "0001"
+        mVecCnx = StrDup(4, "0")
+        intSegundos = 60
+        intIr = 1
+        Carga_ParametrosImagenes()
+
+        'Licencias
+        Leer_LicenciaTemporal()
+        Leer_Licencia_SSkey()
+        Leer_SsDat()
+        Define_conexion()
+        Leer_mLicPc()
+        Try
+            cnnBDAut.ConnectionString = "Data Source=" & mSvr & ";User ID=" & modSa & ";Password=" & mPswLic & ";Initial Catalog=BDAut;POOLING=FALSE"
+            cnnBDAut.Open()
+            Leer_StatusActivo()
+            Verificar_Uso()
+        Catch ex As Exception
+        Finally
+            cnnBDAut.Close()
+        End Try
+
+        'Conexión a la base de seguridad
+        frmMsgConecSql = New frmFac_MsgConecSql
+        frmMsgConecSql.Show("Conectando a " & modstrBDSEG & "...")
+        strCnx = PruebaConexion_BDSeg()
+        frmMsgConecSql.Close()
+        If strCnx <> "" Then End
+
+        'Usuario: el del día en User.dat o el que entra en frmFac_Acceso
+        Verifica_Usr()
+        If intUsr = 1 Then
+            modAccesoAutorizado = True
+        Else
+            frmAcceso = New frmFac_Acceso
+            frmAcceso.ShowDialog()
+            frmAcceso.Dispose()
+            If modAccesoAutorizado = False Then End
+            Actualiza_Usr()
+        End If
+        strUsuarioSistema = modClaveUsuarioAcceso
+
+        'Año de operación
+        Leer_VectorAnos()
+        frmAnoOperacion = New frmFac_AnoOperacion
+        frmAnoOperacion.ShowDialog()
+        frmAnoOperacion.Dispose()
+        If modAno = "" Then End
+
+        frmMsgConecSql = New frmFac_MsgConecSql
+        frmMsgConecSql.Show("Conectando a " & modstrBDOpe & "...")
+        strCnx = PruebaConexion_BDOpe()
+        frmMsgConecSql.Close()
+        If strCnx <> "" Then
+            MessageBox.Show("No puede abrir la Base de Datos " & vbCr & modstrBDOpe & vbCr & strCnx, "Error...", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            End
+        End If
+
+        'Opciones del usuario
+        Leer_Opciones()
+        Autoriza_Opciones()
+
+        'Carpetas, versión de la base y parámetros
+        Validar_CarpetaDocTrf()
+        If System.IO.File.Exists(Mid$(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt") = False Then Crear_SocMerc()
+        Verifica_FactDup()
+        Verifica_Version()
+        Carga_Combos()
+        Leer_Parametros()
+        Conexion_a_Contabilidad()
+        Conexion_a_Cxc()
+        Nombre_Mes()
+        Calcular_UltDia()
+        lblNomMes.Text = modNomMes
+
+        sbaPrincipal.Panels(0).Text = modClaveLicencia
+        sbaPrincipal.Panels(1).Text = modNombreEmpresa
+        sbaPrincipal.Panels(2).Text = modClaveUsuarioAcceso
+        sbaPrincipal.Panels(3).Text = modNombreUsuarioAcceso
+        sbaPrincipal.Panels(6).Text = modLicPc
+        sbaPrincipal.Visible = True
+        Timer2.Enabled = True
+    End Sub
+
+End Class

@@ -1,0 +1,40 @@
+Public Class StartTests
+    <Fact>
+    Public Sub YearChosenNamesTheCatalogsOfThatYear()
+        modClaveLicencia = "000123" : modSvrSql = "srv" : modPswSql = "pw"
+        modVectorAnos = StrDup(72, "0") & "2025" & StrDup(40, "0")
+        Using frm As New frmFac_AnoOperacion
+            frm.Show()
+            Assert.Equal("2025", frm.cmbAno.Items(0))
+            frm.cmbAno.SelectedItem = "2024"
+            frm.btnAceptar.PerformClick()
+        End Using
+        Assert.Equal("2024", modAno)
+        Assert.Equal("BDOpe_000123_2024", modstrBDOpe)
+        Assert.Equal("BDCxc_000123_2024", modstrBDCxc)
+        Assert.Equal("Data Source=srv;User ID=sa;Password=pw;Initial Catalog=BDCnt_000123_2024;POOLING=FALSE", modstrcnnBDCnt)
+    End Sub
+
+    <Fact>
+    Public Sub YearDefaultsToTheCurrentOneWhenTheVectorHasNone()
+        modVectorAnos = Nothing
+        Using frm As New frmFac_AnoOperacion
+            frm.Show()
+            Assert.Equal(Year(Today).ToString, frm.cmbAno.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CloseSessionAnswerSetsTheFlag()
+        Using frm As New frmFac_CerrarSesion
+            frm.Show()
+            frm.btnSi.PerformClick()
+        End Using
+        Assert.Equal(1, mCerSes)
+        Using frm As New frmFac_CerrarSesion
+            frm.Show()
+            frm.btnNo.PerformClick()
+        End Using
+        Assert.Equal(0, mCerSes)
+    End Sub
+End Class

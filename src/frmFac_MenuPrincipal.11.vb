@@ -111,4 +111,9 @@ Partial Public Class frmFac_MenuPrincipal
         Timer2.Enabled = True
     End Sub
 
+    Private Function comparar(ByVal x As String, ByVal y As String) As Integer
+        ' Los sufijos más largos se prueban primero: " SA DE CV" antes que " SA".
+        Return Len(y.Trim).CompareTo(Len(x.Trim))
+    End Function
+
 End Class

@@ -1,0 +1,505 @@
+' Stand-in for SQL Server, which can't run here. LorvaTo keeps System.Data.SqlClient unchanged and talks
+' TDS to this program on 127.0.0.1; the work is done by SQLite (Mono.Data.Sqlite), one file per catalog
+' (<data>/<Catalog>.sqlite), created from its script <schema>/<Prefix>.sql when first used.
+' Handles: PRELOGIN (no encryption), LOGIN7 with the sa password, SQL batches, RPC sp_executesql with
+' parameters, ATTENTION; the T-SQL the program sends (see Translate.vb); USE, CREATE/DROP DATABASE,
+' sp_attach_db/sp_detach_db, sp_password, DBCC (no-op), master..sysprocesses (empty); SQL Server error
+' numbers (208, 207, 2627, 102 ...). Catalogs named Lic* and the licence tables are refused always.
+' Usage: mono SqlServer.exe [--port 1433] --password <sa> [--data <folder>] [--schema <folder>] [--create <Catalog>]
+Imports System.Globalization
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text.RegularExpressions
+Imports System.Threading
+
+Public Module Server
+    Public Clave As String = ""
+    Public Datos As String = "data"
+    Public Guiones As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../src/BD")
+    Private ReadOnly Candado As New Object
+
+    Public Function Main(args As String()) As Integer
+        Dim puerto = 1433, crear As String = Nothing
+        For i = 0 To args.Length - 2
+            Select Case args(i)
+                Case "--port" : puerto = CInt(args(i + 1))
+                Case "--password" : Clave = args(i + 1)
+                Case "--data" : Datos = args(i + 1)
+                Case "--schema" : Guiones = args(i + 1)
+                Case "--create" : crear = args(i + 1)
+            End Select
+        Next
+        Directory.CreateDirectory(Datos)
+        For Each f In {GetType(ColTSCI), GetType(ColTSDATE), GetType(FnLike), GetType(FnLen), GetType(FnGetDate), GetType(FnMonth),
+                       GetType(FnYear), GetType(FnDay), GetType(FnDateDiff), GetType(FnDateAdd), GetType(FnDatePart), GetType(FnLeft),
+                       GetType(FnRight), GetType(FnConvert), GetType(FnDbName), GetType(FnTipo)}
+            SqliteFunction.RegisterFunction(f)
+        Next
+        If crear IsNot Nothing Then
+            Try
+                Console.WriteLine(Asegurar(crear))
+                Return 0
+            Catch ex As SqlError
+                Console.Error.WriteLine(ex.Message)
+                Return 1
+            End Try
+        End If
+        Dim oyente As New TcpListener(IPAddress.Loopback, puerto)
+        oyente.Start()
+        Console.WriteLine("SQL Server stand-in on 127.0.0.1," & puerto & ", data in " & Path.GetFullPath(Datos))
+        Do
+            Dim cliente = oyente.AcceptTcpClient()
+            Dim hilo As New Thread(Sub() Call New Sesion(cliente).Atender()) With {.IsBackground = True}
+            hilo.Start()
+        Loop
+    End Function
+
+    ' The catalog's file, created from its script (the prefix before the first "_") when missing.
+    Public Function Asegurar(catalogo As String) As String
+        If catalogo.StartsWith("Lic", StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(4060, "Cannot open database """ & catalogo & """ requested by the login. The login failed.")
+        SyncLock Candado
+            Dim archivo = Archivo_(catalogo)
+            If File.Exists(archivo) Then Return archivo
+            Dim guion = If(Directory.Exists(Guiones), Directory.GetFiles(Guiones, "*.sql").FirstOrDefault(
+                Function(g) Path.GetFileNameWithoutExtension(g).Equals(catalogo.Split("_"c)(0), StringComparison.OrdinalIgnoreCase)), Nothing)
+            If guion Is Nothing AndAlso Not catalogo.Equals("master", StringComparison.OrdinalIgnoreCase) Then
+                Throw New SqlError(4060, "Cannot open database """ & catalogo & """ requested by the login. The login failed.")
+            End If
+            Dim temporal = archivo & ".tmp"
+            File.Delete(temporal)
+            Using s As New Sesion(Nothing)
+                s.Abrir(temporal, catalogo)
+                If guion IsNot Nothing Then
+                    For Each lote In Regex.Split(File.ReadAllText(guion), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+                        s.Lote(lote, False)
+                    Next
+                End If
+            End Using
+            File.Move(temporal, archivo)
+            Return archivo
+        End SyncLock
+    End Function
+
+    Public Function Archivo_(catalogo As String) As String
+        Dim existente = Directory.GetFiles(Datos, "*.sqlite").FirstOrDefault(Function(f) Path.GetFileNameWithoutExtension(f).Equals(catalogo, StringComparison.OrdinalIgnoreCase))
+        Return If(existente, Path.Combine(Datos, catalogo & ".sqlite"))
+    End Function
+
+    ' Any value as a date (stored text in any literal form, or a DateTime).
+    Public Function AFecha(v As Object, ByRef f As DateTime) As Boolean
+        If TypeOf v Is DateTime Then f = CDate(v) : Return True
+        If TypeOf v Is String Then Return Fechas.Leer(CStr(v), f) OrElse DateTime.TryParse(CStr(v), CultureInfo.InvariantCulture, DateTimeStyles.None, f)
+        Return False
+    End Function
+End Module
+
+Public Class Sesion
+    Implements IEsquema, IDisposable
+    Private ReadOnly tds As Tds
+    Private ReadOnly cliente As TcpClient
+    Private cn As SqliteConnection
+    Private catalogoActual As String = "master"
+    Private ReadOnly adjuntos As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+    Private tipos As Dictionary(Of String, String)
+    Private parametros As New Dictionary(Of String, TdsParametro)(StringComparer.OrdinalIgnoreCase)
+    Private enRpc As Boolean
+
+    Public Sub New(c As TcpClient)
+        cliente = c
+        If c IsNot Nothing Then tds = New Tds(c.GetStream())
+    End Sub
+
+    Public Sub Atender()
+        Try
+            Dim d As Byte() = Nothing
+            Do
+                Select Case tds.Leer(d)
+                    Case &H12 : tds.Prelogin()
+                    Case &H10 : If Not Login(d) Then Exit Do
+                    Case &H1
+                        Dim l As New TdsLector(d) : l.SaltarCabeceras()
+                        parametros.Clear() : enRpc = False
+                        Lote(l.Resto(), True) : tds.Enviar()
+                    Case &H3 : Rpc(d) : tds.Enviar()
+                    Case &H6 : tds.Done(&HFD, &H20, 0, 0) : tds.Enviar()
+                    Case &HE : tds.Done(&HFD, 0, 0, 0) : tds.Enviar()
+                    Case Else : Exit Do
+                End Select
+            Loop
+        Catch ex As IOException
+        Catch ex As Exception
+            Console.Error.WriteLine(ex)
+        Finally
+            Dispose()
+        End Try
+    End Sub
+
+    Private Function Login(d As Byte()) As Boolean
+        Dim campo = Function(o As Integer) Encoding.Unicode.GetString(d, d(o) Or (CInt(d(o + 1)) << 8), 2 * (d(o + 2) Or (CInt(d(o + 3)) << 8)))
+        Dim pw = Encoding.Unicode.GetBytes(campo(44))
+        For i = 0 To pw.Length - 1
+            Dim b = pw(i) Xor &HA5
+            pw(i) = CByte(((b << 4) And &HF0) Or (b >> 4))
+        Next
+        Dim usuario = campo(40), catalogo = campo(68)
+        If catalogo = "" Then catalogo = "master"
+        If Not usuario.Equals("sa", StringComparison.OrdinalIgnoreCase) OrElse Encoding.Unicode.GetString(pw) <> Server.Clave Then
+            tds.ErrorSql(18456, 14, "Login failed for user '" & usuario & "'.")
+            tds.Done(&HFD, 2, 0, 0) : tds.Enviar()
+            Return False
+        End If
+        Try
+            Abrir(Asegurar(catalogo), catalogo)
+        Catch ex As SqlError
+            tds.ErrorSql(ex.Numero, 11, ex.Message) : tds.ErrorSql(18456, 14, "Login failed for user 'sa'.")
+            tds.Done(&HFD, 2, 0, 0) : tds.Enviar()
+            Return False
+        End Try
+        tds.EnvCambio(1, catalogoActual, "master")
+        tds.LoginAck()
+        tds.Done(&HFD, 0, 0, 0) : tds.Enviar()
+        Return True
+    End Function
+
+    Public Sub Abrir(archivo As String, catalogo As String)
+        cn?.Dispose()
+        adjuntos.Clear() : tipos = Nothing
+        cn = New SqliteConnection("Data Source=" & archivo)
+        cn.Open()
+        catalogoActual = catalogo
+        Dim vistas = "CREATE TEMP VIEW SYS_OBJECTS AS SELECT rowid AS object_id, name, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type FROM main.sqlite_master WHERE type IN ('table','view');" &
+            "CREATE TEMP VIEW SYS_TABLES AS SELECT object_id, name FROM SYS_OBJECTS WHERE type = 'U';" &
+            "CREATE TEMP VIEW SYS_INDEXES AS SELECT t.rowid AS object_id, i.name AS name FROM main.sqlite_master i JOIN main.sqlite_master t ON t.name = i.tbl_name AND t.type = 'table' WHERE i.type = 'index';" &
+            "CREATE TEMP VIEW SYS_COLUMNS AS SELECT t.rowid AS object_id, c.name AS name, c.cid + 1 AS column_id FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table','view');" &
+            "CREATE TEMP VIEW INFORMATION_SCHEMA_TABLES AS SELECT '@c' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'table' THEN 'BASE TABLE' ELSE 'VIEW' END AS TABLE_TYPE FROM main.sqlite_master WHERE type IN ('table','view');" &
+            "CREATE TEMP VIEW INFORMATION_SCHEMA_COLUMNS AS SELECT '@c' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, t.name AS TABLE_NAME, c.name AS COLUMN_NAME, c.cid + 1 AS ORDINAL_POSITION, c.dflt_value AS COLUMN_DEFAULT, " &
+            "CASE c.""notnull"" WHEN 1 THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, TSTIPO(c.type) AS DATA_TYPE, NULL AS CHARACTER_MAXIMUM_LENGTH, NULL AS CHARACTER_OCTET_LENGTH, NULL AS NUMERIC_PRECISION, NULL AS NUMERIC_PRECISION_RADIX, " &
+            "NULL AS NUMERIC_SCALE, NULL AS DATETIME_PRECISION, NULL AS CHARACTER_SET_CATALOG, NULL AS CHARACTER_SET_SCHEMA, NULL AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table','view');" &
+            "CREATE TEMP VIEW sysprocesses AS SELECT 0 AS spid, '' AS loginame, '' AS hostname, '' AS cmd, 0 AS dbid WHERE 0;"
+        Using cmd As New SqliteCommand(vistas.Replace("@c", catalogo.Replace("'", "''")), cn)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        cn?.Dispose() : cn = Nothing
+        cliente?.Close()
+    End Sub
+
+    Private Sub Rpc(d As Byte())
+        Dim l As New TdsLector(d), id = 0
+        l.SaltarCabeceras()
+        Dim nombre = l.Procedimiento(id)
+        Dim lista As New List(Of TdsParametro)
+        While Not l.Fin()
+            lista.Add(l.Parametro())
+        End While
+        parametros.Clear() : enRpc = True
+        If id = 10 OrElse String.Equals(nombre, "sp_executesql", StringComparison.OrdinalIgnoreCase) Then
+            For Each p In lista.Skip(2)
+                parametros(p.Nombre) = p
+            Next
+            Lote(CStr(lista(0).Valor), True)
+        ElseIf String.Equals(nombre, "sp_reset_connection", StringComparison.OrdinalIgnoreCase) Then
+            Fin(False)
+        Else
+            Dim ok = True
+            Try
+                Procedimiento(nombre, lista.Select(Function(p) p.Valor).ToList())
+            Catch ex As SqlError
+                tds.ErrorSql(ex.Numero, 16, ex.Message) : ok = False
+            End Try
+            Fin(Not ok)
+        End If
+    End Sub
+
+    Private Sub Fin(conError As Boolean)
+        If tds Is Nothing Then Return
+        If enRpc Then
+            tds.B(&H79) : tds.I32(If(conError, 1, 0))
+            tds.Done(&HFE, If(conError, 2, 0), 0, 0)
+        Else
+            tds.Done(&HFD, If(conError, 2, 0), 0, 0)
+        End If
+    End Sub
+
+    ' A batch: its statements one by one; the first error ends it (ERROR token, SqlException in the client).
+    Public Sub Lote(sql As String, ultimo As Boolean)
+        Dim conError = False
+        Try
+            Lista(Translate.Analizar(Translate.Lexico(sql)))
+        Catch ex As SqlError
+            conError = Falla(ex.Numero, ex.Message)
+        Catch ex As SqliteException
+            conError = Falla(ex)
+        End Try
+        If ultimo Then Fin(conError)
+    End Sub
+
+    Private Function Falla(numero As Integer, texto As String) As Boolean
+        If tds Is Nothing Then Console.Error.WriteLine("error " & numero & ": " & texto) Else tds.ErrorSql(numero, 16, texto)
+        Return True
+    End Function
+
+    Private Function Falla(ex As SqliteException) As Boolean
+        Dim m = ex.Message.Replace(vbCr, " ").Replace(vbLf, " "), x As Match
+        x = Regex.Match(m, "no such table: (?:\w+\.)?(\S+)")
+        If x.Success Then Return Falla(208, "Invalid object name '" & x.Groups(1).Value & "'.")
+        x = Regex.Match(m, "no such column: (\S+)")
+        If x.Success Then Return Falla(207, "Invalid column name '" & x.Groups(1).Value & "'.")
+        If m.Contains("UNIQUE constraint failed") Then Return Falla(2627, "Violation of PRIMARY KEY constraint. Cannot insert duplicate key. (" & m & ")")
+        If m.Contains("NOT NULL constraint failed") Then Return Falla(515, "Cannot insert the value NULL into column. (" & m & ")")
+        If m.Contains("duplicate column name") Then Return Falla(2705, "Column names in each table must be unique. (" & m & ")")
+        If m.Contains("already exists") Then Return Falla(2714, "There is already an object with that name in the database. (" & m & ")")
+        If m.Contains("no such view") OrElse m.Contains("no such index") Then Return Falla(3701, "Cannot drop the object, because it does not exist. (" & m & ")")
+        x = Regex.Match(m, "near ""([^""]*)"": syntax error")
+        If x.Success Then Return Falla(102, "Incorrect syntax near '" & x.Groups(1).Value & "'.")
+        Return Falla(50000, m)
+    End Function
+
+    Private Sub Lista(l As List(Of Sentencia))
+        For Each s In l
+            If s.Cond IsNot Nothing Then
+                Dim cond = Translate.Traducir(s.Cond, Me)(0)
+                Using cmd = Comando("SELECT CASE WHEN " & cond & " THEN 1 ELSE 0 END")
+                    Lista(If(CLng(cmd.ExecuteScalar()) = 1, s.Entonces, s.SiNo))
+                End Using
+            ElseIf s.Toks.Count > 0 Then
+                Una(s.Toks)
+            End If
+        Next
+    End Sub
+
+    Private Sub Una(t As List(Of Tok))
+        Dim palabra = t(0).Txt.ToUpperInvariant(), segunda = If(t.Count > 1, t(1).Txt.ToUpperInvariant(), "")
+        Select Case palabra
+            Case "USE"
+                Dim anterior = catalogoActual
+                Abrir(Asegurar(t(1).Txt), t(1).Txt)
+                tds?.EnvCambio(1, catalogoActual, anterior)
+                Hecho(0, -1) : Return
+            Case "SET", "DECLARE", "PRINT", "DBCC", "RETURN"
+                Hecho(0, -1) : Return
+            Case "BEGIN", "COMMIT", "ROLLBACK"
+                Try
+                    Using c = Comando(palabra) : c.ExecuteNonQuery() : End Using
+                Catch ex As SqliteException   ' no transaction open, or one already open
+                End Try
+                Hecho(0, -1) : Return
+            Case "EXEC", "EXECUTE"
+                Dim args = t.Skip(2).Where(Function(x) x.Txt <> ",").Select(Function(x) If(x.Tipo = "p"c, parametros(x.Txt).Valor, CObj(x.Txt))).ToList()
+                Procedimiento(t(1).Txt, args) : Hecho(0, -1) : Return
+        End Select
+        If segunda = "DATABASE" AndAlso (palabra = "CREATE" OrElse palabra = "DROP") Then
+            Dim archivo = Archivo_(t(2).Txt), existe = File.Exists(archivo)
+            If palabra = "CREATE" AndAlso existe Then Throw New SqlError(1801, "Database '" & t(2).Txt & "' already exists.")
+            If palabra = "DROP" AndAlso Not existe Then Throw New SqlError(3701, "Cannot drop the database '" & t(2).Txt & "', because it does not exist.")
+            If palabra = "CREATE" Then
+                Using c As New SqliteConnection("Data Source=" & archivo) : c.Open() : End Using
+            Else
+                SqliteConnection.ClearAllPools() : File.Delete(archivo)
+            End If
+            Hecho(0, -1) : Return
+        End If
+        Dim sqls = Translate.Traducir(t, Me)
+        For Each x In sqls
+            Ejecutar(x, palabra)
+        Next
+        If palabra = "CREATE" OrElse palabra = "ALTER" OrElse palabra = "DROP" Then tipos = Nothing
+        If sqls.Count = 0 Then Hecho(0, -1)
+    End Sub
+
+    Private Sub Procedimiento(nombre As String, args As List(Of Object))
+        Select Case nombre.ToLowerInvariant()
+            Case "sp_password"
+                If Not String.Equals(If(args(0) Is DBNull.Value, "", CStr(args(0))), Server.Clave) Then
+                    Throw New SqlError(15211, "Old (current) password incorrect for user. The password was not changed.")
+                End If
+                Server.Clave = CStr(args(1))
+            Case "sp_attach_db" : Asegurar(CStr(args(0)))
+            Case "sp_detach_db"
+                If Not File.Exists(Archivo_(CStr(args(0)))) Then Throw New SqlError(15010, "The database '" & CStr(args(0)) & "' does not exist.")
+            Case Else : Throw New SqlError(2812, "Could not find stored procedure '" & nombre & "'.")
+        End Select
+    End Sub
+
+    Private Function Comando(sql As String) As SqliteCommand
+        Dim c As New SqliteCommand(sql, cn)
+        For Each m As Match In Regex.Matches(sql, "@\w+")
+            If parametros.ContainsKey(m.Value) AndAlso Not c.Parameters.Contains(m.Value) Then c.Parameters.Add(New SqliteParameter(m.Value, parametros(m.Value).Valor))
+        Next
+        Return c
+    End Function
+
+    Private Sub Hecho(estado As Integer, filas As Long, Optional cmd As Integer = 0)
+        If tds Is Nothing Then Return
+        tds.Done(If(enRpc, &HFF, &HFD), 1 Or estado Or If(filas >= 0, &H10, 0), cmd, Math.Max(filas, 0))
+    End Sub
+
+    Private Sub Ejecutar(sql As String, palabra As String)
+        Using c = Comando(sql), rd = c.ExecuteReader()
+            If rd.FieldCount = 0 Then
+                rd.Close()
+                Hecho(0, If(palabra = "INSERT" OrElse palabra = "UPDATE" OrElse palabra = "DELETE" OrElse palabra = "TRUNCATE", rd.RecordsAffected, -1))
+                Return
+            End If
+            Dim n = rd.FieldCount, filas As New List(Of Object()), decl(n - 1) As String
+            For i = 0 To n - 1
+                decl(i) = rd.GetDataTypeName(i)
+            Next
+            While rd.Read()
+                Dim v(n - 1) As Object
+                For i = 0 To n - 1
+                    v(i) = rd.GetValue(i)
+                Next
+                filas.Add(v)
+            End While
+            If tds Is Nothing Then Return
+            Dim cols As New List(Of TdsColumna)
+            For i = 0 To n - 1
+                Dim k = i
+                cols.Add(Resultados.Columna(rd.GetName(k), decl(k), filas.Select(Function(f) f(k))))
+            Next
+            tds.Metadatos(cols)
+            For Each f In filas
+                For i = 0 To n - 1
+                    f(i) = Resultados.Valor(f(i), cols(i))
+                Next
+                tds.Fila(cols, f)
+            Next
+            Hecho(0, filas.Count, &HC1)
+        End Using
+    End Sub
+
+    ' ---- IEsquema ----
+    Public ReadOnly Property Catalogo As String Implements IEsquema.Catalogo
+        Get
+            Return catalogoActual
+        End Get
+    End Property
+
+    Public Function Esquema(nombre As String) As String Implements IEsquema.Esquema
+        If nombre.Equals(catalogoActual, StringComparison.OrdinalIgnoreCase) Then Return "main"
+        If Not adjuntos.ContainsKey(nombre) Then
+            Dim archivo = Asegurar(nombre)
+            Using c As New SqliteCommand("ATTACH DATABASE @f AS """ & nombre & """", cn)
+                c.Parameters.Add(New SqliteParameter("@f", archivo))
+                c.ExecuteNonQuery()
+            End Using
+            adjuntos(nombre) = archivo
+        End If
+        Return nombre
+    End Function
+
+    Public Function TipoColumna(col As String) As String Implements IEsquema.TipoColumna
+        If tipos Is Nothing Then
+            tipos = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            Using c As New SqliteCommand("SELECT c.name, TSTIPO(c.type) FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type = 'table'", cn), rd = c.ExecuteReader()
+                While rd.Read()
+                    If Not tipos.ContainsKey(rd.GetString(0)) Then tipos(rd.GetString(0)) = rd.GetString(1)
+                End While
+            End Using
+        End If
+        Dim r As String = Nothing
+        Return If(tipos.TryGetValue(col, r), r, "")
+    End Function
+
+    Public Function Columnas(tabla As String) As List(Of String) Implements IEsquema.Columnas
+        Dim r As New List(Of String)
+        Using c As New SqliteCommand("SELECT name FROM pragma_table_info(@t)", cn)
+            c.Parameters.Add(New SqliteParameter("@t", tabla))
+            Using rd = c.ExecuteReader()
+                While rd.Read() : r.Add(rd.GetString(0)) : End While
+            End Using
+        End Using
+        Return r
+    End Function
+
+    Public Function ParamTexto(nombre As String) As Boolean Implements IEsquema.ParamTexto
+        Dim p As TdsParametro = Nothing
+        Return parametros.TryGetValue(nombre, p) AndAlso p.EsTexto
+    End Function
+End Class
+
+' Result columns: the TDS type from the declared type of the column, or from the values of an expression.
+Public Module Resultados
+    Public Function Columna(nombre As String, decl As String, valores As IEnumerable(Of Object)) As TdsColumna
+        Dim c As New TdsColumna With {.Nombre = nombre}
+        Dim m = Regex.Match(If(decl, "").ToLowerInvariant(), "^\s*(\w+)[^(]*(?:\(\s*(-?\d+)\s*(?:,\s*(\d+))?\s*\))?")
+        Dim b = m.Groups(1).Value, a1 = If(m.Groups(2).Success, CInt(m.Groups(2).Value), 0)
+        Select Case b
+            Case "int", "integer" : c.Tipo = TdsTipo.Int : c.Largo = 4
+            Case "smallint" : c.Tipo = TdsTipo.Int : c.Largo = 2
+            Case "tinyint" : c.Tipo = TdsTipo.Int : c.Largo = 1
+            Case "bigint" : c.Tipo = TdsTipo.Int : c.Largo = 8
+            Case "bit" : c.Tipo = TdsTipo.Bit
+            Case "decimal", "numeric"
+                c.Tipo = TdsTipo.Dec : c.Precision = CByte(If(a1 > 0, a1, 18))
+                c.Escala = CByte(If(m.Groups(3).Success, CInt(m.Groups(3).Value), 0))
+            Case "money", "smallmoney" : c.Tipo = TdsTipo.Money
+            Case "float" : c.Tipo = TdsTipo.Flt : c.Largo = 8
+            Case "real" : c.Tipo = TdsTipo.Flt : c.Largo = 4
+            Case "char", "nchar" : c.Tipo = TdsTipo.Str : c.Largo = If(a1 > 0, a1, 1) : c.Escala = 1   ' Escala 1: padded
+            Case "varchar", "nvarchar", "sysname" : c.Tipo = TdsTipo.Str : c.Largo = If(a1 = 0, 1, a1)
+            Case "text", "ntext", "xml", "uniqueidentifier", "time" : c.Tipo = TdsTipo.Str : c.Largo = -1
+            Case "datetime", "smalldatetime", "date", "datetime2" : c.Tipo = TdsTipo.Fecha
+            Case "image", "varbinary", "binary", "timestamp" : c.Tipo = TdsTipo.Bin
+            Case Else : Inferir(c, valores)
+        End Select
+        Return c
+    End Function
+
+    Private Sub Inferir(c As TdsColumna, valores As IEnumerable(Of Object))
+        Dim v = valores.Where(Function(x) x IsNot Nothing AndAlso x IsNot DBNull.Value).ToList()
+        Dim f As DateTime
+        c.Tipo = TdsTipo.Str : c.Largo = 4000
+        If v.Count = 0 Then Return
+        If v.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer) Then
+            c.Tipo = TdsTipo.Int
+            c.Largo = If(v.All(Function(x) CLng(x) >= Integer.MinValue AndAlso CLng(x) <= Integer.MaxValue), 4, 8)
+        ElseIf v.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer OrElse TypeOf x Is Double OrElse TypeOf x Is Decimal) Then
+            c.Tipo = TdsTipo.Dec : c.Precision = 38
+            c.Escala = CByte(Math.Max(2, v.Max(Function(x) Decimales(Math.Round(CDec(x), 6)))))
+        ElseIf v.All(Function(x) TypeOf x Is Byte()) Then
+            c.Tipo = TdsTipo.Bin
+        ElseIf v.All(Function(x) TypeOf x Is DateTime OrElse (TypeOf x Is String AndAlso DateTime.TryParseExact(CStr(x), "yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture, DateTimeStyles.None, f))) Then
+            c.Tipo = TdsTipo.Fecha
+        ElseIf v.Any(Function(x) x.ToString().Length > 4000) Then
+            c.Largo = -1
+        End If
+    End Sub
+
+    Private Function Decimales(d As Decimal) As Integer
+        Dim s = d.ToString(CultureInfo.InvariantCulture).TrimEnd("0"c)
+        Return If(s.Contains("."), s.Length - s.IndexOf("."c) - 1, 0)
+    End Function
+
+    ' A stored value as the column's type (Nothing when it can't be read as that type).
+    Public Function Valor(v As Object, c As TdsColumna) As Object
+        If v Is Nothing OrElse v Is DBNull.Value Then Return Nothing
+        Dim d As Double, f As DateTime
+        Select Case c.Tipo
+            Case TdsTipo.Int, TdsTipo.Bit, TdsTipo.Dec, TdsTipo.Money, TdsTipo.Flt
+                If TypeOf v Is String Then
+                    If Not Double.TryParse(CStr(v), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return Nothing
+                    v = d
+                ElseIf TypeOf v Is Boolean Then
+                    v = If(CBool(v), 1, 0)
+                ElseIf TypeOf v Is Byte() OrElse TypeOf v Is DateTime Then
+                    Return Nothing
+                End If
+                If c.Tipo = TdsTipo.Int Then Return CLng(Math.Truncate(CDec(v)))
+                If c.Tipo = TdsTipo.Bit Then Return CDbl(v) <> 0
+                If c.Tipo = TdsTipo.Flt Then Return CDbl(v)
+                Return CDec(v)
+            Case TdsTipo.Fecha
+                Return If(AFecha(v, f), CObj(f), Nothing)
+            Case TdsTipo.Bin
+                Return If(TypeOf v Is Byte(), v, Encoding.Unicode.GetBytes(v.ToString()))
+            Case Else
+                Dim s = If(TypeOf v Is DateTime, Fechas.Iso(CDate(v)), If(TypeOf v Is Double, CDbl(v).ToString("R", CultureInfo.InvariantCulture),
+                        If(TypeOf v Is Byte(), Encoding.Unicode.GetString(DirectCast(v, Byte())), Convert.ToString(v, CultureInfo.InvariantCulture))))
+                Return If(c.Escala = 1 AndAlso s.Length < c.Largo, s.PadRight(c.Largo), s)
+        End Select
+    End Function
+End Module

@@ -358,7 +358,8 @@ Public Class Sesion
             Dim cols As New List(Of TdsColumna)
             For i = 0 To n - 1
                 Dim k = i
-                cols.Add(Resultados.Columna(rd.GetName(k), decl(k), filas.Select(Function(f) f(k))))
+                Dim nombre = rd.GetName(k)   ' an expression with no alias has no name, as in SQL Server
+                cols.Add(Resultados.Columna(If(nombre.IndexOfAny("()'+*/".ToCharArray()) >= 0, "", nombre), decl(k), filas.Select(Function(f) f(k))))
             Next
             tds.Metadatos(cols)
             For Each f In filas
@@ -394,7 +395,7 @@ Public Class Sesion
     Public Function TipoColumna(col As String) As String Implements IEsquema.TipoColumna
         If tipos Is Nothing Then
             tipos = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-            Using c As New SqliteCommand("SELECT c.name, TSTIPO(c.type) FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type = 'table'", cn), rd = c.ExecuteReader()
+            Using c As New SqliteCommand("SELECT c.name, TSTIPO(c.type) FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table', 'view') ORDER BY t.type", cn), rd = c.ExecuteReader()
                 While rd.Read()
                     If Not tipos.ContainsKey(rd.GetString(0)) Then tipos(rd.GetString(0)) = rd.GetString(1)
                 End While
@@ -462,7 +463,7 @@ Public Module Resultados
             c.Escala = CByte(Math.Max(2, v.Max(Function(x) Decimales(Math.Round(CDec(x), 6)))))
         ElseIf v.All(Function(x) TypeOf x Is Byte()) Then
             c.Tipo = TdsTipo.Bin
-        ElseIf v.All(Function(x) TypeOf x Is DateTime OrElse (TypeOf x Is String AndAlso DateTime.TryParseExact(CStr(x), "yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture, DateTimeStyles.None, f))) Then
+        ElseIf v.All(Function(x) TypeOf x Is DateTime OrElse (TypeOf x Is String AndAlso CStr(x).Trim() <> "" AndAlso Fechas.Leer(CStr(x), f))) Then
             c.Tipo = TdsTipo.Fecha
         ElseIf v.Any(Function(x) x.ToString().Length > 4000) Then
             c.Largo = -1

@@ -202,9 +202,12 @@ Public Module Translate
     Private Sub Nombres(t As List(Of Tok), e As IEsquema)
         Dim i = 0
         While i < t.Count
-            If i + 3 < t.Count AndAlso t(i).EsNombre() AndAlso t(i + 1).Txt = "." AndAlso t(i + 3).EsNombre() AndAlso
-               (t(i + 2).Txt = "." OrElse (t(i + 2).EsNombre() AndAlso t(i + 2).Txt.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso i + 4 < t.Count AndAlso t(i + 3).Txt = ".")) Then
-                Dim j = If(t(i + 2).Txt = ".", i + 3, i + 4)
+            Dim j = 0
+            If i + 3 < t.Count AndAlso t(i).EsNombre() AndAlso t(i + 1).Txt = "." Then
+                If t(i + 2).Txt = "." AndAlso t(i + 3).EsNombre() Then j = i + 3
+                If i + 4 < t.Count AndAlso t(i + 2).Txt.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso t(i + 3).Txt = "." AndAlso t(i + 4).EsNombre() Then j = i + 4
+            End If
+            If j > 0 Then
                 If t(j).Txt.Equals("sysprocesses", StringComparison.OrdinalIgnoreCase) Then
                     t.RemoveRange(i, j - i)
                 Else

@@ -167,7 +167,8 @@ Public Class Sesion
         cn = New SqliteConnection("Data Source=" & archivo)
         cn.Open()
         catalogoActual = catalogo
-        Dim vistas = "CREATE TEMP VIEW SYS_OBJECTS AS SELECT rowid AS object_id, name, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type FROM main.sqlite_master WHERE type IN ('table','view');" &
+        Dim vistas = "PRAGMA busy_timeout = 10000;" &
+            "CREATE TEMP VIEW SYS_OBJECTS AS SELECT rowid AS object_id, name, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type FROM main.sqlite_master WHERE type IN ('table','view');" &
             "CREATE TEMP VIEW SYS_TABLES AS SELECT object_id, name FROM SYS_OBJECTS WHERE type = 'U';" &
             "CREATE TEMP VIEW SYS_INDEXES AS SELECT t.rowid AS object_id, i.name AS name FROM main.sqlite_master i JOIN main.sqlite_master t ON t.name = i.tbl_name AND t.type = 'table' WHERE i.type = 'index';" &
             "CREATE TEMP VIEW SYS_COLUMNS AS SELECT t.rowid AS object_id, c.name AS name, c.cid + 1 AS column_id FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table','view');" &

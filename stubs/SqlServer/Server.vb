@@ -101,6 +101,7 @@ Public Class Sesion
     Private catalogoActual As String = "master"
     Private ReadOnly adjuntos As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Private tipos As Dictionary(Of String, String)
+    Private vistas As Dictionary(Of String, List(Of Tok))
     Private parametros As New Dictionary(Of String, TdsParametro)(StringComparer.OrdinalIgnoreCase)
     Private enRpc As Boolean
 
@@ -356,11 +357,17 @@ Public Class Sesion
                 filas.Add(v)
             End While
             If tds Is Nothing Then Return
-            Dim cols As New List(Of TdsColumna)
+            Dim cols As New List(Of TdsColumna), locales As New Dictionary(Of String, List(Of Tok))(StringComparer.OrdinalIgnoreCase)
+            Resultados.ListaSelect(Translate.Lexico(sql), locales)
             For i = 0 To n - 1
                 Dim k = i
                 Dim nombre = rd.GetName(k)   ' an expression with no alias has no name, as in SQL Server
-                cols.Add(Resultados.Columna(If(nombre.IndexOfAny("()'+*/".ToCharArray()) >= 0, "", nombre), decl(k), filas.Select(Function(f) f(k))))
+                Dim expr As List(Of Tok) = Nothing
+                If decl(k) = "" AndAlso Not locales.TryGetValue(nombre, expr) Then expr = Vista(nombre)
+                Dim col = If(expr Is Nothing, Nothing, Resultados.Estatico(expr, Me, 0))
+                If col Is Nothing Then col = Resultados.Columna("", decl(k), filas.Select(Function(f) f(k)))
+                col.Nombre = If(nombre.IndexOfAny("()'+*/".ToCharArray()) >= 0, "", nombre)
+                cols.Add(col)
             Next
             tds.Metadatos(cols)
             For Each f In filas
@@ -394,16 +401,31 @@ Public Class Sesion
     End Function
 
     Public Function TipoColumna(col As String) As String Implements IEsquema.TipoColumna
+        Return Regex.Match(Declarado(col).ToLowerInvariant(), "^\w*").Value
+    End Function
+
+    ' Declared types of the catalog's columns, and the expressions of the views' columns (by alias).
+    Public Function Declarado(col As String) As String
         If tipos Is Nothing Then
             tipos = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-            Using c As New SqliteCommand("SELECT c.name, TSTIPO(c.type) FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table', 'view') ORDER BY t.type", cn), rd = c.ExecuteReader()
+            vistas = New Dictionary(Of String, List(Of Tok))(StringComparer.OrdinalIgnoreCase)
+            Using c As New SqliteCommand("SELECT c.name, c.type, t.sql FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table', 'view') ORDER BY t.type", cn), rd = c.ExecuteReader()
                 While rd.Read()
-                    If Not tipos.ContainsKey(rd.GetString(0)) Then tipos(rd.GetString(0)) = rd.GetString(1)
+                    If Not tipos.ContainsKey(rd.GetString(0)) AndAlso rd.GetString(1) <> "" Then tipos(rd.GetString(0)) = rd.GetString(1)
+                    If rd.GetString(1) = "" AndAlso Not vistas.ContainsKey(rd.GetString(0)) Then
+                        Resultados.ListaSelect(Translate.Lexico(rd.GetString(2)), vistas)
+                    End If
                 End While
             End Using
         End If
         Dim r As String = Nothing
         Return If(tipos.TryGetValue(col, r), r, "")
+    End Function
+
+    Public Function Vista(alias_ As String) As List(Of Tok)
+        Declarado("")
+        Dim r As List(Of Tok) = Nothing
+        Return If(vistas.TryGetValue(alias_, r), r, Nothing)
     End Function
 
     Public Function Columnas(tabla As String) As List(Of String) Implements IEsquema.Columnas
@@ -449,6 +471,81 @@ Public Module Resultados
             Case Else : Inferir(c, valores)
         End Select
         Return c
+    End Function
+
+    ' "SELECT [DISTINCT] expr AS alias, t.col, ..." of the outermost SELECT: alias -> expression.
+    Public Sub ListaSelect(t As List(Of Tok), r As Dictionary(Of String, List(Of Tok)))
+        Dim i = t.FindIndex(Function(x) x.Es("SELECT"))
+        If i < 0 Then Return
+        i += 1
+        If i < t.Count AndAlso t(i).Es("DISTINCT", "ALL") Then i += 1
+        Dim item As New List(Of Tok), prof = 0
+        While i <= t.Count
+            Dim x = If(i < t.Count, t(i), Nothing)
+            If x IsNot Nothing AndAlso x.Txt = "(" Then prof += 1
+            If x IsNot Nothing AndAlso x.Txt = ")" Then prof -= 1
+            If x Is Nothing OrElse (prof = 0 AndAlso (x.Txt = "," OrElse x.Es("FROM"))) Then
+                Dim n = item.Count
+                If n >= 3 AndAlso item(n - 2).Es("AS") Then
+                    r(item(n - 1).Txt) = item.Take(n - 2).ToList()
+                ElseIf n > 0 AndAlso item(n - 1).EsNombre() AndAlso (n = 1 OrElse item(n - 2).Txt = ".") Then
+                    r(item(n - 1).Txt) = item
+                End If
+                If x Is Nothing OrElse x.Es("FROM") Then Exit While
+                item = New List(Of Tok)
+            Else
+                item.Add(x)
+            End If
+            i += 1
+        End While
+    End Sub
+
+    ' The type SQL Server would give an expression: literals, columns, aggregates, functions, arithmetic.
+    Public Function Estatico(e As List(Of Tok), s As Sesion, prof As Integer) As TdsColumna
+        If e.Count = 0 OrElse prof > 4 Then Return Nothing
+        Dim x = e(0)
+        If e.Count = 1 OrElse (e.Count = 3 AndAlso e(1).Txt = ".") Then
+            x = e(e.Count - 1)
+            If x.Tipo = "n"c Then
+                If Not x.Txt.Contains(".") Then Return New TdsColumna With {.Tipo = TdsTipo.Int, .Largo = 4}
+                Return New TdsColumna With {.Tipo = TdsTipo.Dec, .Precision = 18, .Escala = CByte(x.Txt.Length - x.Txt.IndexOf("."c) - 1)}
+            End If
+            If x.Tipo = "s"c Then Return New TdsColumna With {.Tipo = TdsTipo.Str, .Largo = 4000}
+            If Not x.EsNombre() Then Return Nothing
+            Dim d = s.Declarado(x.Txt)
+            If d <> "" Then Return Columna("", d, {})
+            Dim v = s.Vista(x.Txt)
+            Return If(v Is Nothing OrElse v Is e, Nothing, Estatico(v, s, prof + 1))
+        End If
+        If x.Tipo = "w"c AndAlso e(1).Txt = "(" AndAlso Translate.Cierre(e, 1) = e.Count - 1 Then
+            Dim dentro = e.Skip(2).Take(e.Count - 3).TakeWhile(Function(z) z.Txt <> ",").ToList()
+            Select Case x.Txt.ToUpperInvariant()
+                Case "COUNT", "MONTH", "YEAR", "DAY", "DATEDIFF", "DATEPART", "LEN" : Return New TdsColumna With {.Tipo = TdsTipo.Int, .Largo = 4}
+                Case "GETDATE", "DATEADD" : Return New TdsColumna With {.Tipo = TdsTipo.Fecha}
+                Case "TSCONVERT" : Return Columna("", e(2).Txt, {})
+                Case "SUM", "MAX", "MIN", "AVG", "IFNULL", "ROUND", "ABS"
+                    Dim c = Estatico(dentro, s, prof + 1)
+                    If c IsNot Nothing AndAlso c.Tipo = TdsTipo.Dec AndAlso x.Txt.ToUpperInvariant() = "SUM" Then c.Precision = 38
+                    Return c
+                Case Else : Return New TdsColumna With {.Tipo = TdsTipo.Str, .Largo = 4000}
+            End Select
+        End If
+        ' arithmetic: the widest operand type
+        Dim r As TdsColumna = Nothing
+        For k = 0 To e.Count - 1
+            If e(k).Txt = "||" Then Return New TdsColumna With {.Tipo = TdsTipo.Str, .Largo = 4000}
+            If Not (e(k).Tipo = "n"c OrElse e(k).EsNombre()) OrElse (k + 1 < e.Count AndAlso (e(k + 1).Txt = "." OrElse e(k + 1).Txt = "(")) Then Continue For
+            Dim c = Estatico(New List(Of Tok) From {e(k)}, s, prof + 1)
+            If c Is Nothing OrElse c.Tipo = TdsTipo.Fecha Then Return c
+            If c.Tipo = TdsTipo.Str Then Return New TdsColumna With {.Tipo = TdsTipo.Str, .Largo = 4000}
+            If r Is Nothing OrElse c.Tipo = TdsTipo.Flt OrElse (c.Tipo <> TdsTipo.Int AndAlso r.Tipo = TdsTipo.Int) Then
+                r = c
+            ElseIf r.Tipo = TdsTipo.Dec AndAlso c.Tipo = TdsTipo.Dec Then
+                r = New TdsColumna With {.Tipo = TdsTipo.Dec, .Precision = 38, .Escala = CByte(Math.Min(6, If(e.Any(Function(z) z.Txt = "*"), r.Escala + c.Escala, Math.Max(r.Escala, c.Escala))))}
+            End If
+        Next
+        If r IsNot Nothing AndAlso r.Tipo = TdsTipo.Money Then r = New TdsColumna With {.Tipo = TdsTipo.Dec, .Precision = 38, .Escala = 4}
+        Return r
     End Function
 
     Private Sub Inferir(c As TdsColumna, valores As IEnumerable(Of Object))

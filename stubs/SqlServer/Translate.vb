@@ -297,7 +297,7 @@ Public Module Translate
         Next
     End Sub
 
-    Private Function Cierre(t As List(Of Tok), abre As Integer) As Integer
+    Public Function Cierre(t As List(Of Tok), abre As Integer) As Integer
         Dim prof = 0
         For k = abre To t.Count - 1
             If t(k).Txt = "(" Then prof += 1

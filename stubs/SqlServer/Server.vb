@@ -32,7 +32,7 @@ Public Module Server
         Directory.CreateDirectory(Datos)
         For Each f In {GetType(ColTSCI), GetType(ColTSDATE), GetType(FnLike), GetType(FnLen), GetType(FnGetDate), GetType(FnMonth),
                        GetType(FnYear), GetType(FnDay), GetType(FnDateDiff), GetType(FnDateAdd), GetType(FnDatePart), GetType(FnLeft),
-                       GetType(FnRight), GetType(FnConvert), GetType(FnDbName), GetType(FnTipo)}
+                       GetType(FnRight), GetType(FnConvert), GetType(FnDbName), GetType(FnTipo), GetType(FnSinAcento)}
             SqliteFunction.RegisterFunction(f)
         Next
         If crear IsNot Nothing Then

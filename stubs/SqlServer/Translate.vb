@@ -278,7 +278,16 @@ Public Module Translate
             ElseIf x.Tipo = "p"c AndAlso x.Txt.Equals("@@IDENTITY", StringComparison.OrdinalIgnoreCase) Then
                 t(i) = New Tok("w"c, "last_insert_rowid()")
             ElseIf x.Es("COLLATE") Then
-                t.RemoveRange(i, 2) : Continue While
+                ' a Greek code page (CP1253) drops the accents of Spanish text: the code uses it for that
+                If sig.Txt.Contains("1253") AndAlso i > 0 AndAlso t(i - 1).EsNombre() Then
+                    Dim k = i - 1
+                    While k >= 2 AndAlso t(k - 1).Txt = "." : k -= 2 : End While
+                    t(i) = New Tok("o"c, ")") : t.RemoveAt(i + 1)
+                    t.InsertRange(k, {New Tok("w"c, "TSSINACENTO"), New Tok("o"c, "(")})
+                    i += 2
+                Else
+                    t.RemoveRange(i, 2) : Continue While
+                End If
             End If
             i += 1
         End While
@@ -718,5 +727,15 @@ Public Class FnTipo
     Inherits SqliteFunction
     Public Overrides Function Invoke(a As Object()) As Object
         Return Regex.Match(Convert.ToString(a(0)).ToLowerInvariant(), "^\w*").Value
+    End Function
+End Class
+
+<SqliteFunction(Name:="TSSINACENTO", Arguments:=1, FuncType:=FunctionType.Scalar)>
+Public Class FnSinAcento
+    Inherits SqliteFunction
+    Public Overrides Function Invoke(a As Object()) As Object
+        If a(0) Is DBNull.Value Then Return DBNull.Value
+        Dim d = Convert.ToString(a(0), CultureInfo.InvariantCulture).Normalize(NormalizationForm.FormD)
+        Return New String(d.Where(Function(c) CharUnicodeInfo.GetUnicodeCategory(c) <> UnicodeCategory.NonSpacingMark).ToArray()).Normalize(NormalizationForm.FormC)
     End Function
 End Class

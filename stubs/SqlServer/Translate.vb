@@ -156,7 +156,7 @@ Public Module Translate
             If prof = 0 AndAlso r.Count > 0 Then
                 If x.Txt = ";" Then Exit While
                 If casos = 0 AndAlso x.Es("END", "ELSE") Then Exit While
-                If x.Tipo = "w"c AndAlso Inicios.Contains(x.Txt.ToUpperInvariant()) AndAlso Not Sigue(primera, x, r(r.Count - 1)) Then Exit While
+                If x.Tipo = "w"c AndAlso Inicios.Contains(x.Txt.ToUpperInvariant()) AndAlso Not Sigue(primera, x, r) Then Exit While
             End If
             If x.Txt = "(" Then prof += 1
             If x.Txt = ")" Then prof -= 1
@@ -167,9 +167,12 @@ Public Module Translate
         Return r
     End Function
 
-    Private Function Sigue(primera As String, x As Tok, previo As Tok) As Boolean
-        Dim u = x.Txt.ToUpperInvariant()
-        If u = "SELECT" Then Return primera = "INSERT" OrElse primera = "CREATE" OrElse previo.Es("UNION", "ALL", "EXCEPT", "INTERSECT")
+    ' Whether keyword x goes on the statement r (INSERT ... SELECT, CREATE VIEW ... AS SELECT, UPDATE ... SET).
+    Private Function Sigue(primera As String, x As Tok, r As List(Of Tok)) As Boolean
+        Dim u = x.Txt.ToUpperInvariant(), previo = r(r.Count - 1)
+        If u = "SELECT" Then
+            Return (primera = "INSERT" AndAlso Not r.Any(Function(z) z.Es("VALUES"))) OrElse previo.Es("AS", "UNION", "ALL", "EXCEPT", "INTERSECT")
+        End If
         If u = "SET" Then Return primera = "UPDATE"
         If u = "ALTER" OrElse u = "DROP" Then Return primera = "ALTER"
         Return False

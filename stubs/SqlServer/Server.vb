@@ -234,6 +234,8 @@ Public Class Sesion
             conError = Falla(ex.Numero, ex.Message)
         Catch ex As SqliteException
             conError = Falla(ex)
+        Catch ex As Exception When TypeOf ex IsNot IOException
+            conError = Falla(50000, ex.Message)
         End Try
         If ultimo Then Fin(conError)
     End Sub

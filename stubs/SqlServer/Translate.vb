@@ -265,15 +265,16 @@ Public Module Translate
                         Dim a = t.FindIndex(i + 1, Function(z) z.Tipo = "s"c)
                         If a > 0 Then t(a) = New Tok("s"c, Regex.Replace(t(a).Txt.Replace("[", "").Replace("]", ""), "^dbo\.", "", RegexOptions.IgnoreCase))
                     Case "CONVERT"
-                        Dim tipo = t(i + 2).Txt, k = i + 3
+                        Dim k = i + 3
                         If t(k).Txt = "(" Then k = Cierre(t, k) + 1
+                        Dim tipo = String.Concat(t.Skip(i + 2).Take(k - i - 2).Select(Function(z) z.Txt))
                         t(i) = New Tok("w"c, "TSCONVERT")
                         t.RemoveRange(i + 2, k - i - 2)
                         t.Insert(i + 2, New Tok("s"c, tipo.ToLowerInvariant()))
                     Case "CAST"
                         Dim f = Cierre(t, i + 1), k = f - 1
                         While k > i AndAlso Not t(k).Es("AS") : k -= 1 : End While
-                        Dim tipo = t(k + 1).Txt
+                        Dim tipo = String.Concat(t.Skip(k + 1).Take(f - k - 1).Select(Function(z) z.Txt))
                         t.RemoveRange(k, f - k)
                         t(i) = New Tok("w"c, "TSCONVERT")
                         t.InsertRange(i + 2, {New Tok("s"c, tipo.ToLowerInvariant()), New Tok("o"c, ",")})
@@ -358,7 +359,7 @@ Public Module Translate
     Private Function FuncionTexto(t As List(Of Tok), k As Integer, e As IEsquema) As Boolean
         Dim u = t(k).Txt.ToUpperInvariant()
         If FuncTexto.Contains(u) Then Return True
-        If u = "TSCONVERT" AndAlso k + 2 < t.Count Then Return TiposTexto.Contains(t(k + 2).Txt)
+        If u = "TSCONVERT" AndAlso k + 2 < t.Count Then Return TiposTexto.Contains(Regex.Match(t(k + 2).Txt, "^\w*").Value)
         If u = "IFNULL" AndAlso k + 2 < t.Count Then Return TextoDer(t, k + 2, e)
         Return False
     End Function
@@ -688,16 +689,16 @@ End Class
 Public Class FnConvert
     Inherits SqliteFunction
     Public Overrides Function Invoke(a As Object()) As Object
-        Dim tipo = CStr(a(0)), v = a(1), f As DateTime, d As Double
+        Dim tipo = Regex.Match(CStr(a(0)), "^\w*").Value, v = a(1), f As DateTime, d As Double
         If v Is DBNull.Value Then Return v
         Select Case tipo
             Case "int", "smallint", "tinyint", "bigint", "bit"
-                If Not Double.TryParse(Convert.ToString(v, CultureInfo.InvariantCulture).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Throw New InvalidCastException("Conversion failed")
+                If Not Double.TryParse(Convert.ToString(v, CultureInfo.InvariantCulture).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Throw New SqlError(245, "Conversion failed when converting the varchar value '" & Convert.ToString(v) & "' to data type " & tipo & ".")
                 Return CLng(Math.Truncate(d))
             Case "decimal", "numeric", "money", "float", "real", "smallmoney"
                 Return Convert.ToDouble(If(TypeOf v Is String, CStr(v).Trim(), v), CultureInfo.InvariantCulture)
             Case "datetime", "smalldatetime", "date", "datetime2"
-                If Not Server.AFecha(v, f) Then Throw New InvalidCastException("Conversion failed when converting date and/or time from character string.")
+                If Not Server.AFecha(v, f) Then Throw New SqlError(241, "Conversion failed when converting date and/or time from character string.")
                 Return Fechas.Iso(If(tipo = "date", f.Date, f))
             Case "image", "varbinary", "binary"
                 Return If(TypeOf v Is Byte(), v, Encoding.Unicode.GetBytes(v.ToString()))

@@ -107,7 +107,7 @@ Public Class Sesion
 
     Public Sub New(c As TcpClient)
         cliente = c
-        If c IsNot Nothing Then tds = New Tds(c.GetStream())
+        If c IsNot Nothing Then c.NoDelay = True : tds = New Tds(c.GetStream())
     End Sub
 
     Public Sub Atender()

@@ -57,16 +57,15 @@ Public Class Tds
 
     ' Sends what was written as packets of type 4 (tabular result).
     Public Sub Enviar()
-        Dim todo = sal.ToArray(), pos = 0, id As Byte = 1
+        Dim todo = sal.ToArray(), pos = 0, id As Byte = 1, paquetes As New MemoryStream
         sal.SetLength(0)
         Do
             Dim n = Math.Min(4088, todo.Length - pos)
-            Dim cab As Byte() = {4, CByte(If(pos + n >= todo.Length, 1, 0)), CByte((n + 8) >> 8), CByte((n + 8) And 255), 0, 0, id, 0}
-            red.Write(cab, 0, 8)
-            red.Write(todo, pos, n)
+            paquetes.Write({4, CByte(If(pos + n >= todo.Length, 1, 0)), CByte((n + 8) >> 8), CByte((n + 8) And 255), 0, 0, id, 0}, 0, 8)
+            paquetes.Write(todo, pos, n)
             pos += n : id = CByte((id + 1) And 255)
         Loop While pos < todo.Length
-        red.Flush()
+        red.Write(paquetes.GetBuffer(), 0, CInt(paquetes.Length))
     End Sub
 
     Public Sub B(ParamArray v As Byte())

@@ -308,6 +308,12 @@ Public Module Translate
             End If
             If t(i).Tipo = "s"c AndAlso i + 2 < t.Count AndAlso {"=", "<", ">", "<=", ">="}.Contains(t(i + 1).Txt) AndAlso EsFecha(t, i + 2, e) Then t(i) = LiteralFecha(t(i))
         Next
+        ' an expression compared with text: case- and trailing-space-insensitive, as under SQL Server's collation
+        For i = t.Count - 1 To 2 Step -1
+            If t(i).Tipo = "s"c AndAlso {"=", "<", ">", "<=", ">=", "<>", "!="}.Contains(t(i - 1).Txt) AndAlso Not EsFecha(t, i - 2, e) Then
+                t.InsertRange(i + 1, {New Tok("w"c, "COLLATE"), New Tok("w"c, "TSCI")})
+            End If
+        Next
     End Sub
 
     Public Function Cierre(t As List(Of Tok), abre As Integer) As Integer

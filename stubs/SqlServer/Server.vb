@@ -432,7 +432,7 @@ Public Class Sesion
 
     Public Function Columnas(tabla As String) As List(Of String) Implements IEsquema.Columnas
         Dim r As New List(Of String)
-        Using c As New SqliteCommand("SELECT name FROM pragma_table_info(@t)", cn)
+        Using c As New SqliteCommand("SELECT name FROM pragma_table_info(@t) WHERE NOT (pk = 1 AND type = 'INTEGER')", cn)
             c.Parameters.Add(New SqliteParameter("@t", tabla))
             Using rd = c.ExecuteReader()
                 While rd.Read() : r.Add(rd.GetString(0)) : End While

@@ -196,6 +196,15 @@ Public Module Translate
         If t(0).Es("TRUNCATE") Then t.RemoveAt(1) : t(0) = New Tok("w"c, "DELETE") : t.Insert(1, New Tok("w"c, "FROM"))
         If t(0).Es("DELETE") AndAlso t.Count > 1 AndAlso Not t(1).Es("FROM") Then t.Insert(1, New Tok("w"c, "FROM"))
         If t(0).Es("INSERT") AndAlso t.Count > 1 AndAlso Not t(1).Es("INTO") Then t.Insert(1, New Tok("w"c, "INTO"))
+        If t(0).Es("INSERT") AndAlso t.Count > 3 AndAlso t(3).Es("VALUES", "SELECT") Then
+            ' with no column list the values go to every column but the IDENTITY one
+            Dim lista = New List(Of Tok) From {New Tok("o"c, "(")}
+            For Each c In e.Columnas(t(2).Txt)
+                lista.Add(New Tok("q"c, c)) : lista.Add(New Tok("o"c, ","))
+            Next
+            lista(lista.Count - 1) = New Tok("o"c, ")")
+            t.InsertRange(3, lista)
+        End If
         Expresion(t, e)
         If t(0).Es("INSERT") Then FechasInsert(t, e)
         Return New List(Of String) From {Texto(t)}
@@ -370,18 +379,14 @@ Public Module Translate
         Return False
     End Function
 
-    ' INSERT INTO t [(cols)] VALUES (...): literals going into date columns are stored as yyyy-MM-dd HH:mm:ss.fff.
+    ' INSERT INTO t (cols) VALUES (...): literals going into date columns are stored as yyyy-MM-dd HH:mm:ss.fff.
     Private Sub FechasInsert(t As List(Of Tok), e As IEsquema)
         Dim v = t.FindIndex(Function(x) x.Es("VALUES"))
         If v < 0 Then Return
         Dim cols As New List(Of String)
-        If t(3).Txt = "(" Then
-            For k = 4 To v - 1
-                If t(k).EsNombre() Then cols.Add(t(k).Txt)
-            Next
-        Else
-            cols = e.Columnas(t(2).Txt)
-        End If
+        For k = 4 To v - 1
+            If t(k).EsNombre() Then cols.Add(t(k).Txt)
+        Next
         Dim pos = 0, prof = 0
         For k = v + 1 To t.Count - 1
             If t(k).Txt = "(" Then prof += 1 : If prof = 1 Then pos = 0

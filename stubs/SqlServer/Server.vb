@@ -5,6 +5,8 @@
 ' parameters, ATTENTION; the T-SQL the program sends (see Translate.vb); USE, CREATE/DROP DATABASE,
 ' sp_attach_db/sp_detach_db, sp_password, DBCC (no-op), master..sysprocesses (empty); SQL Server error
 ' numbers (208, 207, 2627, 102 ...). Catalogs named Lic* and the licence tables are refused always.
+' Not handled: transactions through SqlTransaction (the program uses none), MARS, encryption, other
+' stored procedures, the year-end close's copy of .MDF files (sp_attach_db only opens or creates the catalog).
 ' Usage: mono SqlServer.exe [--port 1433] --password <sa> [--data <folder>] [--schema <folder>] [--create <Catalog>]
 Imports System.Globalization
 Imports System.Net
@@ -31,8 +33,8 @@ Public Module Server
         Next
         Directory.CreateDirectory(Datos)
         For Each f In {GetType(ColTSCI), GetType(ColTSDATE), GetType(FnLike), GetType(FnLen), GetType(FnGetDate), GetType(FnMonth),
-                       GetType(FnYear), GetType(FnDay), GetType(FnDateDiff), GetType(FnDateAdd), GetType(FnDatePart), GetType(FnLeft),
-                       GetType(FnRight), GetType(FnConvert), GetType(FnDbName), GetType(FnTipo), GetType(FnSinAcento)}
+                       GetType(FnYear), GetType(FnDay), GetType(FnDateDiff), GetType(FnDateAdd), GetType(FnLeft),
+                       GetType(FnConvert), GetType(FnDbName), GetType(FnTipo), GetType(FnSinAcento)}
             SqliteFunction.RegisterFunction(f)
         Next
         If crear IsNot Nothing Then
@@ -465,7 +467,7 @@ Public Module Resultados
             Case "money", "smallmoney" : c.Tipo = TdsTipo.Money
             Case "float" : c.Tipo = TdsTipo.Flt : c.Largo = 8
             Case "real" : c.Tipo = TdsTipo.Flt : c.Largo = 4
-            Case "char", "nchar" : c.Tipo = TdsTipo.Str : c.Largo = If(a1 > 0, a1, 1) : c.Escala = 1   ' Escala 1: padded
+            Case "char", "nchar" : c.Tipo = TdsTipo.Str : c.Largo = If(a1 > 0, a1, 1) : c.Relleno = True
             Case "varchar", "nvarchar", "sysname" : c.Tipo = TdsTipo.Str : c.Largo = If(a1 = 0, 1, a1)
             Case "text", "ntext", "xml", "uniqueidentifier", "time" : c.Tipo = TdsTipo.Str : c.Largo = -1
             Case "datetime", "smalldatetime", "date", "datetime2" : c.Tipo = TdsTipo.Fecha
@@ -522,7 +524,7 @@ Public Module Resultados
         If x.Tipo = "w"c AndAlso e(1).Txt = "(" AndAlso Translate.Cierre(e, 1) = e.Count - 1 Then
             Dim dentro = e.Skip(2).Take(e.Count - 3).TakeWhile(Function(z) z.Txt <> ",").ToList()
             Select Case x.Txt.ToUpperInvariant()
-                Case "COUNT", "MONTH", "YEAR", "DAY", "DATEDIFF", "DATEPART", "LEN" : Return New TdsColumna With {.Tipo = TdsTipo.Int, .Largo = 4}
+                Case "COUNT", "MONTH", "YEAR", "DAY", "DATEDIFF", "LEN" : Return New TdsColumna With {.Tipo = TdsTipo.Int, .Largo = 4}
                 Case "GETDATE", "DATEADD" : Return New TdsColumna With {.Tipo = TdsTipo.Fecha}
                 Case "TSCONVERT" : Return Columna("", e(2).Txt, {})
                 Case "SUM", "MAX", "MIN", "AVG", "IFNULL", "ROUND", "ABS"
@@ -600,7 +602,7 @@ Public Module Resultados
             Case Else
                 Dim s = If(TypeOf v Is DateTime, Fechas.Iso(CDate(v)), If(TypeOf v Is Double, CDbl(v).ToString("R", CultureInfo.InvariantCulture),
                         If(TypeOf v Is Byte(), Encoding.Unicode.GetString(DirectCast(v, Byte())), Convert.ToString(v, CultureInfo.InvariantCulture))))
-                Return If(c.Escala = 1 AndAlso s.Length < c.Largo, s.PadRight(c.Largo), s)
+                Return If(c.Relleno AndAlso s.Length < c.Largo, s.PadRight(c.Largo), s)
         End Select
     End Function
 End Module

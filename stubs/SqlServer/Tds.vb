@@ -13,6 +13,7 @@ Public Class TdsColumna
     Public Largo As Integer      ' bytes for Int/Flt, chars for Str (-1: max)
     Public Precision As Byte = 18
     Public Escala As Byte
+    Public Relleno As Boolean    ' char(n): padded with spaces to n
 End Class
 
 Public Class TdsParametro

@@ -54,7 +54,7 @@ End Interface
 Public Module Translate
     Private ReadOnly Inicios As String() = {"SELECT", "INSERT", "UPDATE", "DELETE", "CREATE", "ALTER", "DROP", "IF", "BEGIN",
         "EXEC", "EXECUTE", "DBCC", "USE", "TRUNCATE", "SET", "DECLARE", "COMMIT", "ROLLBACK", "PRINT", "RETURN"}
-    Private ReadOnly FuncTexto As String() = {"RTRIM", "LTRIM", "SUBSTRING", "SUBSTR", "TSLEFT", "TSRIGHT", "UPPER", "LOWER", "REPLACE", "STR"}
+    Private ReadOnly FuncTexto As String() = {"RTRIM", "LTRIM", "SUBSTRING", "SUBSTR", "TSLEFT", "UPPER", "LOWER", "REPLACE", "STR"}
     Private ReadOnly TiposTexto As String() = {"char", "varchar", "nchar", "nvarchar", "text", "ntext"}
 
     Public Function Lexico(sql As String) As List(Of Tok)
@@ -262,9 +262,8 @@ Public Module Translate
                 Select Case x.Txt.ToUpperInvariant()
                     Case "ISNULL" : t(i) = New Tok("w"c, "ifnull")
                     Case "LEFT" : t(i) = New Tok("w"c, "TSLEFT")
-                    Case "RIGHT" : t(i) = New Tok("w"c, "TSRIGHT")
                     Case "SCOPE_IDENTITY" : t(i) = New Tok("w"c, "last_insert_rowid")
-                    Case "DATEDIFF", "DATEADD", "DATEPART"
+                    Case "DATEDIFF", "DATEADD"
                         If i + 2 < t.Count AndAlso t(i + 2).Tipo = "w"c Then t(i + 2) = New Tok("s"c, t(i + 2).Txt.ToLowerInvariant())
                     Case "DB_NAME"
                         If i + 2 < t.Count AndAlso t(i + 2).Txt = ")" Then t(i) = New Tok("s"c, e.Catalogo) : t.RemoveRange(i + 1, 2)
@@ -658,22 +657,6 @@ Public Class FnDateAdd
     End Function
 End Class
 
-<SqliteFunction(Name:="DATEPART", Arguments:=2, FuncType:=FunctionType.Scalar)>
-Public Class FnDatePart
-    Inherits SqliteFunction
-    Public Overrides Function Invoke(a As Object()) As Object
-        Dim f As DateTime
-        If Not Server.AFecha(a(1), f) Then Return DBNull.Value
-        Select Case CStr(a(0))
-            Case "year", "yy", "yyyy" : Return CLng(f.Year)
-            Case "month", "mm", "m" : Return CLng(f.Month)
-            Case "hour", "hh" : Return CLng(f.Hour)
-            Case "minute", "mi", "n" : Return CLng(f.Minute)
-            Case "weekday", "dw" : Return CLng(f.DayOfWeek) + 1
-            Case Else : Return CLng(f.Day)
-        End Select
-    End Function
-End Class
 
 <SqliteFunction(Name:="TSLEFT", Arguments:=2, FuncType:=FunctionType.Scalar)>
 Public Class FnLeft
@@ -685,15 +668,6 @@ Public Class FnLeft
     End Function
 End Class
 
-<SqliteFunction(Name:="TSRIGHT", Arguments:=2, FuncType:=FunctionType.Scalar)>
-Public Class FnRight
-    Inherits SqliteFunction
-    Public Overrides Function Invoke(a As Object()) As Object
-        If a(0) Is DBNull.Value Then Return DBNull.Value
-        Dim s = Convert.ToString(a(0), CultureInfo.InvariantCulture)
-        Return s.Substring(Math.Max(0, s.Length - CInt(a(1))))
-    End Function
-End Class
 
 ' CONVERT(type, value[, style]) and CAST(value AS type).
 <SqliteFunction(Name:="TSCONVERT", Arguments:=-1, FuncType:=FunctionType.Scalar)>

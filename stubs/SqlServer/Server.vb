@@ -195,10 +195,15 @@ Public Class Sesion
         l.SaltarCabeceras()
         Dim nombre = l.Procedimiento(id)
         Dim lista As New List(Of TdsParametro)
-        While Not l.Fin()
-            lista.Add(l.Parametro())
-        End While
         parametros.Clear() : enRpc = True
+        Try
+            While Not l.Fin()
+                lista.Add(l.Parametro())
+            End While
+        Catch ex As NotSupportedException
+            tds.ErrorSql(8016, 16, "The incoming RPC has a parameter of a type this stand-in doesn't read: " & ex.Message)
+            Fin(True) : Return
+        End Try
         If id = 10 OrElse String.Equals(nombre, "sp_executesql", StringComparison.OrdinalIgnoreCase) Then
             For Each p In lista.Skip(2)
                 parametros(p.Nombre) = p

@@ -1174,3 +1174,95 @@ GO
 -- Documents with the client's group and the agent's name.
 CREATE VIEW vwDocCli AS SELECT OpeDoc.OpeDoc_Cve AS aCve, OpeDoc.OpeDoc_Tip AS aTip, OpeDoc.OpeDoc_Num AS aNum, OpeDoc.OpeDoc_Fac AS aFac, OpeDoc.OpeDoc_Fec AS aFec, OpeCli.OpeCli_Nom AS aNom, OpeCli.OpeCli_Gpo AS aGpo, OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, OpeDoc.OpeDoc_Iva AS aIva, OpeDoc.OpeDoc_SubTot AS aSub FROM OpeDoc LEFT OUTER JOIN OpeCli ON OpeDoc.OpeDoc_Num = OpeCli.OpeCli_Cve LEFT OUTER JOIN OpeAge ON OpeDoc.OpeDoc_Age = OpeAge.OpeAge_Cve
 GO
+-- Security logs of each module, emptied by the year-end close through the BDOpe connection.
+-- Truncated and reseeded (DBCC CHECKIDENT) by the year-end close; columns as SegSeguridad (guessed).
+CREATE TABLE AnrSeguridad (
+    AnrSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    AnrSeguridad_Fecha datetime NULL,
+    AnrSeguridad_ClaveUsuario varchar(10) NULL,
+    AnrSeguridad_NombreUsuario varchar(60) NULL,
+    AnrSeguridad_Tipo varchar(20) NULL,
+    AnrSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_AnrSeguridad PRIMARY KEY (AnrSeguridad_Con)
+)
+GO
+CREATE TABLE ComSeguridad (
+    ComSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    ComSeguridad_Fecha datetime NULL,
+    ComSeguridad_ClaveUsuario varchar(10) NULL,
+    ComSeguridad_NombreUsuario varchar(60) NULL,
+    ComSeguridad_Tipo varchar(20) NULL,
+    ComSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_ComSeguridad PRIMARY KEY (ComSeguridad_Con)
+)
+GO
+CREATE TABLE FacSeguridad (
+    FacSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    FacSeguridad_Fecha datetime NULL,
+    FacSeguridad_ClaveUsuario varchar(10) NULL,
+    FacSeguridad_NombreUsuario varchar(60) NULL,
+    FacSeguridad_Tipo varchar(20) NULL,
+    FacSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_FacSeguridad PRIMARY KEY (FacSeguridad_Con)
+)
+GO
+CREATE TABLE IarSeguridad (
+    IarSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    IarSeguridad_Fecha datetime NULL,
+    IarSeguridad_ClaveUsuario varchar(10) NULL,
+    IarSeguridad_NombreUsuario varchar(60) NULL,
+    IarSeguridad_Tipo varchar(20) NULL,
+    IarSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_IarSeguridad PRIMARY KEY (IarSeguridad_Con)
+)
+GO
+CREATE TABLE OrdSeguridad (
+    OrdSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    OrdSeguridad_Fecha datetime NULL,
+    OrdSeguridad_ClaveUsuario varchar(10) NULL,
+    OrdSeguridad_NombreUsuario varchar(60) NULL,
+    OrdSeguridad_Tipo varchar(20) NULL,
+    OrdSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_OrdSeguridad PRIMARY KEY (OrdSeguridad_Con)
+)
+GO
+CREATE TABLE PdpSeguridad (
+    PdpSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    PdpSeguridad_Fecha datetime NULL,
+    PdpSeguridad_ClaveUsuario varchar(10) NULL,
+    PdpSeguridad_NombreUsuario varchar(60) NULL,
+    PdpSeguridad_Tipo varchar(20) NULL,
+    PdpSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_PdpSeguridad PRIMARY KEY (PdpSeguridad_Con)
+)
+GO
+CREATE TABLE PreSeguridad (
+    PreSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    PreSeguridad_Fecha datetime NULL,
+    PreSeguridad_ClaveUsuario varchar(10) NULL,
+    PreSeguridad_NombreUsuario varchar(60) NULL,
+    PreSeguridad_Tipo varchar(20) NULL,
+    PreSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_PreSeguridad PRIMARY KEY (PreSeguridad_Con)
+)
+GO
+CREATE TABLE PruSeguridad (
+    PruSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    PruSeguridad_Fecha datetime NULL,
+    PruSeguridad_ClaveUsuario varchar(10) NULL,
+    PruSeguridad_NombreUsuario varchar(60) NULL,
+    PruSeguridad_Tipo varchar(20) NULL,
+    PruSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_PruSeguridad PRIMARY KEY (PruSeguridad_Con)
+)
+GO
+CREATE TABLE InvSeguridad (
+    InvSeguridad_Con int IDENTITY(1,1) NOT NULL,
+    InvSeguridad_Fecha datetime NULL,
+    InvSeguridad_ClaveUsuario varchar(10) NULL,
+    InvSeguridad_NombreUsuario varchar(60) NULL,
+    InvSeguridad_Tipo varchar(20) NULL,
+    InvSeguridad_Actividad varchar(200) NULL,
+    CONSTRAINT PK_InvSeguridad PRIMARY KEY (InvSeguridad_Con)
+)
+GO

@@ -38,3 +38,22 @@ Public Class StartTests
         Assert.Equal(0, mCerSes)
     End Sub
 End Class
+
+Public Class AccesoTests
+    <Fact>
+    Public Sub LoginRefusesWrongPasswordAndAcceptsTheRightOne()
+        Conectar()
+        Ejecutar(modstrCnnBDSEG, "DELETE FROM SegUsuarios WHERE SegUsuarios_Clave = @p0; INSERT INTO SegUsuarios VALUES (@p0, @p1, @p2)", "0007", "Ana Ruiz", "Clave7")
+        Using frm As New frmFac_Acceso
+            frm.Show()
+            frm.txtClave.Text = "0007" : frm.txtPassword.Text = "clave7"
+            Dim lstMsg = Responder(Sub() frm.btnAceptar.PerformClick())
+            Assert.False(modAccesoAutorizado)
+            Assert.Contains(lstMsg, Function(m) m.Contains("inválidos"))
+            frm.txtPassword.Text = "Clave7"
+            frm.btnAceptar.PerformClick()
+        End Using
+        Assert.True(modAccesoAutorizado)
+        Assert.Equal("Ana Ruiz", modNombreUsuarioAcceso)
+    End Sub
+End Class

@@ -1,0 +1,81 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' Starts the SQL Server stand-in (stubs/SqlServer) once for the test run, on a free port with a new data
+''' folder, and sets the Module1 connection values as the program's start sets them (Define_conexion and
+''' the year chosen in frmFac_AnoOperacion).
+''' </summary>
+Friend Module BaseDatosPrueba
+    Private prcServidor As Process
+
+    Friend Sub Conectar(Optional ByVal strAno As String = "2026")
+        If prcServidor Is Nothing Then
+            Dim strRaiz = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
+            Dim lsnPuerto As New TcpListener(IPAddress.Loopback, 0)
+            lsnPuerto.Start() : Dim intPuerto = CType(lsnPuerto.LocalEndpoint, IPEndPoint).Port : lsnPuerto.Stop()
+            Dim strDatos = Path.Combine(Path.GetTempPath(), "LorvaToPruebas" & intPuerto)
+            Dim inf As New ProcessStartInfo("mono", String.Join(" ", """" & Path.Combine(strRaiz, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe") & """",
+                "--port", intPuerto, "--password", "Prueba.1", "--data", """" & strDatos & """", "--schema", """" & Path.Combine(strRaiz, "src", "BD") & """"))
+            inf.UseShellExecute = False
+            prcServidor = Process.Start(inf)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not prcServidor.HasExited Then prcServidor.Kill()
+            For intI = 1 To 100
+                Try
+                    Using cli As New TcpClient("127.0.0.1", intPuerto)
+                    End Using
+                    Exit For
+                Catch ex As SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+            modSvrSql = "127.0.0.1," & intPuerto : modPswSql = "Prueba.1"
+        End If
+        Dim strBase = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog="
+        modstrBDSEG = "BDSeg" : modstrCnnBDSEG = strBase & modstrBDSEG & ";POOLING=FALSE"
+        modstrBDPol = "BDPol" : modstrcnnBDPol = strBase & modstrBDPol & ";POOLING=FALSE"
+        modAno = strAno
+        modstrBDOpe = "BDOpe_" & modClaveLicencia & "_" & strAno : modstrcnnBDOpe = strBase & modstrBDOpe & ";POOLING=FALSE"
+        modstrBDCxc = "BDCxc_" & modClaveLicencia & "_" & strAno : modstrcnnBDCxc = strBase & modstrBDCxc & ";POOLING=FALSE"
+        modstrBDCnt = "BDCnt_" & modClaveLicencia & "_" & strAno : modstrcnnBDCnt = strBase & modstrBDCnt & ";POOLING=FALSE"
+    End Sub
+
+    ''' <summary>Runs one statement with parameters on a catalog's connection string.</summary>
+    Friend Function Ejecutar(ByVal strCnn As String, ByVal strSql As String, ParamArray valores() As Object) As DataTable
+        Using cnn As New SqlClient.SqlConnection(strCnn), dap As New SqlClient.SqlDataAdapter(strSql, cnn)
+            For intI = 0 To valores.Length - 1
+                dap.SelectCommand.Parameters.AddWithValue("@p" & intI, valores(intI))
+            Next
+            Dim dat As New DataTable
+            dap.Fill(dat)
+            Return dat
+        End Using
+    End Function
+End Module
+
+''' <summary>
+''' Runs an action that may show message boxes: each one is answered (closed) as it appears, and its
+''' text is returned, so a test reads what the program told the user.
+''' </summary>
+Friend Module MensajesPrueba
+    Friend Function Responder(ByVal accion As Action) As List(Of String)
+        Dim lstTextos As New List(Of String)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If frm.GetType().Name = "MessageBoxForm" Then
+                                         lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
+                                         frm.Close()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            accion()
+        Finally
+            tmr.Stop()
+        End Try
+        Return lstTextos
+    End Function
+End Module

@@ -201,7 +201,7 @@ Partial Public Class frmFac_Facturar
         End If
     End Sub
 
-    Private Sub PicLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         strPsw = InputBox("Para uso exclusivo de Sistemas Delta...", "Clave de acceso...")
         If strPsw <> "<CLAVE_ACCESO>" Then
             Beep()

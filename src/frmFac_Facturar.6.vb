@@ -107,7 +107,7 @@ Partial Public Class frmFac_Facturar
         txtTabIva.Focus()
     End Sub
 
-    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacRes.Click
         modRep = 10
         modTip = 0
         modStaRep = 1
@@ -132,7 +132,7 @@ Partial Public Class frmFac_Facturar
         End If
     End Sub
 
-    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacDet.Click
         modRep = 15
         modTip = 0
         modStaRep = 1
@@ -154,7 +154,7 @@ Partial Public Class frmFac_Facturar
         End If
     End Sub
 
-    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuModFacCom.Click
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

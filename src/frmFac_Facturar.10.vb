@@ -12,7 +12,6 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.Windows.Forms
 
 Imports SF_ConectorWS_TypeLib
-Imports Microsoft.VisualBasic.CallType
 Imports System.ServiceModel
 Imports System.Web.Services
 

@@ -388,6 +388,7 @@ Partial Public Class frmFac_Facturar
 
     '*** Para manejar el porcentaje de iva
     Dim decPorIva As Decimal
+    Dim intCveTabIva As Integer
     Dim decTem As Decimal
 
     '*** Para manejar el iva de los insumos 

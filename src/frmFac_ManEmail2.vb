@@ -139,7 +139,7 @@ Public Class frmFac_ManEmail2
         End If
     End Sub
 
-    Private Sub Enviar_Email()
+    Friend Sub Enviar_Email()
         Cursor.Current = Cursors.WaitCursor
         Dim attachment As System.Net.Mail.Attachment
         attachment = New System.Net.Mail.Attachment(lblPdf.Text.Trim)
@@ -185,7 +185,7 @@ Public Class frmFac_ManEmail2
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub Enviar_Email2()
+    Friend Sub Enviar_Email2()
         Cursor.Current = Cursors.WaitCursor
         Dim attachment As System.Net.Mail.Attachment
         Dim attachment2 As System.Net.Mail.Attachment = Nothing

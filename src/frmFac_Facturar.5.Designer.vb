@@ -2200,13 +2200,13 @@ Partial Class frmFac_Facturar
         Me.GroupBox1.Controls.Add(Me.dtpFec)
         Me.GroupBox1.Controls.Add(Me.lblCli)
         Me.GroupBox1.Controls.Add(Me.Label4)
-        Me.GroupBox1.Controls.Add(Me.lblSer)
-        Me.GroupBox1.Controls.Add(Me.picNotaCred)
-        Me.GroupBox1.Controls.Add(Me.picNotaCredito)
-        Me.GroupBox1.Controls.Add(Me.picNotVta)
-        Me.GroupBox1.Controls.Add(Me.picFactura)
-        Me.GroupBox1.Controls.Add(Me.txtNotVta)
         Me.GroupBox1.Controls.Add(Me.picFacturar)
+        Me.GroupBox1.Controls.Add(Me.txtNotVta)
+        Me.GroupBox1.Controls.Add(Me.picNotaCredito)
+        Me.GroupBox1.Controls.Add(Me.picNotaCred)
+        Me.GroupBox1.Controls.Add(Me.picFactura)
+        Me.GroupBox1.Controls.Add(Me.picNotVta)
+        Me.GroupBox1.Controls.Add(Me.lblSer)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 47)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(904, 92)
@@ -2496,8 +2496,8 @@ Partial Class frmFac_Facturar
         Me.FraPenFac.Controls.Add(Me.lblHojPen)
         Me.FraPenFac.Controls.Add(Me.lblPrePen)
         Me.FraPenFac.Controls.Add(Me.lblPre)
-        Me.FraPenFac.Controls.Add(Me.lblPedPen)
         Me.FraPenFac.Controls.Add(Me.lblPed)
+        Me.FraPenFac.Controls.Add(Me.lblPedPen)
         Me.FraPenFac.Location = New System.Drawing.Point(8, 268)
         Me.FraPenFac.Name = "FraPenFac"
         Me.FraPenFac.Size = New System.Drawing.Size(128, 50)
@@ -2568,12 +2568,13 @@ Partial Class frmFac_Facturar
         '
         'Label11
         '
-        Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Label11.Location = New System.Drawing.Point(8, 8)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(120, 16)
+        Me.Label11.Size = New System.Drawing.Size(212, 16)
         Me.Label11.TabIndex = 5
         Me.Label11.Text = "Tipo de factura"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'lblSub
         '
@@ -2698,8 +2699,8 @@ Partial Class frmFac_Facturar
         Me.GroupBox6.Controls.Add(Me.lblAut)
         Me.GroupBox6.Controls.Add(Me.lblMsgBDCxc)
         Me.GroupBox6.Controls.Add(Me.lblMsgBD)
-        Me.GroupBox6.Controls.Add(Me.fraPoliza2)
         Me.GroupBox6.Controls.Add(Me.fraPoliza)
+        Me.GroupBox6.Controls.Add(Me.fraPoliza2)
         Me.GroupBox6.Location = New System.Drawing.Point(142, 709)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(19, 21)
@@ -2716,13 +2717,13 @@ Partial Class frmFac_Facturar
         Me.GroupBox7.Controls.Add(Me.Label29)
         Me.GroupBox7.Controls.Add(Me.Label30)
         Me.GroupBox7.Controls.Add(Me.cmbRegFis)
-        Me.GroupBox7.Controls.Add(Me.cmbTipRel)
-        Me.GroupBox7.Controls.Add(Me.lblCta)
-        Me.GroupBox7.Controls.Add(Me.lblMetPag)
-        Me.GroupBox7.Controls.Add(Me.btnCmbMetPag)
         Me.GroupBox7.Controls.Add(Me.txtFacCxc)
+        Me.GroupBox7.Controls.Add(Me.lblCta)
+        Me.GroupBox7.Controls.Add(Me.btnCmbMetPag)
+        Me.GroupBox7.Controls.Add(Me.lblMetPag)
         Me.GroupBox7.Controls.Add(Me.lblUsoCfdi)
         Me.GroupBox7.Controls.Add(Me.cmbUsoCfdi)
+        Me.GroupBox7.Controls.Add(Me.cmbTipRel)
         Me.GroupBox7.Location = New System.Drawing.Point(8, 155)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(902, 58)

@@ -72,7 +72,6 @@ Partial Public Class frmFac_Facturar
     Private claRedondeo As New claseRedondeo
     Private claImpTxt As New claseImporteAtexto
     Public frmEnviando As frmFac_ManEnviando = New frmFac_ManEnviando
-    Private frmEmail As New frmFac_ManEmail2
     Public proLoc As New System.Diagnostics.Process() 'Process
     Public dapCveS As New SqlClient.SqlDataAdapter
     Public cmdCveS As New SqlClient.SqlCommand

@@ -530,7 +530,7 @@ Partial Public Class frmFac_Facturar
 
         If chkPdf.Checked Or chkXml.Checked Then
             frmEnviando.Show("Enviando Email...")
-            frmEmail.Enviar_Email()
+            Call New frmFac_ManEmail2().Enviar_Email()
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _
@@ -546,7 +546,7 @@ Partial Public Class frmFac_Facturar
 
         If Mid(modVecFac, 109, 1) = "1" Then
             frmEnviando.Show("Enviando Email...")
-            frmEmail.Enviar_Email2()
+            Call New frmFac_ManEmail2().Enviar_Email2()
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _

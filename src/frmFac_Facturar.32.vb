@@ -1021,7 +1021,7 @@ Partial Public Class frmFac_Facturar
 
             If strEmail1 <> "" Then
                 bolInter = False
-                Call frmEmail.Enviar_Email()
+                Call New frmFac_ManEmail2().Enviar_Email()
             End If
             mMsgEmi = mMsgEmi.Trim
 
@@ -1059,7 +1059,7 @@ Partial Public Class frmFac_Facturar
             ' The flag at position 109 sends a second mail through Enviar_Email2, and this happens
             ' even without strEmail1.
             Call frmEnviando.Show("Enviando Email...")
-            Call frmEmail.Enviar_Email2()
+            Call New frmFac_ManEmail2().Enviar_Email2()
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _
@@ -1079,7 +1079,7 @@ Partial Public Class frmFac_Facturar
         If strEmail1 <> "" Then
             If Mid(modVecFac, 92, 1) = "1" Then
                 Call frmEnviando.Show("Enviando Email...")
-                Call frmEmail.Enviar_Email2()
+                Call New frmFac_ManEmail2().Enviar_Email2()
                 If bolInter = False Then
                     Beep()
                     MessageBox.Show("Hay problemas con el internet." & Chr(13) & _

@@ -316,7 +316,7 @@ Partial Public Class frmFac_FacturarRetail
 #Region " mnuValRfc_Click..."
 
     Private Sub mnuValRfc_Click(ByVal sender As System.Object, _
-                                ByVal e As System.EventArgs) Handles mnuValRfc.Click
+                                ByVal e As System.EventArgs) Handles mnuValRfc.Click, ValidarRfcEInformaciónToolStripMenuItem.Click
         '---
         Respuesta = MessageBox.Show( _
         "Desea validar la información de todos los clientes ?" & Chr(13) & Chr(13) & _

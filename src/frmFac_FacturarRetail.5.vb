@@ -676,7 +676,7 @@ Partial Public Class frmFac_FacturarRetail
 #End Region
 
 #Region "Botón imprimir"
-    Private Sub btnImpTkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImpTkt.Click
+    Private Sub btnImpTkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImpTkt.Click, ImprimirToolStripButton.Click, GuardarToolStripButton1.Click
         ' The wait cursor is shown while the ticket is printed.
         Cursor.Current = Cursors.WaitCursor
         Proceso_Imprimir()

@@ -242,6 +242,8 @@ Partial Public Class frmFac_FacturarRetail
         ' The change due starts at zero for each sale. Whatever runs below may set it, and it is
         ' shown in red at the end.
         mdecFpSal = 0
+        ' The split payment (frmFac_ConPag) sets mdecFpSal to the sale total less what was paid.
+        frmFormasPago.ShowDialog()
 
         'Grabamos los registros de la factura
         Proceso_Grabar()

@@ -82,11 +82,6 @@ Partial Public Class frmFac_FacturarRetail
             cmbRegFis.Items.Add("625 Régimen de las Actividades Empresariales con ingresos a través de Plataformas Tecnológicas")
             cmbRegFis.Items.Add("626 Régimen Simplificado de Confianza")
 
-
-
-
-
-
             txtCtaPag.Visible = False
             cmbMetPag.Visible = True
 
@@ -123,7 +118,6 @@ Partial Public Class frmFac_FacturarRetail
 
     Private Sub Inicializar_camposTxt()
         mdecDsc = 0
-        mdecDsc = 0
 
         mUuid = ""
         mFecCert = ""
@@ -143,8 +137,6 @@ Partial Public Class frmFac_FacturarRetail
         mBolSal = False
         mRem = 0
 
-
-        mBolNotaDeCredito = False
         ' Option 96 "1" means invoice. Any other value is treated as a credit note.
         If Mid(modVecFac, 96, 1) = "1" Then
             'factura
@@ -195,7 +187,6 @@ Partial Public Class frmFac_FacturarRetail
         End If
 
         txtMsg.Text = modMensaje
-
 
         strTxt = ""
         txtDsc.Text = ""
@@ -569,7 +560,6 @@ Partial Public Class frmFac_FacturarRetail
             davCdx = dasCdx.Tables("tblCdx").DefaultView
             grdCdx.DataSource = davCdx
 
-
         Catch excep As System.Exception
             System.Windows.Forms.MessageBox.Show(excep.Message.ToString)
         Finally
@@ -695,7 +685,6 @@ Partial Public Class frmFac_FacturarRetail
             strMon = "1"
         End If
 
-
         Try
             decPiv = Me.lblIva.Text
         Catch ex As Exception
@@ -760,7 +749,6 @@ Partial Public Class frmFac_FacturarRetail
         End Try
 
         bolExiste = False
-
 
         If Me.txtAge.Text = "" Then
             Me.txtAge.Text = "."
@@ -832,7 +820,6 @@ Partial Public Class frmFac_FacturarRetail
                 Else
                     strRf = Me.cmbRegFis.SelectedItem.ToString()
                 End If
-
 
                 strCompras = "INSERT INTO OpeDoc VALUES (" & _
                     PreparaStr(strClave) & "," & _
@@ -1274,7 +1261,6 @@ Partial Public Class frmFac_FacturarRetail
     End Sub
 
     Private Sub Crear_PolizaContab_Tabla()
-
 
         Carga_FormatoGrid2()
 
@@ -1899,8 +1885,6 @@ Partial Public Class frmFac_FacturarRetail
             strLinea = strLinea + modEdo + "|"
             strLinea = strLinea + modPai + "|"
             strLinea = strLinea + modCodPos + "|"
-
-
 
             'Datos del Receptor
             strLinea = strLinea + mCliRfcX + "|"

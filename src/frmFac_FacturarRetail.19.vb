@@ -867,7 +867,7 @@ Partial Public Class frmFac_FacturarRetail
                     PreparaStr(strRf) & "," & _
                     PreparaStr(cmbForPag.SelectedItem.ToString()) & "," & _
                     PreparaStr(cmbMetPag.SelectedItem.ToString()) & "," & _
-                    PreparaStr("P01 Por definir") & "," & _
+                    PreparaStr(mCtaPag) & "," & _
                     PreparaStr(mNumSuc) & "," & _
                     PreparaStr("0") & "," & _
                     PreparaStr("0") & "," & _

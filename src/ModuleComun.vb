@@ -34,6 +34,34 @@ Module ModuleComun
         Return comparar(strX, strY)
     End Function
 
+    ''' <summary>Clave SAT de la forma de pago de mMetPag en mMetPagDes (frmFac_Facturar, frmFac_FacturarRetail).</summary>
+    Public Sub Asignar_mMetPagDes()
+        Select Case mMetPag
+            Case "Efectivo", "EFECTIVO"
+                mMetPagDes = "01"
+            Case "Tarjeta de Crédito", "TARJETA DE CREDITO"
+                mMetPagDes = "04"
+            Case "Tarjeta de Débito", "TARJETA DE DEBITO"
+                mMetPagDes = "28"
+            Case "Cheque nominativo", "CHEQUE NOMINATIVO"
+                mMetPagDes = "02"
+            Case "Transferencia electrónica de fondos", "TRANSFERENCIA ELECTRONICA DE FONDOS"
+                mMetPagDes = "03"
+            Case "Tarjeta de Servicio", "TARJETA DE SERVICIO"
+                mMetPagDes = "29"
+            Case "Otros", "OTROS", "NO IDENTIFICADO"
+                mMetPagDes = "99"
+            Case "Monedero Electrónico", "MONEDERO ELECTRONICO"
+                mMetPagDes = "05"
+            Case "Dinero electrónico", "DINERO ELECTRONICO"
+                mMetPagDes = "06"
+            Case "Vales de despensa", "VALES DE DESPENSA"
+                mMetPagDes = "08"
+            Case Else
+                mMetPagDes = "01"
+        End Select
+    End Sub
+
     ''' <summary>
     ''' Posicion de cada columna en el renglon de OpePrm (SELECT * FROM OpePrm), la misma que las
     ''' lecturas por numero del resto del programa.

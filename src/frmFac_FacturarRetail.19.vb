@@ -617,33 +617,6 @@ Partial Public Class frmFac_FacturarRetail
 
     End Sub
 
-    Private Sub Asignar_mMetPagDes()
-        Select Case mMetPag
-            Case "Efectivo", "EFECTIVO"
-                mMetPagDes = "01"
-            Case "Tarjeta de Crédito", "TARJETA DE CREDITO"
-                mMetPagDes = "04"
-            Case "Tarjeta de Débito", "TARJETA DE DEBITO"
-                mMetPagDes = "28"
-            Case "Cheque nominativo", "CHEQUE NOMINATIVO"
-                mMetPagDes = "02"
-            Case "Transferencia electrónica de fondos", "TRANSFERENCIA ELECTRONICA DE FONDOS"
-                mMetPagDes = "03"
-            Case "Tarjeta de Servicio", "TARJETA DE SERVICIO"
-                mMetPagDes = "29"
-            Case "Otros", "OTROS", "NO IDENTIFICADO"
-                mMetPagDes = "99"
-            Case "Monedero electrónico", "MONEDERO ELECTRONICO"
-                mMetPagDes = "05"
-            Case "Dinero electrónico", "DINERO ELECTRONICO"
-                mMetPagDes = "06"
-            Case "Vales de despensa", "VALES DE DESPENSA"
-                mMetPagDes = "08"
-            Case Else
-                mMetPagDes = "01"
-        End Select
-    End Sub
-
     Private Sub Grabar_Doc()
         Select Case Me.cmbTip.SelectedIndex
             Case 0

@@ -298,7 +298,7 @@ Partial Public Class frmFac_Facturar
                 mMetPagDes = "29"
             Case "Otros", "OTROS", "NO IDENTIFICADO"
                 mMetPagDes = "99"
-            Case "Monedero electrónico", "MONEDERO ELECTRONICO"
+            Case "Monedero Electrónico", "MONEDERO ELECTRONICO"
                 mMetPagDes = "05"
             Case "Dinero electrónico", "DINERO ELECTRONICO"
                 mMetPagDes = "06"

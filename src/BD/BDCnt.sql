@@ -110,3 +110,143 @@ GO
 -- Policy lines with their policy (the invoice form loads its empty shape for the lines it builds).
 CREATE VIEW vwPolCdx AS SELECT CntCdx.CntCdx_Clave AS aCve, CntCdx.CntCdx_Con AS aCon, CntCdx.CntCdx_Cta AS aCta, CntCdx.CntCdx_Nom AS aNom, CntCdx.CntCdx_Des AS aDes, CntCdx.CntCdx_Ref AS aRef, CntCdx.CntCdx_Deb AS aDeb, CntCdx.CntCdx_Hab AS aHab, CntCdx.CntCdx_Uuid AS aUuidCdx, CntCdx.CntCdx_Rfc AS aRfcCdx, CntCdx.CntCdx_Tc AS aTcCdx, CntPol.CntPol_Tip AS aTip FROM CntCdx LEFT OUTER JOIN CntPol ON CntCdx.CntCdx_Clave = CntPol.CntPol_Clave
 GO
+-- Policy folio counters: one row per policy type and month, kept by sp_Folio01Cnt ... sp_Folio12Cnt.
+CREATE TABLE CntFol (
+    CntFol_Tip char(2) NOT NULL,
+    CntFol_Mes char(2) NOT NULL,
+    CntFol_Fol int NOT NULL,
+    CONSTRAINT PK_CntFol PRIMARY KEY (CntFol_Tip, CntFol_Mes)
+)
+GO
+-- Name of the ledger account @cuenta of the level whose keys have 4 characters ('1102').
+CREATE PROCEDURE sp_NomMayor @cuenta varchar(20) AS
+BEGIN
+    SELECT CntCat_Nom FROM CntCat WHERE CntCat_Clave = @cuenta AND LEN(CntCat_Clave) = 4
+END
+GO
+-- Name of the ledger account @cuenta of the level whose keys have 9 characters ('1102 0001').
+CREATE PROCEDURE sp_NomSub @cuenta varchar(20) AS
+BEGIN
+    SELECT CntCat_Nom FROM CntCat WHERE CntCat_Clave = @cuenta AND LEN(CntCat_Clave) = 9
+END
+GO
+-- Name of the ledger account @cuenta of the level whose keys have 14 characters ('1102 0001 0001').
+CREATE PROCEDURE sp_NomSubSub @cuenta varchar(20) AS
+BEGIN
+    SELECT CntCat_Nom FROM CntCat WHERE CntCat_Clave = @cuenta AND LEN(CntCat_Clave) = 14
+END
+GO
+-- Name of the ledger account @cuenta of the level whose keys have 19 characters ('1102 0001 0001 0001').
+CREATE PROCEDURE sp_NomSubSubSub @cuenta varchar(20) AS
+BEGIN
+    SELECT CntCat_Nom FROM CntCat WHERE CntCat_Clave = @cuenta AND LEN(CntCat_Clave) = 19
+END
+GO
+-- Next folio of the policies of type @tip in month 01: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio01Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '01')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '01', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '01'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '01'
+END
+GO
+-- Next folio of the policies of type @tip in month 02: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio02Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '02')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '02', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '02'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '02'
+END
+GO
+-- Next folio of the policies of type @tip in month 03: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio03Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '03')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '03', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '03'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '03'
+END
+GO
+-- Next folio of the policies of type @tip in month 04: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio04Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '04')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '04', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '04'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '04'
+END
+GO
+-- Next folio of the policies of type @tip in month 05: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio05Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '05')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '05', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '05'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '05'
+END
+GO
+-- Next folio of the policies of type @tip in month 06: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio06Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '06')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '06', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '06'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '06'
+END
+GO
+-- Next folio of the policies of type @tip in month 07: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio07Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '07')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '07', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '07'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '07'
+END
+GO
+-- Next folio of the policies of type @tip in month 08: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio08Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '08')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '08', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '08'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '08'
+END
+GO
+-- Next folio of the policies of type @tip in month 09: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio09Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '09')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '09', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '09'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '09'
+END
+GO
+-- Next folio of the policies of type @tip in month 10: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio10Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '10')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '10', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '10'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '10'
+END
+GO
+-- Next folio of the policies of type @tip in month 11: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio11Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '11')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '11', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '11'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '11'
+END
+GO
+-- Next folio of the policies of type @tip in month 12: counts it in CntFol and returns it.
+CREATE PROCEDURE sp_Folio12Cnt @tip char(2) AS
+BEGIN
+    IF NOT EXISTS (SELECT * FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '12')
+        INSERT INTO CntFol (CntFol_Tip, CntFol_Mes, CntFol_Fol) VALUES (@tip, '12', 0)
+    UPDATE CntFol SET CntFol_Fol = CntFol_Fol + 1 WHERE CntFol_Tip = @tip AND CntFol_Mes = '12'
+    SELECT CntFol_Fol FROM CntFol WHERE CntFol_Tip = @tip AND CntFol_Mes = '12'
+END
+GO

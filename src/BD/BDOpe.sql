@@ -1266,3 +1266,403 @@ CREATE TABLE InvSeguridad (
     CONSTRAINT PK_InvSeguridad PRIMARY KEY (InvSeguridad_Con)
 )
 GO
+-- Stored procedures the program runs (EXEC sp_... strings). The sales summaries add up the lines (OpeMov)
+-- of the documents of types @tip1/@tip2 (NULL: none) dated @fec1 to @fec2: aSub quantity x price, aIva, aTot.
+GO
+-- Next invoice folio: counts it in OpeFol and returns it.
+CREATE PROCEDURE sp_FolioFac AS
+BEGIN
+    UPDATE OpeFol SET OpeFol_FolFac = ISNULL(OpeFol_FolFac, 0) + 1 WHERE OpeFol_Cve = '0001'
+    SELECT OpeFol_FolFac FROM OpeFol WHERE OpeFol_Cve = '0001'
+END
+GO
+-- Next credit note folio: counts it in OpeFol and returns it.
+CREATE PROCEDURE sp_FolioNot AS
+BEGIN
+    UPDATE OpeFol SET OpeFol_FolNcr = ISNULL(OpeFol_FolNcr, 0) + 1 WHERE OpeFol_Cve = '0001'
+    SELECT OpeFol_FolNcr FROM OpeFol WHERE OpeFol_Cve = '0001'
+END
+GO
+-- Next ticket folio: counts it in OpeFol and returns it.
+CREATE PROCEDURE sp_FolioTkt AS
+BEGIN
+    UPDATE OpeFol SET OpeFol_FolTkt = ISNULL(OpeFol_FolTkt, 0) + 1 WHERE OpeFol_Cve = '0001'
+    SELECT OpeFol_FolTkt FROM OpeFol WHERE OpeFol_Cve = '0001'
+END
+GO
+-- Next payment receipt folio: counts it in OpeFol and returns it.
+CREATE PROCEDURE sp_FolioRecPag AS
+BEGIN
+    UPDATE OpeFol SET OpeFol_FolPag = ISNULL(OpeFol_FolPag, 0) + 1 WHERE OpeFol_Cve = '0001'
+    SELECT OpeFol_FolPag FROM OpeFol WHERE OpeFol_Cve = '0001'
+END
+GO
+-- Sales per client (aNum, aNom, aFac documents, aSub, aIva, aTot), by key
+CREATE PROCEDURE sp_ComPrvRes @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Num ORDER BY aNum
+END
+GO
+-- Sales per client (aNum, aNom, aFac documents, aSub, aIva, aTot), by name
+CREATE PROCEDURE sp_ComPrvRes2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Num ORDER BY aNom, aNum
+END
+GO
+-- Sales per client (aNum, aNom, aFac documents, aSub, aIva, aTot), by key, items of group @gpo only
+CREATE PROCEDURE sp_FacCliRes3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Num ORDER BY aNum
+END
+GO
+-- Sales per client (aNum, aNom, aFac documents, aSub, aIva, aTot), by name, items of group @gpo only
+CREATE PROCEDURE sp_FacCliRes4 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Num ORDER BY aNom, aNum
+END
+GO
+-- Sales per date (aFec, aFac documents, aSub, aIva, aTot).
+CREATE PROCEDURE sp_ComFecRes @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Fec AS aFec, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Fec ORDER BY aFec
+END
+GO
+-- Sales per document (aFac, aFec, aTip, aNum, aNom, aSub, aIva, aTot).
+CREATE PROCEDURE sp_ComFacRes @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Fac AS aFac, OpeDoc.OpeDoc_Fec AS aFec, OpeDoc.OpeDoc_Tip AS aTip, OpeDoc.OpeDoc_Num AS aNum, OpeDoc.OpeDoc_Nom AS aNom, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Cve, OpeDoc.OpeDoc_Fac, OpeDoc.OpeDoc_Fec, OpeDoc.OpeDoc_Tip, OpeDoc.OpeDoc_Num, OpeDoc.OpeDoc_Nom ORDER BY aFac
+END
+GO
+-- Sales per item (aIns, aDes, aUco, aCan, aSub, aIva, aTot) of types @tip1/@tip2/@tip3, by key
+CREATE PROCEDURE sp_ComInsRes @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @tip3 char(1) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeIns.OpeIns_Uco AS aUco, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2 OR OpeDoc.OpeDoc_Tip = @tip3)
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeIns.OpeIns_Uco ORDER BY aIns
+END
+GO
+-- Sales per item (aIns, aDes, aUco, aCan, aSub, aIva, aTot) of types @tip1/@tip2/@tip3, by description
+CREATE PROCEDURE sp_ComInsRes2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @tip3 char(1) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeIns.OpeIns_Uco AS aUco, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2 OR OpeDoc.OpeDoc_Tip = @tip3)
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeIns.OpeIns_Uco ORDER BY aDes, aIns
+END
+GO
+-- Sales per item (aIns, aDes, aUco, aCan, aSub, aIva, aTot) of types @tip1/@tip2/@tip3, by key, items of group @gpo only
+CREATE PROCEDURE sp_ComInsRes3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @tip3 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeIns.OpeIns_Uco AS aUco, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2 OR OpeDoc.OpeDoc_Tip = @tip3) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeIns.OpeIns_Uco ORDER BY aIns
+END
+GO
+-- Sales per item (aIns, aDes, aUco, aCan, aSub, aIva, aTot) of types @tip1/@tip2/@tip3, by description, items of group @gpo only
+CREATE PROCEDURE sp_ComInsRes4 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @tip3 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeIns.OpeIns_Uco AS aUco, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2 OR OpeDoc.OpeDoc_Tip = @tip3) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeIns.OpeIns_Uco ORDER BY aDes, aIns
+END
+GO
+-- Clients per item (aCve item key + client key, aIns, aDes, aNum, aNom, aFac, aCan, aSub, aUni, aIva, aTot), by key
+CREATE PROCEDURE sp_CliPorIns @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins + OpeDoc.OpeDoc_Num AS aCve, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeDoc.OpeDoc_Num ORDER BY aIns, aNum
+END
+GO
+-- Clients per item (aCve item key + client key, aIns, aDes, aNum, aNom, aFac, aCan, aSub, aUni, aIva, aTot), by name
+CREATE PROCEDURE sp_CliPorIns2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins + OpeDoc.OpeDoc_Num AS aCve, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeDoc.OpeDoc_Num ORDER BY aDes, aNom
+END
+GO
+-- Clients per item (aCve item key + client key, aIns, aDes, aNum, aNom, aFac, aCan, aSub, aUni, aIva, aTot), by key, items of group @gpo only
+CREATE PROCEDURE sp_CliPorIns3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins + OpeDoc.OpeDoc_Num AS aCve, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeDoc.OpeDoc_Num ORDER BY aIns, aNum
+END
+GO
+-- Clients per item (aCve item key + client key, aIns, aDes, aNum, aNom, aFac, aCan, aSub, aUni, aIva, aTot), by name, items of group @gpo only
+CREATE PROCEDURE sp_CliPorIns4 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeMov.OpeMov_Ins + OpeDoc.OpeDoc_Num AS aCve, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des, OpeDoc.OpeDoc_Num ORDER BY aDes, aNom
+END
+GO
+-- Items per client (aCve client key + item key, aNum, aNom, aIns, aDes, aFac, aCan, aSub, aUni, aIva, aTot), by key
+CREATE PROCEDURE sp_InsPorCli @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num + OpeMov.OpeMov_Ins AS aCve, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Num, OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des ORDER BY aNum, aIns
+END
+GO
+-- Items per client (aCve client key + item key, aNum, aNom, aIns, aDes, aFac, aCan, aSub, aUni, aIva, aTot), by name
+CREATE PROCEDURE sp_InsPorCli2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num + OpeMov.OpeMov_Ins AS aCve, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Num, OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des ORDER BY aNom, aDes
+END
+GO
+-- Items per client (aCve client key + item key, aNum, aNom, aIns, aDes, aFac, aCan, aSub, aUni, aIva, aTot), by key, items of group @gpo only
+CREATE PROCEDURE sp_InsPorCli3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num + OpeMov.OpeMov_Ins AS aCve, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Num, OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des ORDER BY aNum, aIns
+END
+GO
+-- Items per client (aCve client key + item key, aNum, aNom, aIns, aDes, aFac, aCan, aSub, aUni, aIva, aTot), by name, items of group @gpo only
+CREATE PROCEDURE sp_InsPorCli4x @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Num + OpeMov.OpeMov_Ins AS aCve, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, OpeMov.OpeMov_Ins AS aIns, OpeIns.OpeIns_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) / NULLIF(SUM(OpeMov.OpeMov_Can), 0) AS aUni, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Num, OpeMov.OpeMov_Ins, OpeIns.OpeIns_Des ORDER BY aNom, aDes
+END
+GO
+-- Sales per item group (aGpo, aDes, aCan, aSub, aIva, aTot), documents by issue date.
+CREATE PROCEDURE sp_ComPorGpo @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeIns.OpeIns_Gpo AS aGpo, OpeGpo.OpeGpo_Des AS aDes, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeGpo ON OpeGpo.OpeGpo_Clave = OpeIns.OpeIns_Gpo
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Gpo, OpeGpo.OpeGpo_Des ORDER BY aGpo
+END
+GO
+-- Sales per item group (aGpo, aDes, aCan, aSub, aIva, aTot), documents by capture date.
+CREATE PROCEDURE sp_ComPorGpo2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeIns.OpeIns_Gpo AS aGpo, OpeGpo.OpeGpo_Des AS aDes, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeGpo ON OpeGpo.OpeGpo_Clave = OpeIns.OpeIns_Gpo
+        WHERE OpeDoc.OpeDoc_FecPagRem >= @fec1 AND OpeDoc.OpeDoc_FecPagRem <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Gpo, OpeGpo.OpeGpo_Des ORDER BY aGpo
+END
+GO
+-- Sales per item group (aGpo, aDes, aCan, aSub, aIva, aTot), documents by due date.
+CREATE PROCEDURE sp_ComPorGpo3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeIns.OpeIns_Gpo AS aGpo, OpeGpo.OpeGpo_Des AS aDes, SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeGpo ON OpeGpo.OpeGpo_Clave = OpeIns.OpeIns_Gpo
+        WHERE OpeDoc.OpeDoc_Fei >= @fec1 AND OpeDoc.OpeDoc_Fei <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Gpo, OpeGpo.OpeGpo_Des ORDER BY aGpo
+END
+GO
+-- Sales per document type (aTip, aDes, aFac documents, aSub, aIva, aTot), documents by issue date.
+CREATE PROCEDURE sp_ComPorTip @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Tip AS aTip, OpeTip.OpeTip_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeTip ON OpeTip.OpeTip_Cve = OpeDoc.OpeDoc_Tip
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Tip, OpeTip.OpeTip_Des ORDER BY aTip
+END
+GO
+-- Sales per document type (aTip, aDes, aFac documents, aSub, aIva, aTot), documents by capture date.
+CREATE PROCEDURE sp_ComPorTip2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Tip AS aTip, OpeTip.OpeTip_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeTip ON OpeTip.OpeTip_Cve = OpeDoc.OpeDoc_Tip
+        WHERE OpeDoc.OpeDoc_FecPagRem >= @fec1 AND OpeDoc.OpeDoc_FecPagRem <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Tip, OpeTip.OpeTip_Des ORDER BY aTip
+END
+GO
+-- Sales per document type (aTip, aDes, aFac documents, aSub, aIva, aTot), documents by due date.
+CREATE PROCEDURE sp_ComPorTip3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Tip AS aTip, OpeTip.OpeTip_Des AS aDes, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeTip ON OpeTip.OpeTip_Cve = OpeDoc.OpeDoc_Tip
+        WHERE OpeDoc.OpeDoc_Fei >= @fec1 AND OpeDoc.OpeDoc_Fei <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Tip, OpeTip.OpeTip_Des ORDER BY aTip
+END
+GO
+-- Sales per VAT type of the items (aTiv, aDes, aPor, aSub, aIva, aTot).
+CREATE PROCEDURE sp_ComPorIva @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeIns.OpeIns_Iva AS aTiv, OpeIva.OpeIva_Des AS aDes, OpeIva.OpeIva_Por AS aPor, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeIva ON OpeIva.OpeIva_Clave = OpeIns.OpeIns_Iva
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Iva, OpeIva.OpeIva_Des, OpeIva.OpeIva_Por ORDER BY aTiv
+END
+GO
+-- Sales per agent (aAge, aNag, aFac documents, aSub, aIva, aTot), by key
+CREATE PROCEDURE sp_ComAgeRes @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom ORDER BY aAge
+END
+GO
+-- Sales per agent (aAge, aNag, aFac documents, aSub, aIva, aTot), by name
+CREATE PROCEDURE sp_ComAgeRes2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom ORDER BY aNag, aAge
+END
+GO
+-- Sales per agent (aAge, aNag, aFac documents, aSub, aIva, aTot), by key, items of group @gpo only
+CREATE PROCEDURE sp_ComAgeRes3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom ORDER BY aAge
+END
+GO
+-- Sales per agent (aAge, aNag, aFac documents, aSub, aIva, aTot), by name, items of group @gpo only
+CREATE PROCEDURE sp_ComAgeRes4 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom ORDER BY aNag, aAge
+END
+GO
+-- Clients per agent (aAge, aNag, aNum, aNom, aFac documents, aSub, aIva, aTot), by key
+CREATE PROCEDURE sp_CliPorAge @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom, OpeDoc.OpeDoc_Num ORDER BY aAge, aNum
+END
+GO
+-- Clients per agent (aAge, aNag, aNum, aNom, aFac documents, aSub, aIva, aTot), by name
+CREATE PROCEDURE sp_CliPorAge2 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom, OpeDoc.OpeDoc_Num ORDER BY aNag, aNom
+END
+GO
+-- Clients per agent (aAge, aNag, aNum, aNom, aFac documents, aSub, aIva, aTot), by key, items of group @gpo only
+CREATE PROCEDURE sp_CliPorAge3 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom, OpeDoc.OpeDoc_Num ORDER BY aAge, aNum
+END
+GO
+-- Clients per agent (aAge, aNag, aNum, aNom, aFac documents, aSub, aIva, aTot), by name, items of group @gpo only
+CREATE PROCEDURE sp_CliPorAge4 @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @gpo char(3) AS
+BEGIN
+    SELECT OpeDoc.OpeDoc_Age AS aAge, OpeAge.OpeAge_Nom AS aNag, OpeDoc.OpeDoc_Num AS aNum, MAX(OpeDoc.OpeDoc_Nom) AS aNom, COUNT(DISTINCT OpeDoc.OpeDoc_Cve) AS aFac, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aSub, SUM(OpeMov.OpeMov_Iva) AS aIva, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni + OpeMov.OpeMov_Iva) AS aTot
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins LEFT OUTER JOIN OpeAge ON OpeAge.OpeAge_Cve = OpeDoc.OpeDoc_Age
+        WHERE OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2) AND OpeIns.OpeIns_Gpo = @gpo
+        GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom, OpeDoc.OpeDoc_Num ORDER BY aNag, aNom
+END
+GO
+-- Sales of VAT type @cve of the items in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
+CREATE PROCEDURE sp_VtaTipMes @tip1 char(1), @tip2 char(1), @cve char(2), @mes int AS
+BEGIN
+    SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeIns.OpeIns_Iva = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Iva
+END
+GO
+-- Sales of item @cve in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
+CREATE PROCEDURE sp_VtaInsMes @tip1 char(1), @tip2 char(1), @cve char(6), @mes int AS
+BEGIN
+    SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeMov.OpeMov_Ins = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeMov.OpeMov_Ins
+END
+GO
+-- Sales of item group @cve in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
+CREATE PROCEDURE sp_VtaGpoMes @tip1 char(1), @tip2 char(1), @cve char(3), @mes int AS
+BEGIN
+    SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeIns.OpeIns_Gpo = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Gpo
+END
+GO
+-- Sales of agent @cve in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
+CREATE PROCEDURE sp_VtaAgeMes @tip1 char(1), @tip2 char(1), @cve varchar(4), @mes int AS
+BEGIN
+    SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Age = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeDoc.OpeDoc_Age
+END
+GO
+-- Sales to client @cve in month @mes, documents of type @tip: one row (aCan, aExt), none without sales.
+CREATE PROCEDURE sp_CompraMesPrv @tip char(1), @cve char(5), @mes int AS
+BEGIN
+    SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
+        WHERE OpeDoc.OpeDoc_Num = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND OpeDoc.OpeDoc_Tip = @tip
+        GROUP BY OpeDoc.OpeDoc_Num
+END
+GO
+-- Lowest unit cost of item @cve in the range (aTot) and the date of the document (aFec).
+CREATE PROCEDURE sp_CamEnCtoMin @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @cve char(6) AS
+BEGIN
+    SELECT TOP 1 OpeMov.OpeMov_Cto AS aTot, OpeDoc.OpeDoc_Fec AS aFec
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve
+        WHERE OpeMov.OpeMov_Ins = @cve AND OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        ORDER BY OpeMov.OpeMov_Cto, OpeDoc.OpeDoc_Fec
+END
+GO
+-- Highest unit cost of item @cve in the range (aTot) and the date of the document (aFec).
+CREATE PROCEDURE sp_CamEnCtoMax @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @cve char(6) AS
+BEGIN
+    SELECT TOP 1 OpeMov.OpeMov_Cto AS aTot, OpeDoc.OpeDoc_Fec AS aFec
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve
+        WHERE OpeMov.OpeMov_Ins = @cve AND OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        ORDER BY OpeMov.OpeMov_Cto DESC, OpeDoc.OpeDoc_Fec DESC
+END
+GO
+-- The last two unit costs of item @cve in the range (aTot), latest first, each with the last date it was used (aFec).
+CREATE PROCEDURE sp_UltCamEnCto @fec1 datetime, @fec2 datetime, @tip1 char(1), @tip2 char(1), @cve char(6) AS
+BEGIN
+    SELECT TOP 2 OpeMov.OpeMov_Cto AS aTot, MAX(OpeDoc.OpeDoc_Fec) AS aFec
+        FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve
+        WHERE OpeMov.OpeMov_Ins = @cve AND OpeDoc.OpeDoc_Fec >= @fec1 AND OpeDoc.OpeDoc_Fec <= @fec2 AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeMov.OpeMov_Cto ORDER BY MAX(OpeDoc.OpeDoc_Fec) DESC
+END
+GO

@@ -5,8 +5,11 @@
 ' parameters, ATTENTION; the T-SQL the program sends (see Translate.vb); USE, CREATE/DROP DATABASE,
 ' sp_attach_db/sp_detach_db, sp_password, DBCC (no-op), master..sysprocesses (empty); SQL Server error
 ' numbers (208, 207, 2627, 102 ...). Catalogs named Lic* and the licence tables are refused always.
-' Not handled: transactions through SqlTransaction (the program uses none), MARS, encryption, other
-' stored procedures, the year-end close's copy of .MDF files (sp_attach_db only opens or creates the catalog).
+' Stored procedures: CREATE/ALTER/DROP PROCEDURE (kept in the catalog's table TSPROC: name, parameter list,
+' body), run by EXEC[UTE] name arg, ... / @p = arg and by RPC name, the body with its parameters bound to
+' their declared types, DECLARE/SET/SELECT @v = ..., IF/ELSE; its results go back as DONEINPROC/DONEPROC.
+' Not handled: transactions through SqlTransaction (the program uses none), MARS, encryption, OUTPUT
+' parameters, RETURN, the year-end close's copy of .MDF files (sp_attach_db only opens or creates the catalog).
 ' Usage: mono SqlServer.exe [--port 1433] --password <sa> [--data <folder>] [--schema <folder>] [--create <Catalog>]
 Imports System.Globalization
 Imports System.Net
@@ -106,6 +109,7 @@ Public Class Sesion
     Private vistas As Dictionary(Of String, List(Of Tok))
     Private parametros As New Dictionary(Of String, TdsParametro)(StringComparer.OrdinalIgnoreCase)
     Private enRpc As Boolean
+    Private enProc As Integer
 
     Public Sub New(c As TcpClient)
         cliente = c
@@ -171,6 +175,7 @@ Public Class Sesion
         cn.Open()
         catalogoActual = catalogo
         Dim vistas = "PRAGMA busy_timeout = 10000;" &
+            "CREATE TEMP VIEW TSMAESTRO AS SELECT * FROM main.sqlite_master WHERE tbl_name <> 'TSPROC';" &
             "CREATE TEMP VIEW SYS_OBJECTS AS SELECT rowid AS object_id, name, CASE type WHEN 'table' THEN 'U' ELSE 'V' END AS type FROM main.sqlite_master WHERE type IN ('table','view');" &
             "CREATE TEMP VIEW SYS_TABLES AS SELECT object_id, name FROM SYS_OBJECTS WHERE type = 'U';" &
             "CREATE TEMP VIEW SYS_INDEXES AS SELECT t.rowid AS object_id, i.name AS name FROM main.sqlite_master i JOIN main.sqlite_master t ON t.name = i.tbl_name AND t.type = 'table' WHERE i.type = 'index';" &
@@ -180,6 +185,7 @@ Public Class Sesion
             "CASE c.""notnull"" WHEN 1 THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, TSTIPO(c.type) AS DATA_TYPE, NULL AS CHARACTER_MAXIMUM_LENGTH, NULL AS CHARACTER_OCTET_LENGTH, NULL AS NUMERIC_PRECISION, NULL AS NUMERIC_PRECISION_RADIX, " &
             "NULL AS NUMERIC_SCALE, NULL AS DATETIME_PRECISION, NULL AS CHARACTER_SET_CATALOG, NULL AS CHARACTER_SET_SCHEMA, NULL AS CHARACTER_SET_NAME, NULL AS COLLATION_CATALOG FROM main.sqlite_master t JOIN pragma_table_info(t.name) c WHERE t.type IN ('table','view');" &
             "CREATE TEMP VIEW sysprocesses AS SELECT 0 AS spid, '' AS loginame, '' AS hostname, '' AS cmd, 0 AS dbid WHERE 0;"
+        vistas = vistas.Replace("FROM main.sqlite_master t", "FROM TSMAESTRO t").Replace("JOIN main.sqlite_master t", "JOIN TSMAESTRO t").Replace("FROM main.sqlite_master WHERE type IN", "FROM TSMAESTRO WHERE type IN")
         Using cmd As New SqliteCommand(vistas.Replace("@c", catalogo.Replace("'", "''")), cn)
             cmd.ExecuteNonQuery()
         End Using
@@ -212,13 +218,15 @@ Public Class Sesion
         ElseIf String.Equals(nombre, "sp_reset_connection", StringComparison.OrdinalIgnoreCase) Then
             Fin(False)
         Else
-            Dim ok = True
+            Dim conError = False
             Try
-                Procedimiento(nombre, lista.Select(Function(p) p.Valor).ToList())
+                Procedimiento(nombre, lista)
             Catch ex As SqlError
-                tds.ErrorSql(ex.Numero, 16, ex.Message) : ok = False
+                conError = Falla(ex.Numero, ex.Message)
+            Catch ex As SqliteException
+                conError = Falla(ex)
             End Try
-            Fin(Not ok)
+            Fin(conError)
         End If
     End Sub
 
@@ -236,7 +244,12 @@ Public Class Sesion
     Public Sub Lote(sql As String, ultimo As Boolean)
         Dim conError = False
         Try
-            Lista(Translate.Analizar(Translate.Lexico(sql)))
+            Dim toks = Translate.Lexico(sql)
+            If toks.Count > 2 AndAlso toks(0).Es("CREATE", "ALTER") AndAlso toks(1).Es("PROC", "PROCEDURE") Then
+                CrearProc(toks)
+            Else
+                Lista(Translate.Analizar(toks))
+            End If
         Catch ex As SqlError
             conError = Falla(ex.Numero, ex.Message)
         Catch ex As SqliteException
@@ -289,7 +302,17 @@ Public Class Sesion
                 Abrir(Asegurar(t(1).Txt), t(1).Txt)
                 tds?.EnvCambio(1, catalogoActual, anterior)
                 Hecho(0, -1) : Return
-            Case "SET", "DECLARE", "PRINT", "DBCC", "RETURN"
+            Case "DECLARE"
+                For Each p In Comas(t.Skip(1))
+                    Dim v = Declarada(p), k = p.FindIndex(Function(x) x.Txt = "=")
+                    v.Valor = If(k > 0, Convertir(Escalar(p.Skip(k + 1).ToList()), v.Tipo), DBNull.Value)
+                    parametros(v.Nombre) = v
+                Next
+                Hecho(0, -1) : Return
+            Case "SET"
+                If segunda.StartsWith("@") AndAlso t.Count > 3 AndAlso t(2).Txt = "=" Then Variable(t(1).Txt).Valor = Convertir(Escalar(t.Skip(3).ToList()), Variable(t(1).Txt).Tipo)
+                Hecho(0, -1) : Return
+            Case "PRINT", "DBCC", "RETURN"
                 Hecho(0, -1) : Return
             Case "BEGIN", "COMMIT", "ROLLBACK"
                 Try
@@ -298,9 +321,24 @@ Public Class Sesion
                 End Try
                 Hecho(0, -1) : Return
             Case "EXEC", "EXECUTE"
-                Dim args = t.Skip(2).Where(Function(x) x.Txt <> ",").Select(Function(x) If(x.Tipo = "p"c, parametros(x.Txt).Valor, CObj(x.Txt))).ToList()
-                Procedimiento(t(1).Txt, args) : Hecho(0, -1) : Return
+                Dim k = If(t.Count > 3 AndAlso t(2).Txt = ".", 3, 1), args As New List(Of TdsParametro)
+                For Each p In Comas(t.Skip(k + 1))
+                    Dim nombre = If(p.Count > 2 AndAlso p(0).Tipo = "p"c AndAlso p(1).Txt = "=", p(0).Txt, "")
+                    Dim v = p.Skip(If(nombre = "", 0, 2)).ToList()
+                    args.Add(New TdsParametro With {.Nombre = nombre, .Valor = If(v.Count = 1 AndAlso v(0).Tipo = "w"c AndAlso Not v(0).Es("NULL"), v(0).Txt, Escalar(v))})
+                Next
+                Procedimiento(t(k).Txt, args) : Hecho(0, -1) : Return
+            Case "SELECT"
+                If segunda.StartsWith("@") AndAlso t.Count > 2 AndAlso t(2).Txt = "=" Then Asignar(t) : Hecho(0, -1) : Return
         End Select
+        If palabra = "DROP" AndAlso (segunda = "PROC" OrElse segunda = "PROCEDURE") Then
+            Dim nombre = t(If(t.Count > 4 AndAlso t(3).Txt = ".", 4, 2)).Txt
+            If Cuerpo(nombre) Is Nothing Then Throw New SqlError(3701, "Cannot drop the procedure '" & nombre & "', because it does not exist or you do not have permission.")
+            Using c As New SqliteCommand("DELETE FROM TSPROC WHERE TSProc_Nom = @tsnom", cn)
+                c.Parameters.Add(New SqliteParameter("@tsnom", nombre)) : c.ExecuteNonQuery()
+            End Using
+            Hecho(0, -1) : Return
+        End If
         If segunda = "DATABASE" AndAlso (palabra = "CREATE" OrElse palabra = "DROP") Then
             Dim archivo = Archivo_(t(2).Txt), existe = File.Exists(archivo)
             If palabra = "CREATE" AndAlso existe Then Throw New SqlError(1801, "Database '" & t(2).Txt & "' already exists.")
@@ -320,19 +358,161 @@ Public Class Sesion
         If sqls.Count = 0 Then Hecho(0, -1)
     End Sub
 
-    Private Sub Procedimiento(nombre As String, args As List(Of Object))
+    Private Sub Procedimiento(nombre As String, args As List(Of TdsParametro))
         Select Case nombre.ToLowerInvariant()
             Case "sp_password"
-                If Not String.Equals(If(args(0) Is DBNull.Value, "", CStr(args(0))), Server.Clave) Then
+                If Not String.Equals(If(args(0).Valor Is DBNull.Value, "", CStr(args(0).Valor)), Server.Clave) Then
                     Throw New SqlError(15211, "Old (current) password incorrect for user. The password was not changed.")
                 End If
-                Server.Clave = CStr(args(1))
-            Case "sp_attach_db" : Asegurar(CStr(args(0)))
+                Server.Clave = CStr(args(1).Valor)
+            Case "sp_attach_db" : Asegurar(CStr(args(0).Valor))
             Case "sp_detach_db"
-                If Not File.Exists(Archivo_(CStr(args(0)))) Then Throw New SqlError(15010, "The database '" & CStr(args(0)) & "' does not exist.")
-            Case Else : Throw New SqlError(2812, "Could not find stored procedure '" & nombre & "'.")
+                If Not File.Exists(Archivo_(CStr(args(0).Valor))) Then Throw New SqlError(15010, "The database '" & CStr(args(0).Valor) & "' does not exist.")
+            Case Else : Propio(nombre, args)
         End Select
     End Sub
+
+    ' ---- the catalog's own procedures ----
+    Private Sub CrearProc(t As List(Of Tok))
+        Dim i = If(t.Count > 4 AndAlso t(3).Txt = ".", 4, 2), a = t.FindIndex(i, Function(x) x.Es("AS"))
+        If a < 0 Then Throw New SqlError(102, "Incorrect syntax near '" & t(i).Txt & "'.")
+        Dim lista = t.Skip(i + 1).Take(a - i - 1).ToList()
+        If lista.Count > 0 AndAlso lista(0).Txt = "(" Then lista = lista.Skip(1).Take(lista.Count - 2).ToList()
+        Dim existe = Cuerpo(t(i).Txt) IsNot Nothing
+        If t(0).Es("CREATE") AndAlso existe Then Throw New SqlError(2714, "There is already an object named '" & t(i).Txt & "' in the database.")
+        If t(0).Es("ALTER") AndAlso Not existe Then Throw New SqlError(208, "Invalid object name '" & t(i).Txt & "'.")
+        Using c As New SqliteCommand("CREATE TABLE IF NOT EXISTS TSPROC (TSProc_Nom TEXT PRIMARY KEY COLLATE NOCASE, TSProc_Par TEXT, TSProc_Cuerpo TEXT);" &
+                                     "INSERT OR REPLACE INTO TSPROC VALUES (@tsnom, @tspar, @tscue)", cn)
+            c.Parameters.Add(New SqliteParameter("@tsnom", t(i).Txt))
+            c.Parameters.Add(New SqliteParameter("@tspar", Texto(lista)))
+            c.Parameters.Add(New SqliteParameter("@tscue", Texto(t.Skip(a + 1))))
+            c.ExecuteNonQuery()
+        End Using
+        Hecho(0, -1)
+    End Sub
+
+    ' The stored parameter list and body of a procedure, or Nothing.
+    Private Function Cuerpo(nombre As String) As String()
+        Using c As New SqliteCommand("SELECT name FROM main.sqlite_master WHERE name = 'TSPROC'", cn)
+            If c.ExecuteScalar() Is Nothing Then Return Nothing
+        End Using
+        Using c As New SqliteCommand("SELECT TSProc_Par, TSProc_Cuerpo FROM TSPROC WHERE TSProc_Nom = @tsnom", cn)
+            c.Parameters.Add(New SqliteParameter("@tsnom", nombre))
+            Using rd = c.ExecuteReader()
+                If rd.Read() Then Return {rd.GetString(0), rd.GetString(1)}
+            End Using
+        End Using
+        Return Nothing
+    End Function
+
+    ' "@name type[(n[, m])] ..." -> a variable of that type.
+    Private Shared Function Declarada(d As List(Of Tok)) As TdsParametro
+        Dim k = If(d.Count > 2 AndAlso d(2).Txt = "(", Translate.Cierre(d, 2) + 1, 2)
+        Dim v As New TdsParametro With {.Nombre = d(0).Txt, .Tipo = Texto(d.Skip(1).Take(k - 1)), .Valor = DBNull.Value}
+        v.EsTexto = {"char", "varchar", "nchar", "nvarchar", "text"}.Contains(Regex.Match(v.Tipo.ToLowerInvariant(), "^\w*").Value)
+        Return v
+    End Function
+
+    ' Runs the body with its parameters (by position, by @name, or their defaults) as its variables.
+    Private Sub Propio(nombre As String, args As List(Of TdsParametro))
+        Dim p = Cuerpo(nombre)
+        If p Is Nothing Then Throw New SqlError(2812, "Could not find stored procedure '" & nombre & "'.")
+        Dim vars As New Dictionary(Of String, TdsParametro)(StringComparer.OrdinalIgnoreCase), n = 0
+        Dim posicionales = args.Where(Function(a) String.IsNullOrEmpty(a.Nombre)).ToList()
+        For Each d In Comas(Translate.Lexico(p(0)))
+            Dim v = Declarada(d), k = d.FindIndex(Function(x) x.Txt = "=")
+            Dim dado = args.FirstOrDefault(Function(a) String.Equals(a.Nombre, v.Nombre, StringComparison.OrdinalIgnoreCase))
+            If dado Is Nothing AndAlso n < posicionales.Count Then dado = posicionales(n)
+            n += 1
+            If dado IsNot Nothing Then
+                v.Valor = Convertir(dado.Valor, v.Tipo)
+            ElseIf k > 0 Then
+                v.Valor = Convertir(Escalar(d.Skip(k + 1).TakeWhile(Function(x) Not x.Es("OUTPUT", "OUT")).ToList()), v.Tipo)
+            Else
+                Throw New SqlError(201, "Procedure or function '" & nombre & "' expects parameter '" & v.Nombre & "', which was not supplied.")
+            End If
+            vars(v.Nombre) = v
+        Next
+        If posicionales.Count > n Then Throw New SqlError(8144, "Procedure or function " & nombre & " has too many arguments specified.")
+        Dim antes = parametros
+        parametros = vars : enProc += 1
+        Try
+            Lista(Translate.Analizar(Translate.Lexico(p(1))))
+        Finally
+            parametros = antes : enProc -= 1
+        End Try
+    End Sub
+
+    Private Function Variable(nombre As String) As TdsParametro
+        Dim v As TdsParametro = Nothing
+        If parametros.TryGetValue(nombre, v) Then Return v
+        Throw New SqlError(137, "Must declare the scalar variable """ & nombre & """.")
+    End Function
+
+    ' The value of a T-SQL expression (with the session's variables).
+    Private Function Escalar(e As List(Of Tok)) As Object
+        Dim t = New List(Of Tok) From {New Tok("w"c, "SELECT")}
+        t.AddRange(e)
+        Using c = Comando(Translate.Traducir(t, Me)(0))
+            Dim r = c.ExecuteScalar()
+            Return If(r Is Nothing, DBNull.Value, r)
+        End Using
+    End Function
+
+    ' SELECT @a = expr, @b = expr FROM ...: the variables take the values of the last row (none: unchanged).
+    Private Sub Asignar(t As List(Of Tok))
+        Dim fin = t.FindIndex(Function(x) x.Es("FROM")), destinos As New List(Of TdsParametro)
+        Dim s = New List(Of Tok) From {t(0)}
+        For Each p In Comas(t.Skip(1).Take(If(fin < 0, t.Count, fin) - 1))
+            destinos.Add(Variable(p(0).Txt))
+            If s.Count > 1 Then s.Add(New Tok("o"c, ","))
+            s.AddRange(p.Skip(2))
+        Next
+        If fin > 0 Then s.AddRange(t.Skip(fin))
+        Using c = Comando(Translate.Traducir(s, Me)(0)), rd = c.ExecuteReader()
+            While rd.Read()
+                For i = 0 To destinos.Count - 1
+                    destinos(i).Valor = Convertir(rd.GetValue(i), destinos(i).Tipo)
+                Next
+            End While
+        End Using
+    End Sub
+
+    ' A value as the declared type takes it (SQL Server's implicit conversion).
+    Private Shared Function Convertir(v As Object, tipo As String) As Object
+        If v Is Nothing OrElse v Is DBNull.Value Then Return DBNull.Value
+        Dim m = Regex.Match(tipo.ToLowerInvariant(), "^(\w+)\s*(?:\(\s*(\d+))?"), f As DateTime, d As Double
+        Dim texto = If(TypeOf v Is DateTime, Fechas.Iso(CDate(v)), Convert.ToString(v, CultureInfo.InvariantCulture))
+        Select Case m.Groups(1).Value
+            Case "int", "smallint", "tinyint", "bigint", "bit", "decimal", "numeric", "money", "smallmoney", "float", "real"
+                If TypeOf v Is Boolean Then Return If(CBool(v), 1L, 0L)
+                If Not Double.TryParse(texto.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then
+                    Throw New SqlError(8114, "Error converting data type varchar to " & m.Groups(1).Value & ".")
+                End If
+                If m.Groups(1).Value.Contains("int") OrElse m.Groups(1).Value = "bit" Then Return CLng(Math.Truncate(d))
+                Return d
+            Case "datetime", "smalldatetime", "date", "datetime2"
+                If Not AFecha(v, f) Then Throw New SqlError(241, "Conversion failed when converting date and/or time from character string.")
+                Return Fechas.Iso(f)
+            Case "char", "varchar", "nchar", "nvarchar"
+                Dim n = If(m.Groups(2).Success, CInt(m.Groups(2).Value), 1)
+                Return If(texto.Length > n, texto.Substring(0, n), texto)
+            Case Else : Return v
+        End Select
+    End Function
+
+    ' Splits tokens at their top-level commas.
+    Private Shared Function Comas(t As IEnumerable(Of Tok)) As List(Of List(Of Tok))
+        Dim r As New List(Of List(Of Tok)), actual As New List(Of Tok), prof = 0
+        For Each x In t
+            If x.Txt = "(" Then prof += 1
+            If x.Txt = ")" Then prof -= 1
+            If prof = 0 AndAlso x.Txt = "," Then r.Add(actual) : actual = New List(Of Tok) : Continue For
+            actual.Add(x)
+        Next
+        If actual.Count > 0 Then r.Add(actual)
+        Return r
+    End Function
 
     Private Function Comando(sql As String) As SqliteCommand
         Dim c As New SqliteCommand(sql, cn)
@@ -344,7 +524,7 @@ Public Class Sesion
 
     Private Sub Hecho(estado As Integer, filas As Long, Optional cmd As Integer = 0)
         If tds Is Nothing Then Return
-        tds.Done(If(enRpc, &HFF, &HFD), 1 Or estado Or If(filas >= 0, &H10, 0), cmd, Math.Max(filas, 0))
+        tds.Done(If(enRpc OrElse enProc > 0, &HFF, &HFD), 1 Or estado Or If(filas >= 0, &H10, 0), cmd, Math.Max(filas, 0))
     End Sub
 
     Private Sub Ejecutar(sql As String, palabra As String)

@@ -20,6 +20,7 @@ Public Class TdsParametro
     Public Nombre As String
     Public Valor As Object       ' Long, Double, String, DateTime, Byte() or DBNull
     Public EsTexto As Boolean
+    Public Tipo As String        ' declared T-SQL type of a procedure's parameter or local variable
 End Class
 
 Public Class Tds

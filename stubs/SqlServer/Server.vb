@@ -5,9 +5,9 @@
 ' parameters, ATTENTION; the T-SQL the program sends (see Translate.vb); USE, CREATE/DROP DATABASE,
 ' sp_attach_db/sp_detach_db, sp_password, DBCC (no-op), master..sysprocesses (empty); SQL Server error
 ' numbers (208, 207, 2627, 102 ...). Catalogs named Lic* and the licence tables are refused always.
-' Stored procedures: CREATE/ALTER/DROP PROCEDURE (kept in the catalog's table TSPROC: name, parameter list,
+' Stored procedures: CREATE/DROP PROCEDURE (kept in the catalog's table TSPROC: name, parameter list,
 ' body), run by EXEC[UTE] name arg, ... / @p = arg and by RPC name, the body with its parameters bound to
-' their declared types, DECLARE/SET/SELECT @v = ..., IF/ELSE; its results go back as DONEINPROC/DONEPROC.
+' their declared types, DECLARE/SET/SELECT @v = ..., IF/ELSE; its statements answer with DONEINPROC.
 ' Not handled: transactions through SqlTransaction (the program uses none), MARS, encryption, OUTPUT
 ' parameters, RETURN, the year-end close's copy of .MDF files (sp_attach_db only opens or creates the catalog).
 ' Usage: mono SqlServer.exe [--port 1433] --password <sa> [--data <folder>] [--schema <folder>] [--create <Catalog>]
@@ -245,7 +245,7 @@ Public Class Sesion
         Dim conError = False
         Try
             Dim toks = Translate.Lexico(sql)
-            If toks.Count > 2 AndAlso toks(0).Es("CREATE", "ALTER") AndAlso toks(1).Es("PROC", "PROCEDURE") Then
+            If toks.Count > 2 AndAlso toks(0).Es("CREATE") AndAlso toks(1).Es("PROC", "PROCEDURE") Then
                 CrearProc(toks)
             Else
                 Lista(Translate.Analizar(toks))
@@ -378,11 +378,9 @@ Public Class Sesion
         If a < 0 Then Throw New SqlError(102, "Incorrect syntax near '" & t(i).Txt & "'.")
         Dim lista = t.Skip(i + 1).Take(a - i - 1).ToList()
         If lista.Count > 0 AndAlso lista(0).Txt = "(" Then lista = lista.Skip(1).Take(lista.Count - 2).ToList()
-        Dim existe = Cuerpo(t(i).Txt) IsNot Nothing
-        If t(0).Es("CREATE") AndAlso existe Then Throw New SqlError(2714, "There is already an object named '" & t(i).Txt & "' in the database.")
-        If t(0).Es("ALTER") AndAlso Not existe Then Throw New SqlError(208, "Invalid object name '" & t(i).Txt & "'.")
+        If Cuerpo(t(i).Txt) IsNot Nothing Then Throw New SqlError(2714, "There is already an object named '" & t(i).Txt & "' in the database.")
         Using c As New SqliteCommand("CREATE TABLE IF NOT EXISTS TSPROC (TSProc_Nom TEXT PRIMARY KEY COLLATE NOCASE, TSProc_Par TEXT, TSProc_Cuerpo TEXT);" &
-                                     "INSERT OR REPLACE INTO TSPROC VALUES (@tsnom, @tspar, @tscue)", cn)
+                                     "INSERT INTO TSPROC VALUES (@tsnom, @tspar, @tscue)", cn)
             c.Parameters.Add(New SqliteParameter("@tsnom", t(i).Txt))
             c.Parameters.Add(New SqliteParameter("@tspar", Texto(lista)))
             c.Parameters.Add(New SqliteParameter("@tscue", Texto(t.Skip(a + 1))))

@@ -527,10 +527,11 @@ Partial Public Class frmFac_Facturar
         ' Enviar Documento Electrónico
 
         bolInter = False
+        strPdf = mPathPdf & mFeSer & mFac & " " & mFec & " " & mCli & ".pdf"
 
         If chkPdf.Checked Or chkXml.Checked Then
             frmEnviando.Show("Enviando Email...")
-            Call New frmFac_ManEmail2().Enviar_Email()
+            bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, IIf(chkPdf.Checked, strPdf, strDocXml), IIf(chkPdf.Checked And chkXml.Checked, strDocXml, ""))
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _
@@ -546,7 +547,7 @@ Partial Public Class frmFac_Facturar
 
         If Mid(modVecFac, 109, 1) = "1" Then
             frmEnviando.Show("Enviando Email...")
-            Call New frmFac_ManEmail2().Enviar_Email2()
+            bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf, strArch)
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _

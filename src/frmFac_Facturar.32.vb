@@ -1013,15 +1013,16 @@ Partial Public Class frmFac_Facturar
             End Try
         End If
 
-        ' bolInter stays False unless Enviar_Email sets it. If a send box is ticked but strEmail1
+        ' bolInter stays False unless the mail goes out. If a send box is ticked but strEmail1
         ' is empty, the internet-problem message is shown.
         bolInter = False
+        strPdf = mPathPdf & mFeSer & mFac & " " & mFec & " " & mCli & ".pdf"
         If chkPdf.Checked = True Or chkXml.Checked = True Then
             Call frmEnviando.Show("Enviando Email...")
 
             If strEmail1 <> "" Then
                 bolInter = False
-                Call New frmFac_ManEmail2().Enviar_Email()
+                bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, IIf(chkPdf.Checked, strPdf, strDocXml), IIf(chkPdf.Checked And chkXml.Checked, strDocXml, ""))
             End If
             mMsgEmi = mMsgEmi.Trim
 
@@ -1059,7 +1060,7 @@ Partial Public Class frmFac_Facturar
             ' The flag at position 109 sends a second mail through Enviar_Email2, and this happens
             ' even without strEmail1.
             Call frmEnviando.Show("Enviando Email...")
-            Call New frmFac_ManEmail2().Enviar_Email2()
+            bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf, strArch)
             If bolInter = False Then
                 Beep()
                 MessageBox.Show("Hay problemas con el internet." & Chr(13) & _
@@ -1079,7 +1080,7 @@ Partial Public Class frmFac_Facturar
         If strEmail1 <> "" Then
             If Mid(modVecFac, 92, 1) = "1" Then
                 Call frmEnviando.Show("Enviando Email...")
-                Call New frmFac_ManEmail2().Enviar_Email2()
+                bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf, strArch)
                 If bolInter = False Then
                     Beep()
                     MessageBox.Show("Hay problemas con el internet." & Chr(13) & _

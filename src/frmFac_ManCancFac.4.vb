@@ -379,7 +379,7 @@ Partial Public Class frmFac_ManCancFac
                                 Dim frmMan As frmFac_ManEnviando
                                 frmMan = New frmFac_ManEnviando
                                 frmMan.Show("Enviando Email...")
-                                Enviar_Email()
+                                bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf2)
                                 If bolInter = False Then
                                     Beep()
                                     MessageBox.Show("Hay problemas con el internet." & Chr(13) & _

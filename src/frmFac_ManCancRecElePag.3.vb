@@ -488,7 +488,7 @@ Partial Public Class frmFac_ManCancRecElePag
                     If Mid$(modVecFac, 59, 1) = "1" Or Mid$(modVecFac, 60, 1) = "1" Then
                         Dim sender As New frmFac_ManEnviando
                         sender.Show("Enviando Email...")
-                        Call Enviar_Email()
+                        bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf2)
                         If bolInter = False Then
                             Beep()
                             MessageBox.Show("Hay problemas con el internet." & Chr(13) & "No se envió el correo electrónico.", "Correo electrónico no enviado...", MessageBoxButtons.OK, MessageBoxIcon.Information)

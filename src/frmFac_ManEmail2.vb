@@ -177,6 +177,7 @@ Public Class frmFac_ManEmail2
             End With
 
             smtpserver.Send(msgCorreo)
+            bolEnviado = True
             msgCorreo.Attachments.Dispose()
 
         Catch ex As Exception
@@ -233,6 +234,7 @@ Public Class frmFac_ManEmail2
             End With
 
             smtpserver.Send(msgCorreo)
+            bolEnviado = True
             ' Disposing the collection disposes each attachment, which releases the PDF and CSV
             ' files.
             msgCorreo.Attachments.Dispose()
@@ -286,6 +288,19 @@ Public Class frmFac_ManEmail2
         Cursor.Current = Cursors.Default
     End Sub
 
+
+    ' Entry point for the forms that mail what they just issued: fills this form's fields and sends
+    ' one attachment through Enviar_Email, or two through Enviar_Email2; True once the server took it.
+    Friend bolEnviado As Boolean
+    Friend Shared Function Enviar_Correo(ByVal strPara As String, ByVal strCopia As String, ByVal strAsu As String, ByVal strMsg As String, ByVal strAdj As String, Optional ByVal strAdj2 As String = "") As Boolean
+        Using frm As New frmFac_ManEmail2
+            frm.txtPara.Text = strPara : frm.txtCopia.Text = strCopia
+            frm.txtAsunto.Text = strAsu : frm.txtMensaje.Text = strMsg
+            frm.lblPdf.Text = strAdj : frm.lblCsv.Text = strAdj2
+            If Len(strAdj2) > 0 Then frm.Enviar_Email2() Else frm.Enviar_Email()
+            Return frm.bolEnviado
+        End Using
+    End Function
 
     Private Sub Leer_Prv()
         Try

@@ -291,10 +291,10 @@ Partial Public Class frmFac_RecElePago
             ' mRe is 1 only while the report dialog is open.
             frmImpFactura.ShowDialog()
             Module1.mRe = 0
-            ' This is reset first, so only Enviar_Email can mark the send as successful.
+            ' This is reset first, so only the sent mail (Enviar_Correo) marks the send as successful.
             bolInter = False
             If Len(strEmail1.Trim) > 0 Then
-                Enviar_Email()
+                bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, mPathPdfRe & mFeSer & mFac & " " & mFec & " " & mCli & ".pdf", strDocXml)
                 If Not bolInter Then
                     Beep()
                     MessageBox.Show("Hay problemas con el internet." & vbCr & "No se envió el correo electrónico.", "Correo electrónico no enviado...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

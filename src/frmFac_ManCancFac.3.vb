@@ -247,7 +247,7 @@ Partial Public Class frmFac_ManCancFac
 
     Private Sub grdDoc_Click(ByVal sender As Object, _
                              ByVal e As System.EventArgs) _
-                             Handles grdDoc.Click, grdCdx.DoubleClick
+                             Handles grdDoc.Click, grdDoc.DoubleClick
         If grdDoc.CurrentRowIndex <> -1 Then
             ' Picking a row from the list leaves previous-year mode first, so the row is read from
             ' the current-year database.

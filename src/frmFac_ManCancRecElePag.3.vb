@@ -231,7 +231,7 @@ Partial Public Class frmFac_ManCancRecElePag
     End Sub
 
 
-    Private Sub grdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCdx.DoubleClick, grdDoc.Click
+    Private Sub grdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick, grdDoc.Click
         If grdDoc.CurrentRowIndex <> -1 Then
             ' Picking a row from the list leaves previous-year mode first, so Exhibe_Factura reads
             ' the current database.

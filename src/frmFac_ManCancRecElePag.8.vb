@@ -59,7 +59,7 @@ Partial Public Class frmFac_ManCancRecElePag
         Exhibe_Factura()
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         Beep()
         strPsw = InputBox("", "Clave de acceso para cerrar...")
         ' Exact, case-sensitive match on the InputBox text. Cancel returns "", which fails.

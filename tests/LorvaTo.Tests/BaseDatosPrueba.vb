@@ -55,18 +55,19 @@ Friend Module BaseDatosPrueba
 End Module
 
 ''' <summary>
-''' Runs an action that may show message boxes: each one is answered (closed) as it appears, and its
-''' text is returned, so a test reads what the program told the user.
+''' Runs an action that may show message boxes: each one is answered as it appears (its strBoton button
+''' clicked when it has one, else closed), and its text is returned, so a test reads what the program told the user.
 ''' </summary>
 Friend Module MensajesPrueba
-    Friend Function Responder(ByVal accion As Action) As List(Of String)
+    Friend Function Responder(ByVal accion As Action, Optional ByVal strBoton As String = Nothing) As List(Of String)
         Dim lstTextos As New List(Of String)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                      If frm.GetType().Name = "MessageBoxForm" Then
                                          lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
-                                         frm.Close()
+                                         Dim btn = frm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = strBoton)
+                                         If btn Is Nothing Then frm.Close() Else btn.PerformClick()
                                      End If
                                  Next
                              End Sub

@@ -1,0 +1,41 @@
+Imports System.IO
+
+Partial Public Class CancelacionTests
+    ''' <summary>An issued invoice as Facturar saves it: OpeDoc header, one OpeMov line, the receivable in CxcDoc/CxcCdx.</summary>
+    Private Shared Sub Facturar(ByVal strCve As String, ByVal strFac As String, ByVal strUuid As String)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Ema, OpeCli_Num, OpeCli_Mun) VALUES ('00001', 'XAXX010101000', 'CLIENTE UNO SA', 'REFORMA', 'CENTRO', '', '06000', '', '10', 'CUAUHTEMOC')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('INS001', 'SERVICIO', 'PZA', '01')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Ald, OpeDoc_Fec, OpeDoc_Dsc, OpeDoc_Tca, OpeDoc_Ies, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon, OpeDoc_Tiv, OpeDoc_Pol, " &
+                 "OpeDoc_FeFec, OpeDoc_FeNumApr, OpeDoc_FeAnoApr, OpeDoc_FeSer, OpeDoc_FeImp, OpeDoc_FeSta, OpeDoc_Uuid, OpeDoc_SubTot, OpeDoc_TipFac) " &
+                 "VALUES (@p0, 'F', '00001', @p1, 'CLIENTE UNO SA', '001', '000', '20260302', 0, 1, 0, 16, 160, '0', '01', '', '2026-03-02T10:00:00', '12345', '2026', 'A', 1000, '1', @p2, 1000, '0')", strCve, strFac, strUuid)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES (@p0, 'INS001', 1, 1000, 0, 160, 0, '')", strCve)
+        Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcDoc VALUES (@p0, @p1, '01', '00001', 'CLIENTE UNO SA', 1160, 0, '20260302', '20260302', 1, '01', '', 'FAC', 0)", strCve, strFac)
+        Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcCdx VALUES (@p0, @p1, '01', '00001', 'CLIENTE UNO SA', '0', 1160, 0, '20260302', '20260302', @p2, 1, '01', '', '', 0)", strCve, strFac, "F/" & strFac & "/01")
+        modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz" : modMesOpe = "3" : mFeSer = "A"
+        mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
+    End Sub
+
+    <Fact>
+    Public Sub ReprintWithXmlRebuildsTheSealOverTheInvoice()
+        Conectar()
+        Facturar("REIM-1", "00000127", "")
+        ' CFD (flag 56) not stamped (flag 64 off): the reprint rebuilds the cadena, the seal and the XML.
+        modVecFac = StrDup(55, "0") & "1" & StrDup(64, "0") : modTip = 0 : mSta = "0"
+        modRfc = "EKU9003173C9" : modNombreEmpresa = "EMPRESA PRUEBA" : modDom = "JUAREZ" : modNum = "1" : modCol = "CENTRO" : modCiu = "MONTERREY"
+        modMun = "MONTERREY" : modEdo = "NUEVO LEON" : modPai = "MEXICO" : modCodPos = "64000"
+        mPathCfd = Path.Combine(Path.GetTempPath(), "cfd" & Guid.NewGuid.ToString("N")) & "/"
+        Directory.CreateDirectory(mPathCfd)
+        Using frm As New frmFac_ReimprimeFactura
+            frm.Show()
+            frm.txtFactura.Text = "00000127"
+            frm.chkXml.Checked = True : frm.chkNoImp.Checked = True
+            Assert.Contains(Responder(Sub() frm.ImprimirToolStripButton.PerformClick(), "Yes"), Function(m) m.Contains("Documento XML creado"))
+        End Using
+        Dim row = Ejecutar(modstrcnnBDOpe, "SELECT OpeDoc_FeCadOri, OpeDoc_FeSelDig FROM OpeDoc WHERE OpeDoc_Cve = 'REIM-1'").Rows(0)
+        Assert.StartsWith("||2.0|A|127|2026-03-02T10:00:00|12345|2026|ingreso|PAGO EN UNA SOLA EXHIBICION|1000.00|1160.00|EKU9003173C9|", CStr(row(0)))
+        Assert.Equal(LorvaTo.CFD.CryptoCFD.Cifrar(mFeRutSel, New Text.StringBuilder(mFeSelPsw), CStr(row(0))), CStr(row(1)))
+        Dim xml = XDocument.Load(Path.Combine(mPathCfd, "A00000127 02-03-2026 CLIENTE UNO SA.xml"))
+        Assert.Equal(CStr(row(1)), xml.Root.Attribute("sello").Value)
+    End Sub
+End Class

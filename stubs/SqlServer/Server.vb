@@ -34,6 +34,13 @@ Public Module Server
                 Case "--create" : crear = args(i + 1)
             End Select
         Next
+        ' --stdin: ends when standard input closes, i.e. when the process that started it has gone.
+        If args.Contains("--stdin") Then
+            Call New Thread(Sub()
+                                Console.In.ReadToEnd()
+                                Environment.Exit(0)
+                            End Sub) With {.IsBackground = True}.Start()
+        End If
         Directory.CreateDirectory(Datos)
         For Each f In {GetType(ColTSCI), GetType(ColTSDATE), GetType(FnLike), GetType(FnLen), GetType(FnGetDate), GetType(FnMonth),
                        GetType(FnYear), GetType(FnDay), GetType(FnDateDiff), GetType(FnDateAdd), GetType(FnLeft),

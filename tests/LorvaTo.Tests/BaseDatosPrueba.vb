@@ -9,6 +9,7 @@ Imports System.Net.Sockets
 ''' </summary>
 Friend Module BaseDatosPrueba
     Private prcServidor As Process
+    Private strServidor As String
 
     Friend Sub Conectar(Optional ByVal strAno As String = "2026")
         If prcServidor Is Nothing Then
@@ -17,10 +18,11 @@ Friend Module BaseDatosPrueba
             lsnPuerto.Start() : Dim intPuerto = CType(lsnPuerto.LocalEndpoint, IPEndPoint).Port : lsnPuerto.Stop()
             Dim strDatos = Path.Combine(Path.GetTempPath(), "LorvaToPruebas" & intPuerto)
             Dim inf As New ProcessStartInfo("mono", String.Join(" ", """" & Path.Combine(strRaiz, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe") & """",
-                "--port", intPuerto, "--password", "Prueba.1", "--data", """" & strDatos & """", "--schema", """" & Path.Combine(strRaiz, "src", "BD") & """"))
-            inf.UseShellExecute = False
+                "--port", intPuerto, "--password", "Prueba.1", "--data", """" & strDatos & """", "--schema", """" & Path.Combine(strRaiz, "src", "BD") & """", "--stdin"))
+            ' The stand-in ends when its standard input closes, that is when the test run ends.
+            inf.UseShellExecute = False : inf.RedirectStandardInput = True : inf.RedirectStandardOutput = True : inf.RedirectStandardError = True
             prcServidor = Process.Start(inf)
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not prcServidor.HasExited Then prcServidor.Kill()
+            prcServidor.BeginOutputReadLine() : prcServidor.BeginErrorReadLine()
             For intI = 1 To 100
                 Try
                     Using cli As New TcpClient("127.0.0.1", intPuerto)
@@ -30,8 +32,9 @@ Friend Module BaseDatosPrueba
                     Threading.Thread.Sleep(100)
                 End Try
             Next
-            modSvrSql = "127.0.0.1," & intPuerto : modPswSql = "Prueba.1"
+            strServidor = "127.0.0.1," & intPuerto
         End If
+        modSvrSql = strServidor : modPswSql = "Prueba.1"
         Dim strBase = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog="
         modstrBDSEG = "BDSeg" : modstrCnnBDSEG = strBase & modstrBDSEG & ";POOLING=FALSE"
         modstrBDPol = "BDPol" : modstrcnnBDPol = strBase & modstrBDPol & ";POOLING=FALSE"

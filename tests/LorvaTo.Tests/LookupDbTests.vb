@@ -1,0 +1,118 @@
+Imports System.Reflection
+
+Public Class LookupDbTests
+    Private Shared Sub Tecla(ByVal ctlDes As Control, ByVal keyTec As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlDes, New Object() {New KeyEventArgs(keyTec)})
+    End Sub
+
+    Private Shared Sub Clientes()
+        Conectar()
+        modStaRep = 0 : modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA"
+        For Each strCli In {"LK001|LOOKUP ALFA SA", "LK002|LOOKUP BETA SC"}
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = @p0) INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES (@p0, 'XAXX010101000', @p1)", strCli.Split("|"c))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EnterOnTheGridPicksTheFilteredClient()
+        Clientes()
+        modClaveCli = "ANTES"
+        Using frm As New frmFac_ConsultaClientes
+            frm.Show()
+            frm.txtNombre.Text = "beta"
+            Assert.Equal("1", frm.lblReg.Text)
+            Tecla(frm.grdCat, Keys.Return)
+            Assert.False(frm.Visible)
+            Assert.Equal("LK002", modClaveCli)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickPicksNumberDateAndOfficeOfTheCustomsEntry()
+        Conectar()
+        modStaRep = 0
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpePed WHERE OpePed_Ped LIKE 'LKPED%'")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpePed (OpePed_Ped, OpePed_Fec, OpePed_Adu) VALUES ('LKPED-1', '20260301', 'VERACRUZ')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpePed (OpePed_Ped, OpePed_Fec, OpePed_Adu) VALUES ('LKPED-2', '20260402', 'MANZANILLO')")
+        Using frm As New frmFac_ConsultarPedimentos
+            frm.Show()
+            frm.txtNombre.Text = "LKPED"
+            frm.grdCat.CurrentCell = frm.grdCat.Rows(1).Cells(0)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCat, New Object() {New DataGridViewCellEventArgs(0, 1)})
+            Assert.False(frm.Visible)
+        End Using
+        Assert.Equal({"LKPED-2", "MANZANILLO"}, {modClavePedimento, modAdu})
+        Assert.Equal(New Date(2026, 4, 2), modFechaPed)
+    End Sub
+
+    ''' <summary>The viewer's page grid, which shows the data table of the report it holds.</summary>
+    Private Shared Function Rejilla(ByVal ctl As Control) As DataGridView
+        If TypeOf ctl Is DataGridView Then Return ctl
+        Return ctl.Controls.Cast(Of Control).Select(Function(c) Rejilla(c)).FirstOrDefault(Function(g) g IsNot Nothing)
+    End Function
+
+    <Fact>
+    Public Sub CatalogReportCarriesTheRowsOfTheTable()
+        Clientes()
+        modStaRep = 1
+        Dim datRep As DataTable = Nothing
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frmRep = Application.OpenForms.OfType(Of frmFac_ImpReportes).FirstOrDefault()
+                                 If frmRep Is Nothing Then Exit Sub
+                                 datRep = CType(Rejilla(frmRep.CrystalReportViewer1).DataSource, DataTable)
+                                 frmRep.Close()
+                             End Sub
+        Try
+            Using frm As New frmFac_ConsultaClientes
+                frm.Show()
+                tmr.Start()
+                Assert.Empty(Responder(Sub() frm.ImprimirToolStripButton.PerformClick()))
+            End Using
+        Finally
+            tmr.Stop()
+            modStaRep = 0
+        End Try
+        Dim lstTabla = Ejecutar(modstrcnnBDOpe, "SELECT OpeCli_Cve FROM OpeCli ORDER BY OpeCli_Cve").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim)
+        Assert.Equal(lstTabla, datRep.Rows.Cast(Of DataRow).Select(Function(r) r("OpeCli_Cve").ToString.Trim))
+        Assert.Contains("LK002", lstTabla)
+    End Sub
+
+    Private Shared Sub Bitacora()
+        Conectar()
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA"
+        Ejecutar(modstrCnnBDSEG, "DELETE FROM SegSeguridad WHERE SegSeguridad_Fecha < '20210101'")
+        For Each strFec In {"20200101 23:59:59", "20200102 00:00:00", "20200102 12:30:00", "20200103 23:59:59", "20200104 00:00:00"}
+            Ejecutar(modstrCnnBDSEG, "INSERT INTO SegSeguridad (SegSeguridad_Fecha, SegSeguridad_ClaveUsuario, SegSeguridad_NombreUsuario, SegSeguridad_Tipo, SegSeguridad_Actividad) VALUES (@p0, '01', 'PRUEBA', 'A', @p0)", strFec)
+        Next
+    End Sub
+
+    Private Shared Function Actividades(ByVal frm As frmFac_ConsultarSeguridad) As String()
+        Return frm.grdCat.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SegSeguridad_Actividad").Value).Trim).ToArray
+    End Function
+
+    <Fact>
+    Public Sub SecurityLogListsTheDaysOfTheRange()
+        Bitacora()
+        Using frm As New frmFac_ConsultarSeguridad
+            frm.Show()
+            frm.dtpFecIni.Value = New Date(2020, 1, 2)
+            frm.dtpFecFin.Value = New Date(2020, 1, 3)
+            Assert.Equal({"20200102 00:00:00", "20200102 12:30:00", "20200103 23:59:59"}, Actividades(frm))
+            Assert.Equal("3", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletingASecurityRangeRemovesExactlyThoseDays()
+        Bitacora()
+        Using frm As New frmFac_BorrarSeguridad
+            frm.Show()
+            frm.dtpFecIni.Value = New Date(2020, 1, 2)
+            frm.dtpFecFin.Value = New Date(2020, 1, 3)
+            Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes")
+            Assert.Empty(Actividades(frm))
+        End Using
+        Assert.Equal({"20200101 23:59:59", "20200104 00:00:00"}, Ejecutar(modstrCnnBDSEG, "SELECT SegSeguridad_Actividad FROM SegSeguridad WHERE SegSeguridad_Fecha < '20210101' ORDER BY SegSeguridad_Fecha").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+End Class

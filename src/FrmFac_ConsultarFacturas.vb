@@ -9,8 +9,8 @@ Partial Public Class frmFac_ConsultarFacturas
     Private Sub frmCom_ConsultarCompras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Colocar logo
-        clase_ExhibeLogo()
-        PicLogo.Image = clase_imgLogo
+        claExhibeLogo.clase_ExhibeLogo()
+        PicLogo.Image = claExhibeLogo.clase_imgLogo
 
         ' Clears selections left from a previous use of this shared state so they do not prefill
         ' this screen.
@@ -716,7 +716,7 @@ Partial Public Class frmFac_ConsultarFacturas
 
     End Sub
 
-    Private Sub chkUpc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUpc.CheckedChanged
+    Private Sub chkUpc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUpc.CheckedChanged, chkCto.CheckedChanged, chkFacNotCre.CheckedChanged, chkNotCre.CheckedChanged, chkRes.CheckedChanged, chkResCto.CheckedChanged, rad1.CheckedChanged, rad2.CheckedChanged
 
         'Resultado
         If Not bLoad Then
@@ -894,7 +894,7 @@ Partial Public Class frmFac_ConsultarFacturas
 
     End Sub
 
-    Private Sub cmbTipo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTipo.SelectedIndexChanged
+    Private Sub cmbTipo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTipo.SelectedIndexChanged, cmbTip.SelectedIndexChanged, cmbForPag.SelectedIndexChanged
 
         'Resultado
         If Not bLoad Then

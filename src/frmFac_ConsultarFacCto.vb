@@ -353,13 +353,13 @@ Public Class frmFac_ConsultarFacCto
         Select Case cmbTipo.SelectedIndex
             Case 0
                 If chkUpc.Checked Then
-                    strFilTip = "(aTip = " & PreparaStr("F") & PreparaStr("Z") & ")"
+                    strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(aTip = " & PreparaStr("F") & ")"
                 End If
             Case 1
                 If chkUpc.Checked Then
-                    strFilTip = "(aTip = " & PreparaStr("K") & PreparaStr("Z") & ")"
+                    strFilTip = "(aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(aTip = " & PreparaStr("K") & ")"
                 End If
@@ -480,13 +480,13 @@ Public Class frmFac_ConsultarFacCto
         Select Case cmbTipo.SelectedIndex
             Case 0
                 If chkUpc.Checked Then
-                    strFilTip = "(aTip = " & PreparaStr("F") & PreparaStr("Z") & ")"
+                    strFilTip = "(aTip = " & PreparaStr("F") & " OR aTip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(aTip = " & PreparaStr("F") & ")"
                 End If
             Case 1
                 If chkUpc.Checked Then
-                    strFilTip = "(aTip = " & PreparaStr("K") & PreparaStr("Z") & ")"
+                    strFilTip = "(aTip = " & PreparaStr("K") & " OR aTip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(aTip = " & PreparaStr("K") & ")"
                 End If
@@ -574,13 +574,13 @@ Public Class frmFac_ConsultarFacCto
         Select Case cmbTipo.SelectedIndex
             Case 0
                 If chkUpc.Checked Then
-                    strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("F") & PreparaStr("Z") & ")"
+                    strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("F") & " OR OpeDoc.OpeDoc_Tip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("F") & ")"
                 End If
             Case 1
                 If chkUpc.Checked Then
-                    strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("K") & PreparaStr("Z") & ")"
+                    strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("K") & " OR OpeDoc.OpeDoc_Tip = " & PreparaStr("Z") & ")"
                 Else
                     strFilTip = "(OpeDoc.OpeDoc_Tip = " & PreparaStr("K") & ")"
                 End If

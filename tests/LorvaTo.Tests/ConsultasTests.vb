@@ -116,4 +116,18 @@ Public Class ConsultasTests
             Assert.Equal("AUD00001=232.00", Filas(CType(frm.grdCdx.DataSource, DataView)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ServicioSeBuscaPorDescripcionYSeDevuelveSuClave()
+        Ejecutar(modstrcnnBDPol, "INSERT INTO PolSerie (PolSerie_Cve, PolSerie_Ins, PolSerie_Des, PolSerie_Nom) VALUES ('SRV-771', 'INS771', 'MANTENIMIENTO PREVENTIVO', 'CONSULTA 00771')")
+        Ejecutar(modstrcnnBDPol, "INSERT INTO PolSerie (PolSerie_Cve, PolSerie_Ins, PolSerie_Des, PolSerie_Nom) VALUES ('SRV-772', 'INS771', 'INSTALACION', 'CONSULTA 00772')")
+        modStaRep = 0
+        Using frm As New frmFac_ConsultarServicios
+            frm.Show()
+            frm.txtNombre.Text = "preventivo"
+            Assert.Equal("1", frm.lblReg.Text)
+            frm.InsertarToolStripButton.PerformClick()
+        End Using
+        Assert.Equal("SRV-771", modClaveSer)
+    End Sub
 End Class

@@ -187,7 +187,16 @@ Public Module Translate
             End If
         Next
         Nombres(t, e)
-        If t.Count > 1 AndAlso t(0).Es("CREATE") AndAlso t(1).Es("TABLE") Then Return New List(Of String) From {CrearTabla(t, e)}
+        Uniones(t)
+        If t(0).Es("SELECT") Then
+            ' SELECT ... INTO tabla FROM ...: a new table from the query
+            Dim k = t.FindIndex(Function(x) x.Es("INTO", "FROM"))
+            If k > 0 AndAlso t(k).Es("INTO") Then
+                t.InsertRange(0, {New Tok("w"c, "CREATE"), New Tok("w"c, "TABLE"), t(k + 1), New Tok("w"c, "AS")})
+                t.RemoveRange(k + 4, 2)
+            End If
+        End If
+        If t.Count > 1 AndAlso t(0).Es("CREATE") AndAlso t(1).Es("TABLE") AndAlso Not (t.Count > 3 AndAlso t(3).Es("AS")) Then Return New List(Of String) From {CrearTabla(t, e)}
         If t.Count > 2 AndAlso t(0).Es("ALTER") AndAlso t(1).Es("TABLE") Then Return AlterarTabla(t, e)
         If t.Count > 1 AndAlso t(0).Es("CREATE") AndAlso t.Any(Function(x) x.Es("INDEX")) Then Return New List(Of String) From {CrearIndice(t)}
         If t.Count > 2 AndAlso t(0).Es("DROP") AndAlso t(1).Es("INDEX") Then
@@ -202,6 +211,7 @@ Public Module Translate
             For Each c In e.Columnas(t(2).Txt)
                 lista.Add(New Tok("q"c, c)) : lista.Add(New Tok("o"c, ","))
             Next
+            If lista.Count = 1 Then Throw New SqlError(208, "Invalid object name '" & t(2).Txt & "'.")
             lista(lista.Count - 1) = New Tok("o"c, ")")
             t.InsertRange(3, lista)
         End If
@@ -209,6 +219,48 @@ Public Module Translate
         If t(0).Es("INSERT") Then FechasInsert(t, e)
         Return New List(Of String) From {Texto(t)}
     End Function
+
+    ' FROM a JOIN b JOIN c ON x ON y (a join nested in the right side of another): SQLite wants it in parentheses.
+    Private ReadOnly NoAlias As String() = {"ON", "WHERE", "INNER", "LEFT", "RIGHT", "FULL", "JOIN", "CROSS", "OUTER", "GROUP", "ORDER", "HAVING", "UNION", "WITH", "SET"}
+
+    Private Sub Uniones(t As List(Of Tok))
+        Dim i = 0
+        While i < t.Count
+            If t(i).Es("FROM") Then
+                Dim k = i + 1
+                Fuente(t, k, False)
+            End If
+            i += 1
+        End While
+    End Sub
+
+    Private Function EsUnion(t As List(Of Tok), k As Integer) As Boolean
+        Return k < t.Count AndAlso t(k).Es("JOIN", "INNER", "LEFT", "RIGHT", "FULL", "CROSS") AndAlso Not (k + 1 < t.Count AndAlso t(k + 1).Txt = "(")
+    End Function
+
+    ' A table source from k (a name or a (subquery), its alias, its joins); leaves k after it.
+    Private Sub Fuente(t As List(Of Tok), ByRef k As Integer, derecha As Boolean)
+        Dim ini = k, anidada = False
+        If k >= t.Count Then Return
+        If t(k).Txt = "(" Then k = Cierre(t, k) + 1 Else k += 1
+        While k + 1 < t.Count AndAlso t(k).Txt = "." : k += 2 : End While
+        If k < t.Count AndAlso t(k).Es("AS") Then k += 1
+        If k < t.Count AndAlso t(k).EsNombre() AndAlso Not t(k).Es(NoAlias) Then k += 1
+        While EsUnion(t, k)
+            While Not t(k).Es("JOIN") : k += 1 : End While
+            k += 1
+            Fuente(t, k, True)
+            If k < t.Count AndAlso t(k).Es("ON") Then
+                k += 1
+                While k < t.Count AndAlso Not (EsUnion(t, k) OrElse t(k).Es("ON", "WHERE", "GROUP", "ORDER", "HAVING", "UNION") OrElse t(k).Txt = ")" OrElse t(k).Txt = ";")
+                    If t(k).Txt = "(" Then k = Cierre(t, k)
+                    k += 1
+                End While
+            End If
+            anidada = derecha
+        End While
+        If anidada Then t.Insert(k, New Tok("o"c, ")")) : t.Insert(ini, New Tok("o"c, "(")) : k += 2
+    End Sub
 
     ' [x] names, dbo., Catalog..Table, Catalog.dbo.Table, sys.x, INFORMATION_SCHEMA.x.
     Private Sub Nombres(t As List(Of Tok), e As IEsquema)

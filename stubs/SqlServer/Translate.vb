@@ -1,7 +1,8 @@
 ' Stand-in for SQL Server (part of stubs/SqlServer): turns the T-SQL the program sends into SQLite SQL.
 ' Splits a batch into statements (IF [NOT] EXISTS ... BEGIN ... END ELSE ...), rewrites names ([x], dbo.,
 ' Catalog..Table, sys.*, INFORMATION_SCHEMA.*), functions (TOP, ISNULL, LEN, CONVERT/CAST, DATEDIFF,
-' OBJECT_ID, SCOPE_IDENTITY ...), + on strings, date literals, and the DDL (CREATE TABLE/INDEX/VIEW,
+' OBJECT_ID, SCOPE_IDENTITY ...), + on strings, date literals, joins nested in another's right side
+' (a JOIN b JOIN c ON x ON y, put in parentheses), SELECT ... INTO table, and the DDL (CREATE TABLE/INDEX/VIEW,
 ' ALTER TABLE ADD) with column types that keep the declared T-SQL type for the result metadata.
 Imports System.Globalization
 Imports System.Text.RegularExpressions

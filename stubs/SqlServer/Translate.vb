@@ -248,7 +248,7 @@ Public Module Translate
         If k < t.Count AndAlso t(k).Es("AS") Then k += 1
         If k < t.Count AndAlso t(k).EsNombre() AndAlso Not t(k).Es(NoAlias) Then k += 1
         While EsUnion(t, k)
-            While Not t(k).Es("JOIN") : k += 1 : End While
+            While k < t.Count AndAlso Not t(k).Es("JOIN") : k += 1 : End While
             k += 1
             Fuente(t, k, True)
             If k < t.Count AndAlso t(k).Es("ON") Then

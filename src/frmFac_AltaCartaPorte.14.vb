@@ -200,6 +200,18 @@ Partial Public Class frmFac_AltaCartaPorte
             If Not String.IsNullOrEmpty(txtPlaRem2_Tr.Text) Then Grabar_Remolque_Transporte_Bd(2)
         End If
     End Sub
+    Private Sub btnBor_tr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBor_tr.Click
+        Try
+            Using cnn As New SqlConnection(modstrcnnBDOpe), cmd As New SqlCommand("DELETE FROM Cp_Tr WHERE placavm_tr = @placavm_tr", cnn)
+                cmd.Parameters.Add("@placavm_tr", SqlDbType.NVarChar).Value = txtPlaVeh_Tr.Text.Trim()
+                cnn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Inicializa_Tr()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
 #End Region
 
 

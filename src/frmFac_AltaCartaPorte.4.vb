@@ -440,7 +440,7 @@ Partial Public Class frmFac_AltaCartaPorte
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click, ConsultarPaisesToolStripMenuItem1.Click
         Cursor.Current = Cursors.WaitCursor
         Dim Consultar As New frmFac_CatSat
         mTip = 0

@@ -261,7 +261,7 @@ Partial Public Class frmFac_AltaCartaPorte
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ToolStripMenuItem18_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem18.Click
+    Private Sub ToolStripMenuItem18_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem18.Click, ToolStripMenuItem17.Click
         Cursor.Current = Cursors.WaitCursor
 
         Dim frm As New frmFac_CatSat

@@ -1,0 +1,81 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+
+Public Class CartaPorteTests
+    Private Shared strCatalogo As String
+
+    ''' <summary>
+    ''' The OpeCaPo* and OpeCat*_c tables come from Verifica_Version (frmFac_MenuPrincipal, not in the
+    ''' build yet): its own CREATE TABLE texts are run once per catalog.
+    ''' </summary>
+    Private Shared Sub Preparar()
+        Conectar()
+        If strCatalogo = modstrBDOpe Then Return
+        Dim strFuente = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
+        For Each m As Match In Regex.Matches(File.ReadAllText(strFuente), "strNvaTab = ""(CREATE TABLE [^""]+)""")
+            Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+        Next
+        strCatalogo = modstrBDOpe
+    End Sub
+
+    Private Shared Sub Clic(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Renglones(ByVal grd As DataGrid) As Integer
+        Return CType(grd.DataSource, DataTable).Rows.Count
+    End Function
+
+    <Fact>
+    Public Sub CartaPorteWithTwoLocationsAGoodAndAVehicleIsSavedAndReadBack()
+        Preparar()
+        modClaveIns = "1000001"
+        Dim lstMsg = Responder(Sub()
+                                   Using frm As New frmFac_AltaCartaPorte
+                                       frm.Show()
+                                       ' The form's own sample buttons fill each section, as picUb etc. do for the user.
+                                       Clic(frm.picUb) : frm.txtIdeUbi_Ub.Text = "000501" : frm.txtDisRec_Ub.Text = "0" : Clic(frm.btbGra_Ub)
+                                       Clic(frm.picUb) : frm.cmbTipUbi_Ub.SelectedIndex = 1 : Clic(frm.btbGra_Ub)
+                                       frm.txtTipIns.Text = "1" : frm.txtIns.Text = "000001"
+                                       Clic(frm.picMe) : Clic(frm.btnGct_me) : Clic(frm.btnGra_Me)
+                                       Clic(frm.picFt) : Clic(frm.btnGra_ft)
+                                       Clic(frm.picCp) : Clic(frm.picTr)
+                                       Clic(frm.btnSalir)
+                                   End Using
+                               End Sub)
+        Assert.Empty(lstMsg)
+        ' The rows Cp_* keep for the lookups, and what the invoice's CartaPorte complement is built from.
+        Assert.Equal({"000501", "000502"}, Ejecutar(modstrcnnBDOpe, "SELECT id_ub FROM Cp_Ub ORDER BY id_ub").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        Assert.Single(Ejecutar(modstrcnnBDOpe, "SELECT id FROM Cp_Me WHERE clave_me = @p0", "1000001").Rows)
+        Assert.Equal("C2R2", Ejecutar(modstrcnnBDOpe, "SELECT configvehicular_tr FROM Cp_Tr WHERE placavm_tr = @p0", "50132").Rows(0)(0))
+        Assert.Equal({0, 1}, {mdavCdx1(0)("aTipUbi_ub"), mdavCdx1(1)("aTipUbi_ub")})
+        Assert.Equal("21280", mdavCdx1(1)("aCodPos_ub"))
+        Assert.Equal({"1000001", "24131510"}, {mdavCdx2(0)("aIns_me"), mdavCdx2(0)("aCvePro_me")})
+        Assert.Equal({"000501", "000502"}, {mdavCdx5(0)("aIdOri_me"), mdavCdx5(0)("aIdDes_me")})
+        Assert.Equal({"TPAF01", "50132", "C2R2"}, {mTipPerSct_tr, mPlaVeh_tr, mCnfVeh_tr})
+        Assert.Equal(525.5D, mdecDistRec_cp)
+        ' Opened again (as from the invoice) and told it is not a new one, it shows what was captured.
+        Using frm As New frmFac_AltaCartaPorte
+            lstMsg = Responder(Sub() frm.Show())
+            Assert.Contains("Es una nueva carta Porte", lstMsg.Single)
+            Assert.Equal(2, Renglones(frm.grdCdx1))
+            Assert.Equal("50132", frm.txtPlaVeh_Tr.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LocationWithoutPostalCodeIsRefused()
+        Preparar()
+        mdavCdx1 = New DataView : mdavCdx2 = New DataView : mdavCdx3 = New DataView
+        Using frm As New frmFac_AltaCartaPorte
+            frm.Show()
+            Dim intAntes = Renglones(frm.grdCdx1)
+            Clic(frm.picUb) : frm.txtIdeUbi_Ub.Text = "000503" : frm.txtCodPos_Ub.Text = ""
+            Assert.Empty(Responder(Sub() Clic(frm.btbGra_Ub)))
+            Assert.Equal(intAntes, Renglones(frm.grdCdx1))
+            Assert.Equal("000503", frm.txtIdeUbi_Ub.Text)
+            Assert.Empty(Ejecutar(modstrcnnBDOpe, "SELECT id FROM Cp_Ub WHERE id_ub = @p0", "000503").Rows)
+        End Using
+    End Sub
+End Class

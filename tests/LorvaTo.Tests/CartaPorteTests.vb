@@ -62,6 +62,13 @@ Public Class CartaPorteTests
             Assert.Equal(2, Renglones(frm.grdCdx1))
             Assert.Equal("50132", frm.txtPlaVeh_Tr.Text)
         End Using
+        ' The saved vehicle is offered by the lookup of saved records (mTip 2) with its fields in order.
+        mTip = 2
+        Using frm As New frmFac_CartaPorteData
+            frm.Show()
+            frm.DataGridView1.Rows(0).Selected = True
+            Assert.StartsWith("50132,", mRowData)
+        End Using
     End Sub
 
     <Fact>
@@ -77,5 +84,19 @@ Public Class CartaPorteTests
             Assert.Equal("000503", frm.txtIdeUbi_Ub.Text)
             Assert.Empty(Ejecutar(modstrcnnBDOpe, "SELECT id FROM Cp_Ub WHERE id_ub = @p0", "000503").Rows)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SatCatalogueFileFeedsThePicker()
+        Preparar()
+        mTip = 18
+        Using frm As New frmFac_CatSat
+            frm.Show()
+            ' TxtSat\c_Estado.csv next to the program: five heading lines, then key, country, name.
+            Assert.Equal("6", frm.lblReg.Text)
+            frm.txtDes.Text = "Nuevo"
+            frm.InsertarToolStripButton.PerformClick()
+        End Using
+        Assert.Equal({"NLE", "Nuevo León"}, {mCve, mDes})
     End Sub
 End Class

@@ -362,7 +362,7 @@ Partial Public Class frmFac_AltaCartaPorte
             txtPlaRemDes2_Tr.Enabled = True
 
             txtSubTip2_Tr.Text = mSubTip2_tr
-            txtSubTipDes2_Tr.Text = mSubTipDes_tr
+            txtSubTipDes2_Tr.Text = mSubTipDes2_tr
             txtPlaRem2_Tr.Text = mPlaRem2_tr
             txtPlaRemDes2_Tr.Text = mPlaRemDes2_tr
         End If

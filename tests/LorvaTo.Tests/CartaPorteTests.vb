@@ -41,6 +41,7 @@ Public Class CartaPorteTests
                                        Clic(frm.picMe) : Clic(frm.btnGct_me) : Clic(frm.btnGra_Me)
                                        Clic(frm.picFt) : Clic(frm.btnGra_ft)
                                        Clic(frm.picCp) : Clic(frm.picTr)
+                                       frm.ChkRemolq_Tr.Checked = True : frm.txtPlaRem2_Tr.Text = "R2" : frm.txtSubTip2_Tr.Text = "CTR002" : frm.txtSubTipDes2_Tr.Text = "Caja"
                                        Clic(frm.btnSalir)
                                    End Using
                                End Sub)
@@ -49,6 +50,7 @@ Public Class CartaPorteTests
         Assert.Equal({"000501", "000502"}, Ejecutar(modstrcnnBDOpe, "SELECT id_ub FROM Cp_Ub ORDER BY id_ub").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
         Assert.Single(Ejecutar(modstrcnnBDOpe, "SELECT id FROM Cp_Me WHERE clave_me = @p0", "1000001").Rows)
         Assert.Equal("C2R2", Ejecutar(modstrcnnBDOpe, "SELECT configvehicular_tr FROM Cp_Tr WHERE placavm_tr = @p0", "50132").Rows(0)(0))
+        Assert.Equal({"50125", "R2"}, Ejecutar(modstrcnnBDOpe, "SELECT placarem_tr FROM Cp_Tr_Re ORDER BY id").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
         Assert.Equal({0, 1}, {mdavCdx1(0)("aTipUbi_ub"), mdavCdx1(1)("aTipUbi_ub")})
         Assert.Equal("21280", mdavCdx1(1)("aCodPos_ub"))
         Assert.Equal({"1000001", "24131510"}, {mdavCdx2(0)("aIns_me"), mdavCdx2(0)("aCvePro_me")})
@@ -60,7 +62,7 @@ Public Class CartaPorteTests
             lstMsg = Responder(Sub() frm.Show())
             Assert.Contains("Es una nueva carta Porte", lstMsg.Single)
             Assert.Equal(2, Renglones(frm.grdCdx1))
-            Assert.Equal("50132", frm.txtPlaVeh_Tr.Text)
+            Assert.Equal({"50132", "50125", "R2", "Caja"}, {frm.txtPlaVeh_Tr.Text, frm.txtPlaRem_Tr.Text, frm.txtPlaRem2_Tr.Text, frm.txtSubTipDes2_Tr.Text})
         End Using
         ' The saved vehicle is offered by the lookup of saved records (mTip 2) with its fields in order.
         mTip = 2

@@ -30,7 +30,7 @@ Public Class CartaPorteTests
     <Fact>
     Public Sub CartaPorteWithTwoLocationsAGoodAndAVehicleIsSavedAndReadBack()
         Preparar()
-        modClaveIns = "1000001"
+        modClaveIns = "1000001" ' the supply as frmFac_ConsultaInsumos leaves it
         Dim lstMsg = Responder(Sub()
                                    Using frm As New frmFac_AltaCartaPorte
                                        frm.Show()
@@ -76,7 +76,8 @@ Public Class CartaPorteTests
     <Fact>
     Public Sub LocationWithoutPostalCodeIsRefused()
         Preparar()
-        mdavCdx1 = New DataView : mdavCdx2 = New DataView : mdavCdx3 = New DataView
+        ' A new carta porte, opened as picNet and frmFac_Facturar open it (no supply chosen yet).
+        modClaveIns = "" : mdavCdx1 = New DataView : mdavCdx2 = New DataView : mdavCdx3 = New DataView
         Using frm As New frmFac_AltaCartaPorte
             frm.Show()
             Dim intAntes = Renglones(frm.grdCdx1)

@@ -43,7 +43,7 @@ Partial Class frmFac_ConsultarAnualIns
         Me.lblReg = New System.Windows.Forms.Label
         Me.fraNombre = New System.Windows.Forms.GroupBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Cve = New DataGridTextBoxColumnNoActiveCell
         Me.Des = New DataGridTextBoxColumnNoActiveCell

@@ -28,7 +28,7 @@ Partial Public Class frmFac_ConsultarAnualIns
     ''' matches the name of the bound table. If it does not match, the grid falls back to default
     ''' columns.
     ''' </summary>
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
 
     Private claExhibeLogo As New claseExhibeLogo

@@ -55,7 +55,7 @@ Partial Class frmFac_ConsultarFacComp
     Friend WithEvents lblDom As System.Windows.Forms.Label
     Friend WithEvents lblCiu As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Insumo As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Nombre As DataGridTextBoxColumnNoActiveCell
@@ -82,7 +82,7 @@ Partial Class frmFac_ConsultarFacComp
     Friend WithEvents dtpFei As System.Windows.Forms.Label
     Friend WithEvents txtIva As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
+    Friend WithEvents grdDoc As clase_DataGrid
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtNombre As System.Windows.Forms.TextBox
@@ -148,7 +148,7 @@ Partial Class frmFac_ConsultarFacComp
         Me.lblPorIva = New System.Windows.Forms.Label()
         Me.lblDom = New System.Windows.Forms.Label()
         Me.lblCiu = New System.Windows.Forms.Label()
-        Me.grdCdx = New System.Windows.Forms.DataGrid()
+        Me.grdCdx = New clase_DataGrid()
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
         Me.InsumoS = New DataGridTextBoxColumnNoActiveCell()
         Me.NombS = New DataGridTextBoxColumnNoActiveCell()
@@ -221,7 +221,7 @@ Partial Class frmFac_ConsultarFacComp
         Me.GroupBox6 = New System.Windows.Forms.GroupBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.grdDoc = New System.Windows.Forms.DataGrid()
+        Me.grdDoc = New clase_DataGrid()
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
         Me.FechaS = New DataGridTextBoxColumnNoActiveCell()
         Me.FacturaS = New DataGridTextBoxColumnNoActiveCell()

@@ -60,7 +60,7 @@ Partial Class frmFac_ConsultarFacturas
         Me.Label18 = New System.Windows.Forms.Label
         Me.fraNombre = New System.Windows.Forms.GroupBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.FechaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.FacturaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -26,7 +26,7 @@ Partial Class frmFac_ConsultarFacturas
     Friend WithEvents cmnuConGpo As System.Windows.Forms.ContextMenu
     Friend WithEvents cmnuGpo As System.Windows.Forms.MenuItem
     Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents Factura As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Nume As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents SubTotal As LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -17,7 +17,7 @@ Partial Class frmFac_ManCancRecElePag
         Me.lblPorIva = New System.Windows.Forms.Label
         Me.lblDom = New System.Windows.Forms.Label
         Me.lblCiu = New System.Windows.Forms.Label
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Facx = New DataGridTextBoxColumnNoActiveCell
         Me.Clix = New DataGridTextBoxColumnNoActiveCell
@@ -110,7 +110,7 @@ Partial Class frmFac_ManCancRecElePag
         Me.Label9 = New System.Windows.Forms.Label
         Me.Label17 = New System.Windows.Forms.Label
         Me.GroupBox6 = New System.Windows.Forms.GroupBox
-        Me.grdDoc = New System.Windows.Forms.DataGrid
+        Me.grdDoc = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.Fec = New DataGridTextBoxColumnNoActiveCell
         Me.Fac = New DataGridTextBoxColumnNoActiveCell

@@ -62,7 +62,7 @@ Partial Public Class frmFac_ManCancRecElePag
     ''' of the bound table or list. If it doesn't match, the grid falls back to default columns and
     ''' these column styles are ignored.
     ''' </summary>
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     ''' <summary>
     ''' Each column style shows data only when its MappingName equals a column name in the bound
@@ -97,7 +97,7 @@ Partial Public Class frmFac_ManCancRecElePag
     Friend WithEvents dtpFec As System.Windows.Forms.Label
     Friend WithEvents dtpFei As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
+    Friend WithEvents grdDoc As clase_DataGrid
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtNombre As System.Windows.Forms.TextBox

@@ -27,7 +27,7 @@ Partial Public Class frmFac_ReimprimeFactura
         Me.lblPorIva = New System.Windows.Forms.Label
         Me.lblDom = New System.Windows.Forms.Label
         Me.lblCiu = New System.Windows.Forms.Label
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.InsumoX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.NombreX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -93,7 +93,7 @@ Partial Public Class frmFac_ReimprimeFactura
         Me.lblSub = New System.Windows.Forms.Label
         Me.lblMon = New System.Windows.Forms.Label
         Me.lblTit = New System.Windows.Forms.Label
-        Me.grdInf = New System.Windows.Forms.DataGrid
+        Me.grdInf = New clase_DataGrid
         Me.PicFacEle = New System.Windows.Forms.PictureBox
         Me.lblImporteTexto = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
@@ -116,7 +116,7 @@ Partial Public Class frmFac_ReimprimeFactura
         Me.GroupBox6 = New System.Windows.Forms.GroupBox
         Me.GroupBox5 = New System.Windows.Forms.GroupBox
         Me.Label9 = New System.Windows.Forms.Label
-        Me.grdDoc = New System.Windows.Forms.DataGrid
+        Me.grdDoc = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.FechaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.FacturaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

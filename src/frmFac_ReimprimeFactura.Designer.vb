@@ -29,7 +29,7 @@ Partial Class frmFac_ReimprimeFactura
     Friend WithEvents cmbMes As System.Windows.Forms.ComboBox
     Friend WithEvents lblMes As System.Windows.Forms.Label
     Friend WithEvents picPdf As System.Windows.Forms.PictureBox
-    Friend WithEvents grdInf As System.Windows.Forms.DataGrid
+    Friend WithEvents grdInf As clase_DataGrid
     Friend WithEvents lblTit As System.Windows.Forms.Label
     Friend WithEvents chkXml As System.Windows.Forms.CheckBox
     Friend WithEvents chkNoImp As System.Windows.Forms.CheckBox

@@ -50,7 +50,7 @@ Partial Public Class frmFac_ReimprimeFactura
     Friend WithEvents lblDom As System.Windows.Forms.Label
     Friend WithEvents lblCiu As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Insumo As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Nombre As DataGridTextBoxColumnNoActiveCell
@@ -84,7 +84,7 @@ Partial Public Class frmFac_ReimprimeFactura
     Friend WithEvents dtpFei As System.Windows.Forms.Label
     Friend WithEvents txtIva As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
+    Friend WithEvents grdDoc As clase_DataGrid
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtNombre As System.Windows.Forms.TextBox

@@ -1,0 +1,32 @@
+''' <summary>
+''' Rejilla (DataGrid) de las formas. Su renglon actual es la posicion de su CurrencyManager, como lo define
+''' .NET: -1 sin renglones, y asignarlo solo mueve esa posicion. La DataGrid de Mono lo toma de su celda
+''' actual (0 sin renglones) y, de solo lectura sin renglones, edita al recibir el foco o una tecla un
+''' renglon que no tiene (IndexOutOfRangeException en DataGrid.Edit): sin renglones no hay nada que editar.
+''' </summary>
+Public Class clase_DataGrid
+    Inherits System.Windows.Forms.DataGrid
+
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If ListManager Is Nothing Then Return -1
+            Return ListManager.Position
+        End Get
+        Set(ByVal value As Integer)
+            ListManager.Position = value
+        End Set
+    End Property
+
+    Private Function SinRenglones() As Boolean
+        Return [ReadOnly] AndAlso ListManager IsNot Nothing AndAlso ListManager.Count = 0
+    End Function
+
+    Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+        If Not SinRenglones() Then MyBase.OnEnter(e)
+    End Sub
+
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If SinRenglones() Then Return False
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
+End Class

@@ -1,0 +1,77 @@
+Public Class frmFac_AltaCiudades
+    Private strCols() As String = {"OpeCiu_Ciu", "OpeCiu_Edo", "OpeCiu_Pai"}
+    Private ctlCampos() As Control
+    Private bolExisteReg As Boolean
+
+    Private Sub frmFac_AltaCiudades_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ctlCampos = New Control() {txtCiu, txtEdo, txtPai}
+        Proceso_cancelar()
+    End Sub
+
+    Private Sub txtCve_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCve.KeyDown
+        If (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down) AndAlso txtCve.Text.Trim <> "" Then
+            Proceso_clave()
+        End If
+    End Sub
+
+    Friend Sub Proceso_clave()
+        bolExisteReg = Cat_Leer(modstrcnnBDOpe, "OpeCiu", "OpeCiu_Cve", txtCve.Text, strCols, ctlCampos)
+        ActivarInactivar_campos(True)
+        txtCve.Enabled = False
+        txtCiu.Focus()
+    End Sub
+
+    Friend Sub Proceso_grabar()
+        If Not Cat_Requeridos(ErrorProv, txtCve, txtCiu, txtEdo, txtPai) Then Exit Sub
+        If Cat_Grabar(modstrcnnBDOpe, "OpeCiu", "OpeCiu_Cve", txtCve.Text, strCols, ctlCampos, bolExisteReg) Then
+            strTipo = If(bolExisteReg, "M", "A")
+            strActividad = If(bolExisteReg, "Modificación: ", "Alta: ") & "Ciudad, " & txtCve.Text & ", " & txtCiu.Text
+            Registra_seguridad()
+            Beep()
+        End If
+        Proceso_cancelar()
+    End Sub
+
+    Private Sub Proceso_borrar()
+        If MessageBox.Show("Desea borrar el registro?", "Aviso!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            If Cat_Borrar(modstrcnnBDOpe, "OpeCiu", "OpeCiu_Cve", txtCve.Text) Then
+                strTipo = "B"
+                strActividad = "Baja: Ciudad, " & txtCve.Text & ", " & txtCiu.Text
+                Registra_seguridad()
+                Beep()
+            End If
+        End If
+        Proceso_cancelar()
+    End Sub
+
+    Private Sub Proceso_cancelar()
+        txtCve.Text = ""
+        For Each ctl As Control In ctlCampos
+            ctl.Text = ""
+        Next
+        ErrorProv.Clear()
+        ActivarInactivar_campos(False)
+        txtCve.Enabled = True
+        txtCve.Focus()
+    End Sub
+
+    Private Sub ActivarInactivar_campos(ByVal bolValor As Boolean)
+        For Each ctl As Control In ctlCampos
+            ctl.Enabled = bolValor
+        Next
+        GuardarToolStripButton.Enabled = bolValor
+        CortarToolStripButton.Enabled = bolValor
+    End Sub
+
+    Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
+        Proceso_grabar()
+    End Sub
+
+    Private Sub NuevoToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NuevoToolStripButton.Click
+        Proceso_cancelar()
+    End Sub
+
+    Private Sub CortarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CortarToolStripButton.Click
+        Proceso_borrar()
+    End Sub
+End Class

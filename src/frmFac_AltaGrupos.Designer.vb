@@ -1,0 +1,89 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFac_AltaGrupos
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CortarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtCve As System.Windows.Forms.TextBox
+    Friend WithEvents txtDes As System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.ErrorProv = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.NuevoToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.GuardarToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.CortarToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtCve = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtDes = New System.Windows.Forms.TextBox()
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        Me.ErrorProv.ContainerControl = Me
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NuevoToolStripButton, Me.GuardarToolStripButton, Me.CortarToolStripButton})
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.NuevoToolStripButton.Name = "NuevoToolStripButton"
+        Me.NuevoToolStripButton.Text = "&Nuevo"
+        Me.NuevoToolStripButton.ToolTipText = "Nuevo registro"
+        Me.GuardarToolStripButton.Name = "GuardarToolStripButton"
+        Me.GuardarToolStripButton.Text = "&Guardar"
+        Me.GuardarToolStripButton.ToolTipText = "Guardar el registro"
+        Me.CortarToolStripButton.Name = "CortarToolStripButton"
+        Me.CortarToolStripButton.Text = "&Borrar"
+        Me.CortarToolStripButton.ToolTipText = "Borrar el registro"
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 43)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "Clave del grupo"
+        Me.txtCve.Location = New System.Drawing.Point(160, 40)
+        Me.txtCve.Name = "txtCve"
+        Me.txtCve.Size = New System.Drawing.Size(90, 20)
+        Me.txtCve.MaxLength = 3
+        Me.txtCve.TabIndex = 0
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 71)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Text = "Descripción"
+        Me.txtDes.Location = New System.Drawing.Point(160, 68)
+        Me.txtDes.Name = "txtDes"
+        Me.txtDes.Size = New System.Drawing.Size(300, 20)
+        Me.txtDes.MaxLength = 50
+        Me.txtDes.TabIndex = 1
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(490, 108)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtCve)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.txtDes)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmFac_AltaGrupos"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Alta de grupos"
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+End Class

@@ -1,0 +1,119 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFac_ManAltaFolios
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CortarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtCve As System.Windows.Forms.TextBox
+    Friend WithEvents txtFin As System.Windows.Forms.TextBox
+    Friend WithEvents txtNumApr As System.Windows.Forms.TextBox
+    Friend WithEvents txtAnoApr As System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.ErrorProv = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.NuevoToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.GuardarToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.CortarToolStripButton = New System.Windows.Forms.ToolStripButton()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtCve = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtFin = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txtNumApr = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.txtAnoApr = New System.Windows.Forms.TextBox()
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        Me.ErrorProv.ContainerControl = Me
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NuevoToolStripButton, Me.GuardarToolStripButton, Me.CortarToolStripButton})
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.NuevoToolStripButton.Name = "NuevoToolStripButton"
+        Me.NuevoToolStripButton.Text = "&Nuevo"
+        Me.NuevoToolStripButton.ToolTipText = "Nuevo registro"
+        Me.GuardarToolStripButton.Name = "GuardarToolStripButton"
+        Me.GuardarToolStripButton.Text = "&Guardar"
+        Me.GuardarToolStripButton.ToolTipText = "Guardar el registro"
+        Me.CortarToolStripButton.Name = "CortarToolStripButton"
+        Me.CortarToolStripButton.Text = "&Borrar"
+        Me.CortarToolStripButton.ToolTipText = "Borrar el registro"
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 43)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "Folio inicial"
+        Me.txtCve.Location = New System.Drawing.Point(160, 40)
+        Me.txtCve.Name = "txtCve"
+        Me.txtCve.Size = New System.Drawing.Size(90, 20)
+        Me.txtCve.MaxLength = 9
+        Me.txtCve.TabIndex = 0
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 71)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Text = "Folio final"
+        Me.txtFin.Location = New System.Drawing.Point(160, 68)
+        Me.txtFin.Name = "txtFin"
+        Me.txtFin.Size = New System.Drawing.Size(90, 20)
+        Me.txtFin.MaxLength = 9
+        Me.txtFin.TabIndex = 1
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(12, 99)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Text = "Número de aprobación"
+        Me.txtNumApr.Location = New System.Drawing.Point(160, 96)
+        Me.txtNumApr.Name = "txtNumApr"
+        Me.txtNumApr.Size = New System.Drawing.Size(120, 20)
+        Me.txtNumApr.MaxLength = 20
+        Me.txtNumApr.TabIndex = 2
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(12, 127)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Text = "Año de aprobación"
+        Me.txtAnoApr.Location = New System.Drawing.Point(160, 124)
+        Me.txtAnoApr.Name = "txtAnoApr"
+        Me.txtAnoApr.Size = New System.Drawing.Size(60, 20)
+        Me.txtAnoApr.MaxLength = 4
+        Me.txtAnoApr.TabIndex = 3
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(310, 164)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtCve)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.txtFin)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.txtNumApr)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.txtAnoApr)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmFac_ManAltaFolios"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Alta de folios de factura electrónica"
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+End Class

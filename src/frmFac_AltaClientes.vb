@@ -19,7 +19,7 @@ Public Class frmFac_AltaClientes
         bolExisteReg = Cat_Leer(modstrcnnBDOpe, "OpeCli", "OpeCli_Cve", txtCve.Text, strCols, ctlCampos)
         ActivarInactivar_campos(True)
         txtCve.Enabled = False
-        txtRfc.Focus()
+        txtNom.Focus()
     End Sub
 
     Friend Sub Proceso_grabar()
@@ -29,7 +29,7 @@ Public Class frmFac_AltaClientes
         If txtLim.Text.Trim <> "" AndAlso Not IsNumeric(txtLim.Text) Then ErrorProv.SetError(txtLim, "Sólo números") : Exit Sub
         If Cat_Grabar(modstrcnnBDOpe, "OpeCli", "OpeCli_Cve", txtCve.Text, strCols, ctlCampos, bolExisteReg) Then
             strTipo = If(bolExisteReg, "M", "A")
-            strActividad = If(bolExisteReg, "Modificación: ", "Alta: ") & "Cliente, " & txtCve.Text & ", " & txtRfc.Text
+            strActividad = If(bolExisteReg, "Modificación: ", "Alta: ") & "Cliente, " & txtCve.Text & ", " & txtNom.Text
             Registra_seguridad()
             Beep()
         End If
@@ -40,7 +40,7 @@ Public Class frmFac_AltaClientes
         If MessageBox.Show("Desea borrar el registro?", "Aviso!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
             If Cat_Borrar(modstrcnnBDOpe, "OpeCli", "OpeCli_Cve", txtCve.Text) Then
                 strTipo = "B"
-                strActividad = "Baja: Cliente, " & txtCve.Text & ", " & txtRfc.Text
+                strActividad = "Baja: Cliente, " & txtCve.Text & ", " & txtNom.Text
                 Registra_seguridad()
                 Beep()
             End If

@@ -22,7 +22,7 @@ Public Class frmFac_AltaAgrupaciones
 
     Friend Sub Leer_Agrupacion()
         Try
-            Dim datGpo As DataTable = Cat_Tabla(modstrcnnBDOpe, "SELECT OpeGpo_Desc FROM OpeGpo WHERE OpeGpo_Clave = @p0", txtGpo.Text)
+            Dim datGpo As DataTable = Cat_Tabla(modstrcnnBDOpe, "SELECT OpeGpo_Des FROM OpeGpo WHERE OpeGpo_Clave = @p0", txtGpo.Text)
             If datGpo.Rows.Count = 0 Then
                 ErrorProv.SetError(txtGpo, "No existe el grupo")
                 lblGpo.Text = ""

@@ -1,5 +1,5 @@
 Public Class frmFac_AltaAmacen
-    Private strCols() As String = {"OpeAlm_Desc", "OpeAlm_Cta", "OpeAlm_NomCta"}
+    Private strCols() As String = {"OpeAlm_Desc", "OpeAlm_Cta", "OpeAlm_CtaNom"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
 

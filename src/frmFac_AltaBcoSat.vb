@@ -1,5 +1,5 @@
 Public Class frmFac_AltaBcoSat
-    Private strCols() As String = {"OpeSatBan_Nom", "OpeSatBan_Raz", "OpeSatBan_Rfc"}
+    Private strCols() As String = {"OpeSatBan_Nom", "OpeSatBan_Des", "OpeSatBan_Rfc"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
 

@@ -1,5 +1,5 @@
 Public Class frmFac_AltaClientes
-    Private strCols() As String = {"OpeCli_Rfc", "OpeCli_Nom", "OpeCli_NomCom", "OpeCli_Dom", "OpeCli_Num", "OpeCli_Col", "OpeCli_Mun", "OpeCli_Ciu", "OpeCli_Cp", "OpeCli_Tel", "OpeCli_Ema", "OpeCli_Ema2", "OpeCli_Cur", "OpeCli_Zon", "OpeCli_Gpo", "OpeCli_Sel", "OpeCli_Cta", "OpeCli_CtaNom", "OpeCli_Dsc", "OpeCli_Dia", "OpeCli_Lim", "OpeCli_ForPag", "OpeCli_MetPag"}
+    Private strCols() As String = {"OpeCli_Rfc", "OpeCli_Nom", "OpeCli_NomCom", "OpeCli_Dom", "OpeCli_Num", "OpeCli_Col", "OpeCli_Mun", "OpeCli_Ciu", "OpeCli_Cp", "OpeCli_Tel", "OpeCli_Ema", "OpeCli_Ema2", "OpeCli_Cur", "OpeCli_Zon", "OpeCli_Gpo", "OpeCli_Sel", "OpeCli_Cta", "OpeCli_CtaNom", "OpeCli_Dsc", "OpeCli_Dia", "OpeCli_LimCre", "OpeCli_ForPag", "OpeCli_MetPag"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
 

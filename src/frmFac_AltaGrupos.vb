@@ -1,5 +1,5 @@
 Public Class frmFac_AltaGrupos
-    Private strCols() As String = {"OpeGpo_Desc"}
+    Private strCols() As String = {"OpeGpo_Des"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
 

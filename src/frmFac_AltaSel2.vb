@@ -2,7 +2,7 @@
 ''' modAc 0: selecciones (OpeSel); 1: grupos contables de la póliza de ingresos (OpeAci); 2: grupos de la tabla de aplicación contable (OpeAcc).
 ''' </summary>
 Public Class frmFac_AltaSel2
-    Private strCols() As String = {"OpeSel_Desc"}
+    Private strCols() As String = {"OpeSel_Des"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
     Private strTabla As String = "OpeSel"
@@ -12,11 +12,12 @@ Public Class frmFac_AltaSel2
             Case 1
                 strTabla = "OpeAci"
                 Text = "Alta de grupos para póliza de ingresos"
+                strCols = New String() {"OpeAci_Desc"}
             Case 2
                 strTabla = "OpeAcc"
                 Text = "Alta de grupos para aplicación contable"
+                strCols = New String() {"OpeAcc_Desc"}
         End Select
-        strCols = New String() {strTabla & "_Desc"}
         ctlCampos = New Control() {txtDes}
         Proceso_cancelar()
     End Sub

@@ -107,7 +107,7 @@ Partial Class frmFac_AltaZonas
         Me.txtIva.Location = New System.Drawing.Point(160, 152)
         Me.txtIva.Name = "txtIva"
         Me.txtIva.Size = New System.Drawing.Size(80, 20)
-        Me.txtIva.MaxLength = 8
+        Me.txtIva.MaxLength = 2
         Me.txtIva.TabIndex = 4
         Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(12, 183)

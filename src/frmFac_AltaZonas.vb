@@ -1,5 +1,5 @@
 Public Class frmFac_AltaZonas
-    Private strCols() As String = {"OpeZon_Des", "OpeZon_Cta", "OpeZon_NomCta", "OpeZon_Iva", "OpeZon_Ema"}
+    Private strCols() As String = {"OpeZon_Des", "OpeZon_Cta", "OpeZon_CtaNom", "OpeZon_Iva", "OpeZon_Ema"}
     Private ctlCampos() As Control
     Private bolExisteReg As Boolean
 

@@ -7,7 +7,7 @@ Public Class frmFac_ManAsiSel
     Private Sub frmFac_ManAsiSel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             grdIns.DataSource = Cat_Tabla(modstrcnnBDOpe, "SELECT OpeIns_Cve AS aCve, OpeIns_Des AS aDes, OpeIns_Sel AS aSel FROM OpeIns ORDER BY OpeIns_Cve")
-            grdGpo.DataSource = Cat_Tabla(modstrcnnBDOpe, "SELECT OpeSel_Clave AS aCve, OpeSel_Desc AS aDes FROM OpeSel ORDER BY OpeSel_Clave")
+            grdGpo.DataSource = Cat_Tabla(modstrcnnBDOpe, "SELECT OpeSel_Clave AS aCve, OpeSel_Des AS aDes FROM OpeSel ORDER BY OpeSel_Clave")
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -954,7 +954,7 @@ Public Class frmFac_AltaSeries
 
     '--------------------------------------------------------------------
     'Rutina para actualizar los nombres guardados en las series
-    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         ' Batch refresh: copies the current insumo, supplier and client names into every serie
         ' row. Leer_Series uses INNER JOINs, so only series whose insumo, supplier and client all
         ' exist are processed.

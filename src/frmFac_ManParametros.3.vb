@@ -84,7 +84,7 @@ Partial Public Class frmFac_ManParametros
         txtAlmVta.Focus()
     End Sub
 
-    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PicLogo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         Beep()
         Respuesta = MessageBox.Show("Para uso exclusivo de Norvalle." & Chr(13) & "Modificar precios en dólares." & Chr(13) & _
                                     Chr(13) & "Confirmar...", "Confirmar!", MessageBoxButtons.YesNo, MessageBoxIcon.Question)

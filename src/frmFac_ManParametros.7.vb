@@ -471,7 +471,7 @@ Partial Public Class frmFac_ManParametros
     End Sub
 
 
-    Private Sub btnDemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDemo.Click
         Beep()
         Respuesta = MessageBox.Show("El sistema asignará el usuario y contraseña de demo." & Chr(13) & _
                              "Sustituirá su datos, y se conectará al servidor de pruebas." & Chr(13) & "Confirmar...", "Confirmar!", _

@@ -17,7 +17,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.LorvaTo.frmFac_Fin
+            Me.MainForm = Global.LorvaTo.frmFac_MenuPrincipal
         End Sub
     End Class
 End Namespace

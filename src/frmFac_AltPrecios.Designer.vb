@@ -19,7 +19,7 @@ Partial Class frmFac_AltPrecios
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_AltPrecios))
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.grdCdx = New System.Windows.Forms.DataGrid()
+        Me.grdCdx = New clase_DataGrid()
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
         Me.Insumo = New DataGridTextBoxColumnNoActiveCell()
         Me.Fam = New DataGridTextBoxColumnNoActiveCell()
@@ -83,7 +83,7 @@ Partial Class frmFac_AltPrecios
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
-        Me.grdCdx2 = New System.Windows.Forms.DataGrid()
+        Me.grdCdx2 = New clase_DataGrid()
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.chkFam = New System.Windows.Forms.CheckBox()
@@ -935,7 +935,7 @@ Partial Class frmFac_AltPrecios
     Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
     Friend WithEvents DataGridTextBoxColumnNoActiveCell1 As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTextBoxColumnNoActiveCell2 As DataGridTextBoxColumnNoActiveCell
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents Clav As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Descripcio As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
@@ -968,7 +968,7 @@ Partial Class frmFac_AltPrecios
     Friend WithEvents txtGpo As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents PBar1 As System.Windows.Forms.ProgressBar
-    Friend WithEvents grdCdx2 As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx2 As clase_DataGrid
     Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents cmbRep As System.Windows.Forms.ComboBox

@@ -43,7 +43,7 @@ Partial Class frmFac_AltaPrecios2
     Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
     Friend WithEvents DataGridTextBoxColumnNoActiveCell1 As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTextBoxColumnNoActiveCell2 As LorvaTo.DataGridTextBoxColumnNoActiveCell
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents Clav As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Descripcio As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
@@ -75,7 +75,7 @@ Partial Class frmFac_AltaPrecios2
     Friend WithEvents txtGpo As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents PBar1 As System.Windows.Forms.ProgressBar
-    Friend WithEvents grdCdx2 As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx2 As clase_DataGrid
     Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents cmbPre As System.Windows.Forms.ComboBox
@@ -98,7 +98,7 @@ Partial Class frmFac_AltaPrecios2
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_AltaPrecios2))
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Insumo = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DescIns = New LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -159,7 +159,7 @@ Partial Class frmFac_AltaPrecios2
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.GroupBox4 = New System.Windows.Forms.GroupBox
-        Me.grdCdx2 = New System.Windows.Forms.DataGrid
+        Me.grdCdx2 = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.DataGridTextBoxColumnNoActiveCell1 = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DataGridTextBoxColumnNoActiveCell2 = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -24,16 +24,16 @@ Partial Class frmFac_AltaTabXml
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_AltaTabXml))
-        Me.grdIns = New System.Windows.Forms.DataGrid()
+        Me.grdIns = New clase_DataGrid()
         Me.DataGridTableStyle3 = New System.Windows.Forms.DataGridTableStyle()
         Me.CveIns = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
         Me.NomIns = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
-        Me.grdTab = New System.Windows.Forms.DataGrid()
+        Me.grdTab = New clase_DataGrid()
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
         Me.Rfc = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
         Me.Cve = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
         Me.Ins = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
-        Me.grdXml = New System.Windows.Forms.DataGrid()
+        Me.grdXml = New clase_DataGrid()
         Me.DataGridTableStyle4 = New System.Windows.Forms.DataGridTableStyle()
         Me.CvePrv = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
         Me.Insumo = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
@@ -54,7 +54,7 @@ Partial Class frmFac_AltaTabXml
         Me.Label5 = New System.Windows.Forms.Label()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.grdPrv = New System.Windows.Forms.DataGrid()
+        Me.grdPrv = New clase_DataGrid()
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
         Me.RfcPrv = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
         Me.NomPrv = New LorvaTo.DataGridTextBoxColumnNoActiveCell()
@@ -606,9 +606,9 @@ Partial Class frmFac_AltaTabXml
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents grdIns As System.Windows.Forms.DataGrid
-    Friend WithEvents grdTab As System.Windows.Forms.DataGrid
-    Friend WithEvents grdXml As System.Windows.Forms.DataGrid
+    Friend WithEvents grdIns As clase_DataGrid
+    Friend WithEvents grdTab As clase_DataGrid
+    Friend WithEvents grdXml As clase_DataGrid
     Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
@@ -621,7 +621,7 @@ Partial Class frmFac_AltaTabXml
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lblExiTit As System.Windows.Forms.Label
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdPrv As System.Windows.Forms.DataGrid
+    Friend WithEvents grdPrv As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Rfc As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Cve As LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -29,13 +29,13 @@ Partial Class frmFac_AsignarCtoVta
         Me.chkAsiG = New System.Windows.Forms.CheckBox
         Me.chkAsiA = New System.Windows.Forms.CheckBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdGpo = New System.Windows.Forms.DataGrid
+        Me.grdGpo = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.CveG = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DesG = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.CvG = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
-        Me.grdAlm = New System.Windows.Forms.DataGrid
+        Me.grdAlm = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.CveA = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DesA = New LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -396,12 +396,12 @@ Partial Class frmFac_AsignarCtoVta
     Friend WithEvents CtoVta As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents xDesc As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents xCve As DataGridTextBoxColumnNoActiveCell
-    Friend WithEvents grdGpo As System.Windows.Forms.DataGrid
+    Friend WithEvents grdGpo As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents CveG As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DesG As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents CvG As DataGridTextBoxColumnNoActiveCell
-    Friend WithEvents grdAlm As System.Windows.Forms.DataGrid
+    Friend WithEvents grdAlm As clase_DataGrid
     Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents CveA As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DesA As DataGridTextBoxColumnNoActiveCell

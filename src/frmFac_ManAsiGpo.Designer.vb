@@ -21,9 +21,9 @@ Partial Class frmFac_ManAsiGpo
     Friend WithEvents Nombre As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdIns As System.Windows.Forms.DataGrid
+    Friend WithEvents grdIns As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
-    Friend WithEvents grdGpo As System.Windows.Forms.DataGrid
+    Friend WithEvents grdGpo As clase_DataGrid
     Friend WithEvents Cve As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Des As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
@@ -43,12 +43,12 @@ Partial Class frmFac_ManAsiGpo
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_ManAsiGpo))
-        Me.grdIns = New System.Windows.Forms.DataGrid
+        Me.grdIns = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Cve = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.Des = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.Gpo = New LorvaTo.DataGridTextBoxColumnNoActiveCell
-        Me.grdGpo = New System.Windows.Forms.DataGrid
+        Me.grdGpo = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.ClaveX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DescX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

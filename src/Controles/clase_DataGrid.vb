@@ -17,6 +17,19 @@ Public Class clase_DataGrid
         End Set
     End Property
 
+    ''' <summary>
+    ''' Asignar de nuevo la misma fuente, despues de vaciar y llenar su tabla, vuelve a leer sus renglones
+    ''' (en .NET la rejilla los sigue sola; la de Mono conserva los de antes de vaciarla).
+    ''' </summary>
+    Public Shadows Property DataSource() As Object
+        Get
+            Return MyBase.DataSource
+        End Get
+        Set(ByVal value As Object)
+            If value IsNot Nothing AndAlso value Is MyBase.DataSource AndAlso ListManager IsNot Nothing Then ListManager.Refresh() Else MyBase.DataSource = value
+        End Set
+    End Property
+
     Private Function SinRenglones() As Boolean
         Return [ReadOnly] AndAlso ListManager IsNot Nothing AndAlso ListManager.Count = 0
     End Function

@@ -34,7 +34,7 @@ Partial Public Class MantenimientoTests
     End Sub
 
     ' Actualizar precios: a 10% margin on sale asked for one group reprices that group's items and no other.
-    <Fact(Skip:="Mono's DataGrid throws in UnSelect when frmFac_AltaPrecios2 refills grdCdx")>
+    <Fact>
     Public Sub PriceUpdateOnAGroupChangesOnlyThatGroup()
         Conectar()
         Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve LIKE 'MP%'")

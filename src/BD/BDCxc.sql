@@ -22,6 +22,7 @@ CREATE TABLE CxcDoc (
 )
 GO
 -- Receivable movements: INSERT ... VALUES with 16 values in this order (Deb/Hab summed, Ven compared with dates).
+-- 15 bank key, 16 payment-receipt folio (0 for invoices): RecElePago writes them, ManCancRecElePag deletes by Fol.
 CREATE TABLE CxcCdx (
     CxcCdx_Cve varchar(20) NULL,
     CxcCdx_Doc char(15) NULL,
@@ -37,8 +38,8 @@ CREATE TABLE CxcCdx (
     CxcCdx_Tca decimal(18,6) NULL,
     CxcCdx_Tip char(2) NULL,
     CxcCdx_Pol varchar(20) NULL,
-    CxcCdx_Fol varchar(20) NULL,
-    CxcCdx_Sta int NULL
+    CxcCdx_Ban varchar(20) NULL,
+    CxcCdx_Fol int NULL
 )
 GO
 -- Parameters: GetString(2) option vector, (10) bank, (12) payment policy type (names guessed).

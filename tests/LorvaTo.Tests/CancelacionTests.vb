@@ -38,4 +38,29 @@ Partial Public Class CancelacionTests
         Dim xml = XDocument.Load(Path.Combine(mPathCfd, "A00000127 02-03-2026 CLIENTE UNO SA.xml"))
         Assert.Equal(CStr(row(1)), xml.Root.Attribute("sello").Value)
     End Sub
+
+    <Fact>
+    Public Sub CancellingAStampedPaymentReceiptMarksItCancelledAndRemovesItsPayments()
+        Conectar()
+        Facturar("RECP-1", "00000131", "")
+        Dim strUuid = Timbrar("9001")
+        ' Receipt 9001 of client 00902 paying invoice 00000131, saved as frmFac_RecElePago does: OpeDocPag, OpeCdxPag, its CxcCdx credit.
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('00902', 'XAXX010101000', 'CLIENTE RECIBO CANCELADO')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDocPag VALUES (9001, 'A', '20260305 10:00:00', '00902', 1160, '2026-03-05T12:00:00', '01', 'MXN', 1, '', '', '', '', '', '', '', '', '', '', '', " &
+                 "'2026-03-05T10:00:01', '', '', '', '', '', '', '2026-03-05T10:00:00', @p0, 'PAGO', '', '00009001')", strUuid)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCdxPag (OpeCdxPag_Fol, OpeCdxPag_Fac, OpeCdxPag_Ser, OpeCdxPag_SalAnt, OpeCdxPag_NumPar, OpeCdxPag_Imp, OpeCdxPag_Cli, OpeCdxPag_Uuid, OpeCdxPag_Mon, OpeCdxPag_Tca, OpeCdxPag_MetPag) " &
+                 "VALUES (9001, '00000131', 'A', 1160, 1, 1160, '00902', '', 'MXN', 1, 'PPD')")
+        Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcCdx VALUES ('0000013101', '00000131', '01', '00902', 'CLIENTE RECIBO CANCELADO', '1', 0, 1160, '20260305', '20260305', 'REP/9001, PAGO', 1, '01', '', '', 9001)")
+        modVecFac = StrDup(63, "0") & "1" & StrDup(60, "0")
+        modStaCnxCxc = "1" : mNumPac = 0 : mUsuPac = "usuario" : mPswPac = "clave"
+        Using frm As New frmFac_ManCancRecElePag
+            frm.Show()
+            frm.txtNombre.Text = "RECIBO CANCELADO"
+            Assert.Contains(Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes"), Function(m) m.Contains("Recibo electrónico de pago cancelado con exito."))
+        End Using
+        Assert.Equal(1, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDocPag WHERE OpeDocPag_Fol = 9001 AND OpeDocPag_Des = 'C A N C E L A D A' AND OpeDocPag_Imp = 0 AND OpeDocPag_Uuid IS NULL").Rows.Count)
+        Assert.Equal(0, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeCdxPag WHERE OpeCdxPag_Fol = 9001").Rows.Count)
+        Assert.Equal(0, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '1'").Rows.Count)
+        Assert.Equal(1, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '0'").Rows.Count)
+    End Sub
 End Class

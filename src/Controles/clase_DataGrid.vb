@@ -3,6 +3,7 @@
 ''' .NET: -1 sin renglones, y asignarlo solo mueve esa posicion. La DataGrid de Mono lo toma de su celda
 ''' actual (0 sin renglones) y, de solo lectura sin renglones, edita al recibir el foco o una tecla un
 ''' renglon que no tiene (IndexOutOfRangeException en DataGrid.Edit): sin renglones no hay nada que editar.
+''' Una rejilla oculta (sin handle) de Mono no acepta mover su celda actual: se le crea el handle antes.
 ''' </summary>
 Public Class clase_DataGrid
     Inherits System.Windows.Forms.DataGrid
@@ -13,6 +14,7 @@ Public Class clase_DataGrid
             Return ListManager.Position
         End Get
         Set(ByVal value As Integer)
+            If Not IsHandleCreated Then CreateHandle()
             ListManager.Position = value
         End Set
     End Property
@@ -26,7 +28,12 @@ Public Class clase_DataGrid
             Return MyBase.DataSource
         End Get
         Set(ByVal value As Object)
-            If value IsNot Nothing AndAlso value Is MyBase.DataSource AndAlso ListManager IsNot Nothing Then ListManager.Refresh() Else MyBase.DataSource = value
+            If value IsNot Nothing AndAlso value Is MyBase.DataSource AndAlso ListManager IsNot Nothing Then
+                If Not IsHandleCreated Then CreateHandle()
+                ListManager.Refresh()
+            Else
+                MyBase.DataSource = value
+            End If
         End Set
     End Property
 

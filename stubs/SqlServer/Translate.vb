@@ -316,6 +316,10 @@ Public Module Translate
                     Case "ISNULL" : t(i) = New Tok("w"c, "ifnull")
                     Case "LEFT" : t(i) = New Tok("w"c, "TSLEFT")
                     Case "SCOPE_IDENTITY" : t(i) = New Tok("w"c, "last_insert_rowid")
+                    Case "MONTH", "YEAR", "DAY"
+                        ' SQL Server converts a quoted number compared with the int result: MONTH(x) = '3'
+                        Dim f = Cierre(t, i + 1)
+                        If f + 2 < t.Count AndAlso {"=", "<>", "<", ">", "<=", ">="}.Contains(t(f + 1).Txt) AndAlso t(f + 2).Tipo = "s"c AndAlso Integer.TryParse(t(f + 2).Txt, 0) Then t(f + 2) = New Tok("n"c, CInt(t(f + 2).Txt).ToString())
                     Case "DATEDIFF", "DATEADD"
                         If i + 2 < t.Count AndAlso t(i + 2).Tipo = "w"c Then t(i + 2) = New Tok("s"c, t(i + 2).Txt.ToLowerInvariant())
                     Case "DB_NAME"

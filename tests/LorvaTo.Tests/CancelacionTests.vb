@@ -7,8 +7,8 @@ Partial Public Class CancelacionTests
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Ema, OpeCli_Num, OpeCli_Mun) VALUES ('00001', 'XAXX010101000', 'CLIENTE UNO SA', 'REFORMA', 'CENTRO', '', '06000', '', '10', 'CUAUHTEMOC')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('INS001', 'SERVICIO', 'PZA', '01')")
         Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Ald, OpeDoc_Fec, OpeDoc_Dsc, OpeDoc_Tca, OpeDoc_Ies, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon, OpeDoc_Tiv, OpeDoc_Pol, " &
-                 "OpeDoc_FeFec, OpeDoc_FeNumApr, OpeDoc_FeAnoApr, OpeDoc_FeSer, OpeDoc_FeImp, OpeDoc_FeSta, OpeDoc_Uuid, OpeDoc_SubTot, OpeDoc_TipFac) " &
-                 "VALUES (@p0, 'F', '00001', @p1, 'CLIENTE UNO SA', '001', '000', '20260302', 0, 1, 0, 16, 160, '0', '01', '', '2026-03-02T10:00:00', '12345', '2026', 'A', 1000, '1', @p2, 1000, '0')", strCve, strFac, strUuid)
+                 "OpeDoc_FeFec, OpeDoc_FeNumApr, OpeDoc_FeAnoApr, OpeDoc_FeSer, OpeDoc_FeImp, OpeDoc_FeSta, OpeDoc_FeCanc, OpeDoc_Uuid, OpeDoc_SubTot, OpeDoc_TipFac) " &
+                 "VALUES (@p0, 'F', '00001', @p1, 'CLIENTE UNO SA', '001', '000', '20260302', 0, 1, 0, 16, 160, '0', '01', '', '2026-03-02T10:00:00', '12345', '2026', 'A', 1000, '1', '20260302', @p2, 1000, '0')", strCve, strFac, strUuid)
         Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES (@p0, 'INS001', 1, 1000, 0, 160, 0, '')", strCve)
         Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcDoc VALUES (@p0, @p1, '01', '00001', 'CLIENTE UNO SA', 1160, 0, '20260302', '20260302', 1, '01', '', 'FAC', 0)", strCve, strFac)
         Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcCdx VALUES (@p0, @p1, '01', '00001', 'CLIENTE UNO SA', '0', 1160, 0, '20260302', '20260302', @p2, 1, '01', '', '', 0)", strCve, strFac, "F/" & strFac & "/01")
@@ -62,5 +62,32 @@ Partial Public Class CancelacionTests
         Assert.Equal(0, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeCdxPag WHERE OpeCdxPag_Fol = 9001").Rows.Count)
         Assert.Equal(0, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '1'").Rows.Count)
         Assert.Equal(1, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '0'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyReportListsTheMonthsIssuedAndCancelledInvoices()
+        Conectar()
+        Facturar("INF-1", "00000132", Timbrar("132"))
+        Facturar("INF-2", "00000133", Timbrar("133"))
+        Cancelar("00000133")
+        ' Fact. Electrónica > Informe mensual: March, its TXT for the SAT and the report 74 over the same rows.
+        modVecFac = StrDup(55, "0") & "1" & StrDup(68, "0") : mSta = "1" : modTip = 0 : modRfc = "EKU9003173C9"
+        mPathImce = Path.Combine(Path.GetTempPath(), "imce" & Guid.NewGuid.ToString("N")) & "/"
+        Directory.CreateDirectory(mPathImce)
+        Try
+            Using frm As New frmFac_ReimprimeFactura
+                ' It opens on the current month; with no document in it, the program says "Mes inválido...".
+                Responder(Sub() frm.Show())
+                frm.cmbMes.SelectedIndex = 2
+                Assert.Equal("cyrFeInfMes", ConsultasTests.Reporte(Sub() Responder(Sub() frm.InformeToolStripButton1.PerformClick(), "Yes")).GetType.Name)
+            End Using
+        Finally
+            mSta = "0"
+        End Try
+        Dim lineas = File.ReadAllLines(mPathImce & "1EKU9003173C9032026.txt")
+        Assert.Contains("|XAXX010101000|A|132|12345|02/03/2026 10:00:00|1000.00|160.00|1|I||||", lineas)
+        ' The cancelled one: its "X" row of the month it was issued (status 1); its cancellation row falls in today's month.
+        Assert.Contains("|1|I|", Assert.Single(lineas.Where(Function(l) l.StartsWith("|XAXX010101000|A|133|"))))
+        Assert.Equal(lineas.Length, modDataView.Count)
     End Sub
 End Class

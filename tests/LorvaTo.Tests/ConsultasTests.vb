@@ -16,7 +16,7 @@ Public Class ConsultasTests
     End Sub
 
     ''' <summary>Runs an action that opens frmFac_ImpReportes; the report shown is taken and the window closed.</summary>
-    Private Shared Function Reporte(ByVal accion As Action) As ReportDocument
+    Friend Shared Function Reporte(ByVal accion As Action) As ReportDocument
         Dim rpt As ReportDocument = Nothing
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()

@@ -1154,7 +1154,16 @@ GO
 CREATE VIEW vwFeFacCanc AS SELECT OpeDoc.OpeDoc_Cve AS aCve, OpeDoc.OpeDoc_Num AS aCli, OpeCli.OpeCli_Rfc AS aRfc, OpeCli.OpeCli_Nom AS aNom, OpeDoc.OpeDoc_FeSer AS aSer, OpeDoc.OpeDoc_Fac AS aFol, OpeDoc.OpeDoc_Fec AS aFecDoc, OpeDoc.OpeDoc_FeNumCer AS aNumCer, OpeDoc.OpeDoc_FeNumApr AS aNumApr, OpeDoc.OpeDoc_FeAnoApr AS aAnoApr, OpeDoc.OpeDoc_FeFec AS aFecExp, OpeDoc.OpeDoc_FeImp AS aImp, OpeDoc.OpeDoc_Iva AS aIva, OpeDoc.OpeDoc_FeImp + OpeDoc.OpeDoc_Iva AS aTot, OpeDoc.OpeDoc_FeSta AS aSta, 'I' AS aIet, OpeDoc.OpeDoc_FePed AS aPedImp, OpeDoc.OpeDoc_FeFei AS aFecImp, OpeDoc.OpeDoc_FeAdu AS aAduImp, OpeDoc.OpeDoc_Tip AS aTip, OpeDoc.OpeDoc_FeCanc AS aFecCanc, MONTH(OpeDoc.OpeDoc_FeCanc) AS aMesCanc FROM OpeDoc INNER JOIN OpeCli ON OpeDoc.OpeDoc_Num = OpeCli.OpeCli_Cve
 GO
 -- Products of a group (aGpo) as invoice lines to be filled (quantities start at zero).
-CREATE VIEW vwStk AS SELECT OpeIns.OpeIns_Gpo AS aGpo, OpeIns.OpeIns_Cve AS aCve, OpeIns.OpeIns_Cve AS aIns, OpeIns.OpeIns_Des AS aTxt, OpeIns.OpeIns_Des AS aNomFis, OpeIns.OpeIns_Pre AS aUni, OpeIns.OpeIns_Uco AS aUco, OpeIns.OpeIns_Iva AS aTiv, OpeIns.OpeIns_Tca AS aTca, OpeIns.OpeIns_Pes AS aPes, OpeIns.OpeIns_CatSat AS aCveSat, OpeIns.OpeIns_UniSat AS aUniSat, OpeIns.OpeIns_CtaPredial AS aCtaPred, OpeIns.OpeIns_Tip AS aSta, 0.00 AS aCan, 0.00 AS aIva, 0.00 AS aExt FROM OpeIns
+-- Groupings (Altas > Agrupaciones, frmFac_AltaAgrupaciones): the items and quantities of a group, which
+-- Facturar adds to an invoice through vwStk.
+CREATE TABLE OpeAgr (
+    OpeAgr_Gpo char(3) NOT NULL,
+    OpeAgr_Ins char(6) NOT NULL,
+    OpeAgr_Can decimal(18,6) NULL,
+    CONSTRAINT PK_OpeAgr PRIMARY KEY (OpeAgr_Gpo, OpeAgr_Ins)
+)
+GO
+CREATE VIEW vwStk AS SELECT OpeAgr.OpeAgr_Gpo AS aGpo, OpeIns.OpeIns_Cve AS aCve, OpeIns.OpeIns_Cve AS aIns, OpeIns.OpeIns_Des AS aTxt, OpeIns.OpeIns_Des AS aNomFis, OpeIns.OpeIns_Pre AS aUni, OpeIns.OpeIns_Uco AS aUco, OpeIns.OpeIns_Iva AS aTiv, OpeIns.OpeIns_Tca AS aTca, OpeIns.OpeIns_Pes AS aPes, OpeIns.OpeIns_CatSat AS aCveSat, OpeIns.OpeIns_UniSat AS aUniSat, OpeIns.OpeIns_CtaPredial AS aCtaPred, OpeIns.OpeIns_Tip AS aSta, OpeAgr.OpeAgr_Can AS aCan, 0.00 AS aIva, OpeAgr.OpeAgr_Can * OpeIns.OpeIns_Pre AS aExt FROM OpeAgr INNER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeAgr.OpeAgr_Ins
 GO
 -- Opening physical inventory by warehouse + product key (the forms read column Ini; the year-end close
 -- moves OpeIfi_12 of the old year into OpeIfi_00 of the new one).

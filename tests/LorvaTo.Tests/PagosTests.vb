@@ -1,0 +1,71 @@
+Imports System.Reflection
+
+Public Class PagosTests
+    ''' <summary>A PPD invoice of 1,000 + 160 VAT as Facturar saves it (OpeDoc header, one OpeMov line), and a receipt folio counter.</summary>
+    Private Shared Sub FacturarPpd(ByVal strCve As String, ByVal strFac As String)
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Ema, OpeCli_Num, OpeCli_Mun) VALUES ('00001', 'XAXX010101000', 'CLIENTE UNO SA', 'REFORMA', 'CENTRO', '', '06000', '', '10', 'CUAUHTEMOC')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('INS001', 'SERVICIO', 'PZA', '01')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Ald, OpeDoc_Fec, OpeDoc_Dsc, OpeDoc_Tca, OpeDoc_Ies, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon, OpeDoc_Tiv, OpeDoc_Pol, " &
+                 "OpeDoc_FeFec, OpeDoc_FeSer, OpeDoc_FeImp, OpeDoc_FeSta, OpeDoc_Uuid, OpeDoc_RegFis, OpeDoc_ForPag, OpeDoc_MetPag, OpeDoc_SubTot, OpeDoc_RetIsr, OpeDoc_RetIva, OpeDoc_TipFac) " &
+                 "VALUES (@p0, 'F', '00001', @p1, 'CLIENTE UNO SA', '001', '000', '20260302', 0, 1, 0, 16, 160, '0', '01', '', '2026-03-02T10:00:00', 'A', 1160, '1', @p2, '601', '99 Por definir', 'PPD Pago en parcialidades o diferido', 1000, 0, 0, '0')", strCve, strFac, Guid.NewGuid.ToString.ToUpper)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES (@p0, 'INS001', 1, 1000, 0, 160, 0, '')", strCve)
+    End Sub
+
+    ''' <summary>A stamped receipt intFol paying decImp on invoice strFac, as frmFac_RecElePago's Grabar_factura and Grabar_cardex save it.</summary>
+    Private Shared Sub Recibo(ByVal intFol As Integer, ByVal strFac As String, ByVal decSalAnt As Decimal, ByVal intPar As Integer, ByVal decImp As Decimal)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDocPag (OpeDocPag_Fol, OpeDocPag_Ser, OpeDocPag_Fec, OpeDocPag_Cli, OpeDocPag_Imp, OpeDocPag_FecPag, OpeDocPag_ForPag, OpeDocPag_Mon, OpeDocPag_Tca, OpeDocPag_NumOpe, OpeDocPag_Uuid, OpeDocPag_strFol) " &
+                 "VALUES (@p0, 'P', '20260310 12:00:00', '00001', @p1, '2026-03-10T12:00:00', '01', 'MXN', 1, 'OP-0', @p2, @p3)", intFol, decImp, Guid.NewGuid.ToString.ToUpper, intFol.ToString("00000000"))
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCdxPag VALUES (@p0, @p1, '', @p2, @p3, @p4, '00001', '', 'MXN', 1, 'PPD', 1, @p4, '0', @p5)", intFol, strFac, decSalAnt, intPar, decImp, Math.Round(decImp - decImp / 1.16D, 2))
+    End Sub
+
+    Private Shared Sub Tecla(ByVal ctl As Control, Optional ByVal keyTec As Keys = Keys.Enter)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {New KeyEventArgs(keyTec)})
+    End Sub
+
+    ''' <summary>Opens frmFac_RecElePago and captures a cash receipt of strImp for customer 00001 against invoice strFac (its balance and partiality shown).</summary>
+    Private Shared Function Capturar(ByVal strFac As String, ByVal strImp As String) As frmFac_RecElePago
+        modVecFac = StrDup(130, "0") : modMesOpe = "3" : modintDigFac = 8 : mFeSer = "P" : modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz"
+        Dim frm As New frmFac_RecElePago
+        Assert.Empty(Responder(Sub()
+                                   frm.Show()
+                                   frm.txtCli.Text = "00001"
+                                   frm.txtNumOpe.Text = "OP-1" : frm.txtImp.Text = strImp : Tecla(frm.txtImp)
+                                   frm.txtFac.Text = strFac : Tecla(frm.txtFac)
+                               End Sub))
+        Return frm
+    End Function
+
+    Private Shared Function Pagos(ByVal frm As frmFac_RecElePago) As DataView
+        Return CType(frm.grdCdx.DataSource, DataView)
+    End Function
+
+    <Fact>
+    Public Sub PartialPaymentLeavesTheBalanceAndTheNextPartiality()
+        FacturarPpd("PAG-1", "00000201")
+        Recibo(9001, "00000201", 1160, 1, 500)
+        Using frm = Capturar("201", "300")
+            Assert.Equal("660.00", frm.txtSalAnt.Text)
+            Assert.Equal("2", frm.txtPar.Text)
+            frm.txtPago.Text = "300" : Tecla(frm.txtPago)
+            Assert.Equal(1, Pagos(frm).Count)
+            Assert.Equal(2, CInt(Pagos(frm)(0)("aNumPar")))
+            Assert.Equal(300D, CDec(Pagos(frm)(0)("aCdxPag")))
+            Assert.Equal(41.38D, CDec(Pagos(frm)(0)("aAplIva")))
+            Assert.Equal("300.00", frm.lblTotPag.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PaymentAboveTheBalanceIsRefused()
+        FacturarPpd("PAG-2", "00000202")
+        Recibo(9002, "00000202", 1160, 1, 1000)
+        Using frm = Capturar("202", "200")
+            Assert.Equal("160.00", frm.txtSalAnt.Text)
+            frm.txtPago.Text = "200" : Tecla(frm.txtPago)
+            Assert.Equal("El pago excede el saldo anterior...", frm.ErrorProv.GetError(frm.txtPago))
+            Assert.Equal(0, Pagos(frm).Count)
+        End Using
+    End Sub
+End Class

@@ -12,7 +12,7 @@ Partial Class frmFac_ConsultarRecPag
     End Sub
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Fac As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Fec As LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -56,7 +56,7 @@ Partial Class frmFac_ConsultarRecPag
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_ConsultarRecPag))
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Fac = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.Fec = New LorvaTo.DataGridTextBoxColumnNoActiveCell

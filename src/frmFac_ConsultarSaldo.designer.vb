@@ -16,7 +16,7 @@ Partial Class frmFac_ConsultarSaldo
 
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Fac As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Fec As DataGridTextBoxColumnNoActiveCell
@@ -57,7 +57,7 @@ Partial Class frmFac_ConsultarSaldo
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_ConsultarSaldo))
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Fac = New DataGridTextBoxColumnNoActiveCell
         Me.Fec = New DataGridTextBoxColumnNoActiveCell

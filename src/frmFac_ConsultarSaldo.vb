@@ -129,7 +129,7 @@ Public Class frmFac_ConsultarSaldo
             "0.00 AS aSub, 0.00 AS aTot, OpeDoc.OpeDoc_Tiv AS aTiv, OpeCli.OpeCli_Gpo AS aGpo, " & _
             "OpeCli.OpeCli_Sel AS aSel, OpeDoc.OpeDoc_Pol AS aPol, OpeCli.OpeCli_Cta AS aCta, " & _
             "OpeCli.OpeCli_CtaNom AS aNoc, OpeDoc.OpeDoc_RetIsr AS aRetIsr, " & _
-            "OpeDoc.OpeDoc_RetIva AS aRetIva, OpeDoc.OpeDoc_TipFac AS aTipFac, OpeCli.OpeCli_Rfc AS aRfc, OpeDoc.OpeDoc_MetPag AS aMetPag " & _
+            "OpeDoc.OpeDoc_RetIva AS aRetIva, OpeDoc.OpeDoc_TipFac AS aTipFac, OpeCli.OpeCli_Rfc AS aRfc, OpeDoc.OpeDoc_MetPag AS aMetPag, 0 AS aNumPag, 0.00 AS aSumPag, 0.00 AS aSalPag " & _
             "FROM     OpeDoc LEFT OUTER JOIN OpeCli ON OpeDoc.OpeDoc_Num = OpeCli.OpeCli_Cve " & _
             "WHERE SUBSTRING(OpeDoc.OpeDoc_MetPag,1,3) = " & PreparaStr("PPD")
         ' The order matters: Exhibe_grid loads the rows and sets davCdx, then Procesa_grid applies

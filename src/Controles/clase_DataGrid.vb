@@ -30,6 +30,16 @@ Public Class clase_DataGrid
         End Set
     End Property
 
+    ''' <summary>
+    ''' Estilos de la rejilla. Agregar un estilo que ya tiene no hace nada, como en .NET; la coleccion de Mono
+    ''' lo rechaza por tener ya un estilo con ese MappingName (ArgumentException).
+    ''' </summary>
+    Public Shadows ReadOnly Property TableStyles() As clase_DataGridEstilos
+        Get
+            Return New clase_DataGridEstilos(MyBase.TableStyles)
+        End Get
+    End Property
+
     Private Function SinRenglones() As Boolean
         Return [ReadOnly] AndAlso ListManager IsNot Nothing AndAlso ListManager.Count = 0
     End Function
@@ -42,4 +52,26 @@ Public Class clase_DataGrid
         If SinRenglones() Then Return False
         Return MyBase.ProcessDialogKey(keyData)
     End Function
+End Class
+
+Public Class clase_DataGridEstilos
+    Private ReadOnly colEstilos As GridTableStylesCollection
+
+    Friend Sub New(ByVal col As GridTableStylesCollection)
+        colEstilos = col
+    End Sub
+
+    Default Public ReadOnly Property Item(ByVal intI As Integer) As DataGridTableStyle
+        Get
+            Return colEstilos(intI)
+        End Get
+    End Property
+
+    Public Sub Add(ByVal estilo As DataGridTableStyle)
+        If Not colEstilos.Contains(estilo) Then colEstilos.Add(estilo)
+    End Sub
+
+    Public Sub AddRange(ByVal estilos() As DataGridTableStyle)
+        For Each estilo In estilos : Add(estilo) : Next
+    End Sub
 End Class

@@ -4,6 +4,7 @@ Public Class PagosTests
     ''' <summary>A PPD invoice of 1,000 + 160 VAT as Facturar saves it (OpeDoc header, one OpeMov line), and a receipt folio counter.</summary>
     Private Shared Sub FacturarPpd(ByVal strCve As String, ByVal strFac As String)
         Conectar()
+        modVecFac = StrDup(130, "0") : modMesOpe = "3" : modintDigFac = 8 : mFeSer = "P" : modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz"
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Ema, OpeCli_Num, OpeCli_Mun) VALUES ('00001', 'XAXX010101000', 'CLIENTE UNO SA', 'REFORMA', 'CENTRO', '', '06000', '', '10', 'CUAUHTEMOC')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('INS001', 'SERVICIO', 'PZA', '01')")
@@ -26,7 +27,6 @@ Public Class PagosTests
 
     ''' <summary>Opens frmFac_RecElePago and captures a cash receipt of strImp for customer 00001 against invoice strFac (its balance and partiality shown).</summary>
     Private Shared Function Capturar(ByVal strFac As String, ByVal strImp As String) As frmFac_RecElePago
-        modVecFac = StrDup(130, "0") : modMesOpe = "3" : modintDigFac = 8 : mFeSer = "P" : modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz"
         Dim frm As New frmFac_RecElePago
         Assert.Empty(Responder(Sub()
                                    frm.Show()
@@ -67,5 +67,26 @@ Public Class PagosTests
             Assert.Equal("El pago excede el saldo anterior...", frm.ErrorProv.GetError(frm.txtPago))
             Assert.Equal(0, Pagos(frm).Count)
         End Using
+    End Sub
+    <Fact>
+    Public Sub ConsultarSaldoShowsTheInvoiceSettledAfterTheSecondPayment()
+        FacturarPpd("PAG-3", "00000203")
+        Recibo(9003, "00000203", 1160, 1, 500)
+        Recibo(9004, "00000203", 660, 2, 660)
+        ' Printing computes the balances into the view handed to the report (modDataView); the report window is closed as it opens.
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub() Application.OpenForms.OfType(Of frmFac_ImpReportes).ToList().ForEach(Sub(f) f.Close())
+        Using frm As New frmFac_ConsultarSaldo
+            tmr.Start()
+            Responder(Sub()
+                          frm.Show()
+                          frm.ImprimirToolStripButton.PerformClick()
+                      End Sub)
+            tmr.Stop()
+        End Using
+        Dim drv = modDataView.Cast(Of DataRowView).Single(Function(r) CStr(r("aFac")).Trim = "00000203")
+        Assert.Equal(2, CInt(drv("aNumPag")))
+        Assert.Equal(1160D, CDec(drv("aSumPag")))
+        Assert.Equal(0D, CDec(drv("aSalPag")))
     End Sub
 End Class

@@ -37,6 +37,39 @@ Public Class PagosTests
         Return frm
     End Function
 
+    ''' <summary>Runs a print job answering its messages; the report window (frmFac_ImpReportes) is closed as it opens.</summary>
+    Private Shared Function Imprimir(ByVal accion As Action) As List(Of String)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub() Application.OpenForms.OfType(Of frmFac_ImpReportes).ToList().ForEach(Sub(f) f.Close())
+        tmr.Start()
+        Try
+            Return Responder(accion)
+        Finally
+            tmr.Stop()
+        End Try
+    End Function
+
+    ''' <summary>A local HTTP proxy that answers every request with 200, so that IsConnectionAvailable finds the internet.</summary>
+    Private Shared Function Internet() As Net.Sockets.TcpListener
+        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsn.Start()
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               While True
+                                                   Using cli = lsn.AcceptTcpClient(), st = cli.GetStream()
+                                                       st.Read(New Byte(8191) {}, 0, 8192)
+                                                       Dim bytRes = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 0" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                       st.Write(bytRes, 0, bytRes.Length)
+                                                   End Using
+                                               End While
+                                           Catch ex As Net.Sockets.SocketException
+                                           End Try
+                                       End Sub) With {.IsBackground = True}
+        th.Start()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(lsn.LocalEndpoint, Net.IPEndPoint).Port & "/")
+        Return lsn
+    End Function
+
     Private Shared Function Pagos(ByVal frm As frmFac_RecElePago) As DataView
         Return CType(frm.grdCdx.DataSource, DataView)
     End Function
@@ -73,20 +106,40 @@ Public Class PagosTests
         FacturarPpd("PAG-3", "00000203")
         Recibo(9003, "00000203", 1160, 1, 500)
         Recibo(9004, "00000203", 660, 2, 660)
-        ' Printing computes the balances into the view handed to the report (modDataView); the report window is closed as it opens.
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub() Application.OpenForms.OfType(Of frmFac_ImpReportes).ToList().ForEach(Sub(f) f.Close())
+        ' Printing computes the balances into the view handed to the report (modDataView).
         Using frm As New frmFac_ConsultarSaldo
-            tmr.Start()
-            Responder(Sub()
-                          frm.Show()
-                          frm.ImprimirToolStripButton.PerformClick()
-                      End Sub)
-            tmr.Stop()
+            Imprimir(Sub()
+                         frm.Show()
+                         frm.ImprimirToolStripButton.PerformClick()
+                     End Sub)
         End Using
         Dim drv = modDataView.Cast(Of DataRowView).Single(Function(r) CStr(r("aFac")).Trim = "00000203")
         Assert.Equal(2, CInt(drv("aNumPag")))
         Assert.Equal(1160D, CDec(drv("aSumPag")))
         Assert.Equal(0D, CDec(drv("aSalPag")))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptCfdiCarriesThePaymentComplementOfTheSecondPartiality()
+        FacturarPpd("PAG-4", "00000204")
+        Recibo(9005, "00000204", 1160, 1, 500)
+        mPathCfdRe = IO.Path.Combine(IO.Path.GetTempPath(), "pag" & Guid.NewGuid.ToString("N")) & "/" : mPathPdfRe = mPathCfdRe
+        IO.Directory.CreateDirectory(mPathCfdRe)
+        mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
+        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000"
+        Dim lsn = Internet()
+        Try
+            Using frm = Capturar("204", "300")
+                frm.txtPago.Text = "300" : Tecla(frm.txtPago)
+                Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
+            End Using
+        Finally
+            lsn.Stop() : Net.WebRequest.DefaultWebProxy = Nothing
+        End Try
+        Dim xml = XDocument.Load(mPathCfdRe & "CFDINoTimbrado.xml")
+        Assert.Equal("P", xml.Root.Attribute("TipoDeComprobante").Value)
+        Dim doc = xml.Descendants(XName.Get("DoctoRelacionado", "http://www.sat.gob.mx/Pagos20")).Single()
+        Assert.Equal({"00000204", "2", "660.00", "300.00", "360.00"}, {"Folio", "NumParcialidad", "ImpSaldoAnt", "ImpPagado", "ImpSaldoInsoluto"}.Select(Function(a) doc.Attribute(a).Value))
+        Assert.Equal("41.379310", xml.Descendants(XName.Get("TrasladoDR", "http://www.sat.gob.mx/Pagos20")).Single().Attribute("ImporteDR").Value)
     End Sub
 End Class

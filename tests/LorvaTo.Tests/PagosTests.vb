@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 Public Class PagosTests
-    ''' <summary>A PPD invoice of 1,000 + 160 VAT as Facturar saves it (OpeDoc header, one OpeMov line), and a receipt folio counter.</summary>
+    ''' <summary>A PPD invoice of 1,000 + 160 VAT as Facturar saves it (OpeDoc header, one OpeMov line).</summary>
     Private Shared Sub FacturarPpd(ByVal strCve As String, ByVal strFac As String)
         Conectar()
         modVecFac = StrDup(130, "0") : modMesOpe = "3" : modintDigFac = 8 : mFeSer = "P" : modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz"
@@ -127,14 +127,14 @@ Public Class PagosTests
         IO.Directory.CreateDirectory(mPathCfdRe)
         mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
         mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000"
-        Dim lsn = Internet()
+        Dim prx = Net.WebRequest.DefaultWebProxy, lsn = Internet()
         Try
             Using frm = Capturar("204", "300")
                 frm.txtPago.Text = "300" : Tecla(frm.txtPago)
                 Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
             End Using
         Finally
-            lsn.Stop() : Net.WebRequest.DefaultWebProxy = Nothing
+            lsn.Stop() : Net.WebRequest.DefaultWebProxy = prx
         End Try
         Dim xml = XDocument.Load(mPathCfdRe & "CFDINoTimbrado.xml")
         Assert.Equal("P", xml.Root.Attribute("TipoDeComprobante").Value)

@@ -1,9 +1,19 @@
 Imports System.Reflection
 
 Public Class PagosTests
+    Private Shared strCatalogo As String
+
     ''' <summary>A PPD invoice of 1,000 + 160 VAT as Facturar saves it (OpeDoc header, one OpeMov line).</summary>
     Private Shared Sub FacturarPpd(ByVal strCve As String, ByVal strFac As String)
         Conectar()
+        ' OpeCdxPag's payment columns and vwCdxPag come from Verifica_Version (frmFac_MenuPrincipal): its own texts, once per catalog.
+        If strCatalogo <> modstrBDOpe Then
+            Dim strFuente = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
+            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(strFuente), "strVersion = ""((ALTER TABLE OpeCdxPag|DROP VIEW vwCdxPag|CREATE VIEW vwCdxPag)[^""]*)""")
+                Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+            Next
+            strCatalogo = modstrBDOpe
+        End If
         modVecFac = StrDup(130, "0") : modMesOpe = "3" : modintDigFac = 8 : mFeSer = "P" : modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "Ana Ruiz"
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Ema, OpeCli_Num, OpeCli_Mun) VALUES ('00001', 'XAXX010101000', 'CLIENTE UNO SA', 'REFORMA', 'CENTRO', '', '06000', '', '10', 'CUAUHTEMOC')")

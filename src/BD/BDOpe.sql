@@ -410,7 +410,7 @@ CREATE TABLE OpeDoc (
     OpeDoc_Ies decimal(18,6) NULL,
     OpeDoc_Piv decimal(18,6) NULL,
     OpeDoc_Iva decimal(18,6) NULL,
-    OpeDoc_Mon char(3) NULL,
+    OpeDoc_Mon char(1) NULL,
     OpeDoc_Ped varchar(50) NULL,
     OpeDoc_Fei datetime NULL,
     OpeDoc_Adu varchar(100) NULL,

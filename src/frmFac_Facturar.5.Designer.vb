@@ -71,7 +71,7 @@ Partial Class frmFac_Facturar
         Me.mnuModFacCom = New System.Windows.Forms.MenuItem
         Me.lblDom = New System.Windows.Forms.Label
         Me.lblCiu = New System.Windows.Forms.Label
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.InsumoX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DescX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -67,7 +67,7 @@ Partial Public Class frmFac_Facturar
     ''' A DataGrid shows columns through the DataGridTableStyle whose MappingName matches the bound
     ''' table name. If the names differ, the grid falls back to default columns.
     ''' </summary>
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents cmnuIns As System.Windows.Forms.ContextMenu
 
 #Region "Cuadrícula de Detalle (Diario)"

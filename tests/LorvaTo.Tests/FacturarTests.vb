@@ -1,0 +1,114 @@
+Imports System.IO
+Imports System.Reflection
+
+Public Class FacturarTests
+    ' The company's seal, address and withholding rates as Fact. Electrónica > Datos generales and Parámetros leave
+    ' them in OpePrm; a client, a warehouse, VAT tables 16% and 0% and two items in the catalogs; the start reads OpePrm.
+    Private Shared Sub Configurar()
+        Conectar()
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA"
+        Dim strDir = Path.Combine(CertificadoPrueba.Carpeta, "docs") & "/"
+        Directory.CreateDirectory(strDir & "Receptor")
+        mPathDocTrf = strDir : mPathCfd = strDir : mPathPdf = strDir
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpePrm WHERE OpePrm_Cve = '0001') INSERT INTO OpePrm (OpePrm_Cve) VALUES ('0001')")
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_FeRutSel = @p0, OpePrm_FeSelPsw = @p1, OpePrm_FeRutCer = @p2, OpePrm_FeCadCer = @p3, OpePrm_VecFac = @p4, OpePrm_Rfc = 'EKU9003173C9', OpePrm_Dom = 'REFORMA', OpePrm_Num = '1', OpePrm_Col = 'CENTRO', OpePrm_Ciu = 'MEXICO', OpePrm_Cp = '06000', OpePrm_Mun = 'CUAUHTEMOC', OpePrm_CveCiu = '00001', OpePrm_Per = '1', OpePrm_RetIsr = 10, OpePrm_RetIva = 0, OpePrm_Dig = 8 WHERE OpePrm_Cve = '0001'",
+                 CertificadoPrueba.RutaKey, CertificadoPrueba.Password, CertificadoPrueba.RutaCer, Date.Today.AddDays(30).ToString("yyyy-MM-dd"), Banderas(3, 8, 25, 96))
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCiu WHERE OpeCiu_Cve = '00001') INSERT INTO OpeCiu VALUES ('00001', 'MEXICO', 'CDMX', 'MEXICO')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'GENERAL')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '1') INSERT INTO OpeIva VALUES ('1', 16, 'IVA 16'), ('2', 0, 'IVA 0')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00001', 'XAXX010101000', 'CLIENTE PRUEBA', 'JUAREZ', 'CENTRO', '00001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES ('000001', 'SERVICIO', 'PZA', 0, '1', 100, '80111600', 'E48'), ('000002', 'LIBRO', 'PZA', 0, '2', 50, '55101500', 'H87')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0001') INSERT INTO OpeAge VALUES ('0001', 'MOSTRADOR', '')")
+        mUsuPac = "USUARIO" : mPswPac = "CLAVE"
+        ' The code reads the CFDI files under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40. The SAT's XSLT is not
+        ' at hand: a test one makes a cadena of a few attributes, enough to check that the seal signs what it yields.
+        Dim strCfdi = Path.Combine(CertificadoPrueba.Carpeta, "Sistemas SIERRA", "Facturación", "Cfdi40")
+        Directory.CreateDirectory(strCfdi)
+        File.WriteAllText(Path.Combine(strCfdi, "cadenaoriginal_4_0.xslt"), Xslt)
+        Environment.SetEnvironmentVariable("programfiles", CertificadoPrueba.Carpeta)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy(Internet.Prefixes.First().Replace("+", "127.0.0.1"))
+        modMesOpe = "01" : modEdo = "CDMX" : modPai = "MEXICO" : mdecPorRetIsr = 10 : mdecPorRetIva = 0
+        modVecFac = CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_VecFac FROM OpePrm").Rows(0)(0))
+    End Sub
+
+    ' Test stand-in for the SAT's cadenaoriginal_4_0.xslt (not served here): the attribute order of the stamping
+    ' stand-in's cadena (stubs/SF_ConectorWS/Timbrado.vb) for the nodes this invoice has.
+    Private Shared ReadOnly Xslt As String = "<xsl:stylesheet version='1.0' xmlns:xsl='http://www.w3.org/1999/XSL/Transform' xmlns:c='http://www.sat.gob.mx/cfd/4'><xsl:output method='text'/>" &
+        "<xsl:template match='/'>|<xsl:apply-templates/>||</xsl:template><xsl:template match='text()'/><xsl:template match='@*'>|<xsl:value-of select='normalize-space(.)'/></xsl:template>" &
+        Nodo("c:Comprobante", "Version Serie Folio Fecha FormaPago NoCertificado CondicionesDePago SubTotal Descuento Moneda TipoCambio Total TipoDeComprobante Exportacion MetodoPago LugarExpedicion", "*") &
+        Nodo("c:Emisor", "Rfc Nombre RegimenFiscal", "") & Nodo("c:Receptor", "Rfc Nombre DomicilioFiscalReceptor RegimenFiscalReceptor UsoCFDI", "") &
+        Nodo("c:Concepto", "ClaveProdServ NoIdentificacion Cantidad ClaveUnidad Unidad Descripcion ValorUnitario Importe Descuento ObjetoImp", "*") &
+        Nodo("c:Traslado|c:Retencion", "Base Impuesto TipoFactor TasaOCuota Importe", "") &
+        "<xsl:template match='c:Comprobante/c:Impuestos'><xsl:apply-templates select='c:Retenciones/c:Retencion'/><xsl:apply-templates select='@TotalImpuestosRetenidos'/><xsl:apply-templates select='c:Traslados/c:Traslado'/><xsl:apply-templates select='@TotalImpuestosTrasladados'/></xsl:template></xsl:stylesheet>"
+    Private Shared Function Nodo(ByVal strNodo As String, ByVal strAtributos As String, ByVal strHijos As String) As String
+        Return "<xsl:template match='" & strNodo & "'>" & String.Concat(strAtributos.Split(" "c).Select(Function(a) "<xsl:apply-templates select='@" & a & "'/>")) &
+            If(strHijos = "", "", "<xsl:apply-templates select='*'/>") & "</xsl:template>"
+    End Function
+
+    ''' <summary>The code asks a web page before stamping: a local listener, reached as the proxy, answers it.</summary>
+    Private Shared ReadOnly Internet As Net.HttpListener = Escuchar()
+    Private Shared Function Escuchar() As Net.HttpListener
+        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsn.Start() : Dim intPuerto = CType(lsn.LocalEndpoint, Net.IPEndPoint).Port : lsn.Stop()
+        Dim htt As New Net.HttpListener
+        htt.Prefixes.Add("http://+:" & intPuerto & "/") : htt.Start()
+        Dim hilo As New Threading.Thread(Sub()
+                                              Do
+                                                  Dim ctx = htt.GetContext() : ctx.Response.StatusCode = 200 : ctx.Response.Close()
+                                              Loop
+                                          End Sub) With {.IsBackground = True}
+        hilo.Start()
+        Return htt
+    End Function
+
+    ''' <summary>OpePrm_VecFac with the flags given on: 3 VAT by item, 8 price typed, 25 sale without stock, 96 stamping.</summary>
+    Private Shared Function Banderas(ParamArray intPos() As Integer) As String
+        Return String.Concat(Enumerable.Range(1, 250).Select(Function(i) If(intPos.Contains(i), "1", "0")))
+    End Function
+
+    Private Shared Function Llamar(ByVal frm As Object, ByVal strNombre As String) As Object
+        Return frm.GetType().GetMethod(strNombre, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(frm, Nothing)
+    End Function
+
+    Private Shared Sub Enter(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    Private Shared Sub Renglon(ByVal frm As frmFac_Facturar, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+        frm.txtTipIns.Text = "0" : frm.txtIns.Text = strIns
+        File.AppendAllText("/tmp/fx/msgs.txt", "ins=" & frm.lblIns.Text & "/" & frm.lblUni.Text & vbLf)
+        frm.txtCan.Text = strCan : Enter(frm.txtCan)
+        frm.txtUni.Text = strUni : Enter(frm.txtUni)
+    End Sub
+
+    <Fact>
+    Public Sub Explorar()
+        Dim frm As frmFac_Facturar = Nothing
+        AddHandler Application.ThreadException, Sub(o, ea) File.AppendAllText("/tmp/fx/exc.txt", ea.Exception.ToString())
+        Dim msgs = Responder(Sub()
+                                 Configurar()
+                                 File.AppendAllText("/tmp/fx/msgs.txt", "conf " & modEdo & mdecPorRetIsr & vbLf)
+                                 frm = New frmFac_Facturar
+                                 frm.Show()
+                                 File.AppendAllText("/tmp/fx/msgs.txt", "shown" & vbLf)
+                                 frm.txtAlm.Text = "001"
+                                 frm.txtCli.Text = "00001" : frm.txtAge.Text = "0001"
+                                 frm.cmbTipoFac.SelectedIndex = 1
+                                 Renglon(frm, "00001", "2", "100")
+                                 Renglon(frm, "00002", "1", "50")
+                                 File.AppendAllText("/tmp/fx/msgs.txt", "sub=" & frm.lblSub.Text & " iva=" & frm.txtIva.Text & " isr=" & frm.lblRetIsr.Text & " tot=" & frm.lblTot.Text & " cli=" & frm.lblCli.Text & vbLf)
+                                 For Each v In {"Validar_Rfc", "Validar_PolizaDescuadrada", "Validar_CuentasContablesCdx", "Validar_LineasPorFactura", "Validar_FacturasEnCero", "Validar_CtaContab_AlmCliPrv", "Validar_CamposFac", "Validar_CtasContabIsrIvaRet"}
+                                     File.AppendAllText("/tmp/fx/msgs.txt", v & "=" & CStr(Llamar(frm, v)) & vbLf)
+                                 Next
+                                 For Each c As DataColumn In frm.davCdx.Table.Columns
+                                     File.AppendAllText("/tmp/fx/msgs.txt", c.ColumnName & "=" & CStr(frm.davCdx(0)(c.ColumnName).ToString) & " ")
+                                 Next
+                                 frm.GuardarToolStripButton1.PerformClick()
+                             End Sub, "Yes")
+        File.AppendAllText("/tmp/fx/msgs.txt", String.Join(vbLf & "---" & vbLf, msgs) & vbLf & "visible=" & frm.Visible & " fol=" & frm.txtFac.Text & " uuid=" & mUuid)
+        Dim dat = Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc")
+        For Each r As DataRow In dat.Rows
+            File.AppendAllText("/tmp/fx/msgs.txt", vbLf & String.Join("|", r.ItemArray))
+        Next
+    End Sub
+End Class

@@ -2,14 +2,14 @@ Imports System.IO
 Imports System.Reflection
 
 Public Class FacturarTests
-    ' The company's seal, address and withholding rates as Fact. Electrónica > Datos generales and Parámetros leave
-    ' them in OpePrm; a client, a warehouse, VAT tables 16% and 0% and two items in the catalogs; the start reads OpePrm.
+    ' The company's seal, address and flags in OpePrm (Fact. Electrónica > Datos generales, Parámetros); a client, a
+    ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets.
     Private Shared Sub Configurar()
         Conectar()
         modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA"
         Dim strDir = Path.Combine(CertificadoPrueba.Carpeta, "docs") & "/"
         Directory.CreateDirectory(strDir & "Receptor")
-        mPathDocTrf = strDir : mPathCfd = strDir : mPathPdf = strDir
+        mPathDocTrf = strDir : mPathCfd = strDir : mPathPdf = strDir : modPathBmp = strDir
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpePrm WHERE OpePrm_Cve = '0001') INSERT INTO OpePrm (OpePrm_Cve) VALUES ('0001')")
         Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_FeRutSel = @p0, OpePrm_FeSelPsw = @p1, OpePrm_FeRutCer = @p2, OpePrm_FeCadCer = @p3, OpePrm_VecFac = @p4, OpePrm_Rfc = 'EKU9003173C9', OpePrm_Dom = 'REFORMA', OpePrm_Num = '1', OpePrm_Col = 'CENTRO', OpePrm_Ciu = 'MEXICO', OpePrm_Cp = '06000', OpePrm_Mun = 'CUAUHTEMOC', OpePrm_CveCiu = '00001', OpePrm_Per = '1', OpePrm_RetIsr = 10, OpePrm_RetIva = 0, OpePrm_Dig = 8 WHERE OpePrm_Cve = '0001'",
                  CertificadoPrueba.RutaKey, CertificadoPrueba.Password, CertificadoPrueba.RutaCer, Date.Today.AddDays(30).ToString("yyyy-MM-dd"), Banderas(3, 8, 25, 96))
@@ -19,14 +19,18 @@ Public Class FacturarTests
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00001', 'XAXX010101000', 'CLIENTE PRUEBA', 'JUAREZ', 'CENTRO', '00001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES ('000001', 'SERVICIO', 'PZA', 0, '1', 100, '80111600', 'E48'), ('000002', 'LIBRO', 'PZA', 0, '2', 50, '55101500', 'H87')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0001') INSERT INTO OpeAge VALUES ('0001', 'MOSTRADOR', '')")
-        mUsuPac = "USUARIO" : mPswPac = "CLAVE"
-        ' The code reads the CFDI files under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40. The SAT's XSLT is not
-        ' at hand: a test one makes a cadena of a few attributes, enough to check that the seal signs what it yields.
+        mUsuPac = "USUARIO" : mPswPac = "CLAVE" : mNumSuc = "000"
+        ' The code reads the cadena's XSLT under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40.
         Dim strCfdi = Path.Combine(CertificadoPrueba.Carpeta, "Sistemas SIERRA", "Facturación", "Cfdi40")
         Directory.CreateDirectory(strCfdi)
         File.WriteAllText(Path.Combine(strCfdi, "cadenaoriginal_4_0.xslt"), Xslt)
+        ' The invoice layout (a Crystal .rpt the installation ships) under Reps: the report stand-in only needs it to exist.
+        Directory.CreateDirectory(Path.Combine(strCfdi, "..", "Reps"))
+        File.WriteAllText(Path.Combine(strCfdi, "..", "Reps", "cyrCfdiHonS.rpt"), "")
         Environment.SetEnvironmentVariable("programfiles", CertificadoPrueba.Carpeta)
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy(Internet.Prefixes.First().Replace("+", "127.0.0.1"))
+        ' The table the start's Verifica_Version adds to the catalog.
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM sys.objects WHERE name = 'OpeMovDsc') CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))")
         modMesOpe = "01" : modEdo = "CDMX" : modPai = "MEXICO" : mdecPorRetIsr = 10 : mdecPorRetIva = 0
         modVecFac = CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_VecFac FROM OpePrm").Rows(0)(0))
     End Sub
@@ -66,49 +70,71 @@ Public Class FacturarTests
         Return String.Concat(Enumerable.Range(1, 250).Select(Function(i) If(intPos.Contains(i), "1", "0")))
     End Function
 
-    Private Shared Function Llamar(ByVal frm As Object, ByVal strNombre As String) As Object
-        Return frm.GetType().GetMethod(strNombre, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(frm, Nothing)
-    End Function
-
     Private Shared Sub Enter(ByVal ctl As Control)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
     Private Shared Sub Renglon(ByVal frm As frmFac_Facturar, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
         frm.txtTipIns.Text = "0" : frm.txtIns.Text = strIns
-        File.AppendAllText("/tmp/fx/msgs.txt", "ins=" & frm.lblIns.Text & "/" & frm.lblUni.Text & vbLf)
         frm.txtCan.Text = strCan : Enter(frm.txtCan)
         frm.txtUni.Text = strUni : Enter(frm.txtUni)
     End Sub
 
+    ' Captures the invoice as a user does: warehouse, client, agent, invoice type with withholdings, two items.
+    Private Shared Function Capturar(ByVal strCli As String) As frmFac_Facturar
+        Dim frm As New frmFac_Facturar
+        frm.Show()
+        frm.txtAlm.Text = "001" : frm.txtCli.Text = "00001" : frm.txtAge.Text = "0001"
+        frm.cmbTipoFac.SelectedIndex = 1
+        Renglon(frm, "00001", "2", "100")
+        Renglon(frm, "00002", "1", "50")
+        frm.txtCli.Text = strCli
+        frm.GuardarToolStripButton1.PerformClick()
+        Return frm
+    End Function
+
+    ' Altas > Facturar: saved with its totals and taxes, its CFDI sealed with the company's key, stamped, and its PDF made.
     <Fact>
-    Public Sub Explorar()
+    Public Sub InvoiceIsSavedSealedStampedAndPrinted()
         Dim frm As frmFac_Facturar = Nothing
-        AddHandler Application.ThreadException, Sub(o, ea) File.AppendAllText("/tmp/fx/exc.txt", ea.Exception.ToString())
-        Dim msgs = Responder(Sub()
-                                 Configurar()
-                                 File.AppendAllText("/tmp/fx/msgs.txt", "conf " & modEdo & mdecPorRetIsr & vbLf)
-                                 frm = New frmFac_Facturar
-                                 frm.Show()
-                                 File.AppendAllText("/tmp/fx/msgs.txt", "shown" & vbLf)
-                                 frm.txtAlm.Text = "001"
-                                 frm.txtCli.Text = "00001" : frm.txtAge.Text = "0001"
-                                 frm.cmbTipoFac.SelectedIndex = 1
-                                 Renglon(frm, "00001", "2", "100")
-                                 Renglon(frm, "00002", "1", "50")
-                                 File.AppendAllText("/tmp/fx/msgs.txt", "sub=" & frm.lblSub.Text & " iva=" & frm.txtIva.Text & " isr=" & frm.lblRetIsr.Text & " tot=" & frm.lblTot.Text & " cli=" & frm.lblCli.Text & vbLf)
-                                 For Each v In {"Validar_Rfc", "Validar_PolizaDescuadrada", "Validar_CuentasContablesCdx", "Validar_LineasPorFactura", "Validar_FacturasEnCero", "Validar_CtaContab_AlmCliPrv", "Validar_CamposFac", "Validar_CtasContabIsrIvaRet"}
-                                     File.AppendAllText("/tmp/fx/msgs.txt", v & "=" & CStr(Llamar(frm, v)) & vbLf)
-                                 Next
-                                 For Each c As DataColumn In frm.davCdx.Table.Columns
-                                     File.AppendAllText("/tmp/fx/msgs.txt", c.ColumnName & "=" & CStr(frm.davCdx(0)(c.ColumnName).ToString) & " ")
-                                 Next
-                                 frm.GuardarToolStripButton1.PerformClick()
-                             End Sub, "Yes")
-        File.AppendAllText("/tmp/fx/msgs.txt", String.Join(vbLf & "---" & vbLf, msgs) & vbLf & "visible=" & frm.Visible & " fol=" & frm.txtFac.Text & " uuid=" & mUuid)
-        Dim dat = Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc")
-        For Each r As DataRow In dat.Rows
-            File.AppendAllText("/tmp/fx/msgs.txt", vbLf & String.Join("|", r.ItemArray))
-        Next
+        Dim lstMsg = Responder(Sub()
+                                   Configurar()
+                                   frm = Capturar("00001")
+                               End Sub, "Yes")
+        frm.Close()
+        Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
+        Dim doc = Ejecutar(modstrcnnBDOpe, "SELECT OpeDoc_SubTot, OpeDoc_Iva, OpeDoc_RetIsr, OpeDoc_Uuid FROM OpeDoc WHERE OpeDoc_Tip = 'F'").Rows(0)
+        Assert.Equal({250D, 32D, 25D}, {CDec(doc(0)), CDec(doc(1)), CDec(doc(2))})
+        Assert.Equal(2, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeMov WHERE OpeMov_Cve = (SELECT OpeDoc_Cve FROM OpeDoc WHERE OpeDoc_Tip = 'F')").Rows.Count)
+        Dim xmlCfdi As New Xml.XmlDocument
+        xmlCfdi.Load(mPathCfd & "CFDITimbrado.xml")
+        Dim cmp = xmlCfdi.DocumentElement
+        Assert.Equal("257.00", cmp.GetAttribute("Total"))
+        Dim xsl As New Xml.Xsl.XslCompiledTransform
+        xsl.Load(Xml.XmlReader.Create(New StringReader(Xslt)))
+        Dim sw As New StringWriter
+        xsl.Transform(xmlCfdi, Nothing, sw)
+        Dim cer As New Security.Cryptography.X509Certificates.X509Certificate2(CertificadoPrueba.RutaCer)
+        Assert.Equal(Convert.ToBase64String(cer.RawData), cmp.GetAttribute("Certificado"))
+        Assert.True(CType(cer.PublicKey.Key, Security.Cryptography.RSACryptoServiceProvider).VerifyData(Text.Encoding.UTF8.GetBytes(sw.ToString()), "SHA256", Convert.FromBase64String(cmp.GetAttribute("Sello"))))
+        Dim strUuid = CStr(doc(3)).Trim
+        Assert.Equal(36, strUuid.Length)
+        Assert.Equal(strUuid, CType(xmlCfdi.GetElementsByTagName("tfd:TimbreFiscalDigital")(0), Xml.XmlElement).GetAttribute("UUID"))
+        Assert.True(File.Exists(mPathPdf & "00000001 " & Date.Today.ToString("dd-MM-yyyy") & " CLIENTE PRUEBA.pdf"))
+    End Sub
+
+    ' A save without a client stops at Validar_CamposFac: the client box is flagged and nothing is saved.
+    <Fact>
+    Public Sub SaveWithoutClientIsRefused()
+        Dim frm As frmFac_Facturar = Nothing
+        Dim intDocs As Integer
+        Responder(Sub()
+                      Configurar()
+                      intDocs = Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc").Rows.Count
+                      frm = Capturar("")
+                  End Sub, "Yes")
+        Assert.Equal("No existe el cliente", frm.ErrorProv.GetError(frm.txtCli))
+        frm.Close()
+        Assert.Equal(intDocs, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc").Rows.Count)
     End Sub
 End Class

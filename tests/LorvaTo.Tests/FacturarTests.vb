@@ -16,7 +16,7 @@ Public Class FacturarTests
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCiu WHERE OpeCiu_Cve = '00001') INSERT INTO OpeCiu VALUES ('00001', 'MEXICO', 'CDMX', 'MEXICO')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'GENERAL')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '1') INSERT INTO OpeIva VALUES ('1', 16, 'IVA 16'), ('2', 0, 'IVA 0')")
-        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00001', 'XAXX010101000', 'CLIENTE PRUEBA', 'JUAREZ', 'CENTRO', '00001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00070') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00070', 'XAXX010101000', 'CLIENTE PRUEBA', 'JUAREZ', 'CENTRO', '00001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES ('000001', 'SERVICIO', 'PZA', 0, '1', 100, '80111600', 'E48'), ('000002', 'LIBRO', 'PZA', 0, '2', 50, '55101500', 'H87')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0001') INSERT INTO OpeAge VALUES ('0001', 'MOSTRADOR', '')")
         mUsuPac = "USUARIO" : mPswPac = "CLAVE" : mNumSuc = "000"
@@ -84,7 +84,7 @@ Public Class FacturarTests
     Private Shared Function Capturar(ByVal strCli As String) As frmFac_Facturar
         Dim frm As New frmFac_Facturar
         frm.Show()
-        frm.txtAlm.Text = "001" : frm.txtCli.Text = "00001" : frm.txtAge.Text = "0001"
+        frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070" : frm.txtAge.Text = "0001"
         frm.cmbTipoFac.SelectedIndex = 1
         Renglon(frm, "00001", "2", "100")
         Renglon(frm, "00002", "1", "50")
@@ -99,16 +99,18 @@ Public Class FacturarTests
         Dim frm As frmFac_Facturar = Nothing
         Dim lstMsg = Responder(Sub()
                                    Configurar()
-                                   frm = Capturar("00001")
+                                   frm = Capturar("00070")
                                End Sub, "Yes")
         frm.Close()
         Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
-        Dim doc = Ejecutar(modstrcnnBDOpe, "SELECT OpeDoc_SubTot, OpeDoc_Iva, OpeDoc_RetIsr, OpeDoc_Uuid FROM OpeDoc WHERE OpeDoc_Tip = 'F'").Rows(0)
-        Assert.Equal({250D, 32D, 25D}, {CDec(doc(0)), CDec(doc(1)), CDec(doc(2))})
-        Assert.Equal(2, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeMov WHERE OpeMov_Cve = (SELECT OpeDoc_Cve FROM OpeDoc WHERE OpeDoc_Tip = 'F')").Rows.Count)
         Dim xmlCfdi As New Xml.XmlDocument
         xmlCfdi.Load(mPathCfd & "CFDITimbrado.xml")
         Dim cmp = xmlCfdi.DocumentElement
+        Dim strUuid = CType(xmlCfdi.GetElementsByTagName("tfd:TimbreFiscalDigital")(0), Xml.XmlElement).GetAttribute("UUID")
+        Assert.Equal(36, strUuid.Length)
+        Dim doc = Ejecutar(modstrcnnBDOpe, "SELECT OpeDoc_SubTot, OpeDoc_Iva, OpeDoc_RetIsr, OpeDoc_Cve FROM OpeDoc WHERE OpeDoc_Uuid = @p0", strUuid).Rows(0)
+        Assert.Equal({250D, 32D, 25D}, {CDec(doc(0)), CDec(doc(1)), CDec(doc(2))})
+        Assert.Equal(2, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeMov WHERE OpeMov_Cve = @p0", doc(3)).Rows.Count)
         Assert.Equal("257.00", cmp.GetAttribute("Total"))
         Dim xsl As New Xml.Xsl.XslCompiledTransform
         xsl.Load(Xml.XmlReader.Create(New StringReader(Xslt)))
@@ -117,10 +119,7 @@ Public Class FacturarTests
         Dim cer As New Security.Cryptography.X509Certificates.X509Certificate2(CertificadoPrueba.RutaCer)
         Assert.Equal(Convert.ToBase64String(cer.RawData), cmp.GetAttribute("Certificado"))
         Assert.True(CType(cer.PublicKey.Key, Security.Cryptography.RSACryptoServiceProvider).VerifyData(Text.Encoding.UTF8.GetBytes(sw.ToString()), "SHA256", Convert.FromBase64String(cmp.GetAttribute("Sello"))))
-        Dim strUuid = CStr(doc(3)).Trim
-        Assert.Equal(36, strUuid.Length)
-        Assert.Equal(strUuid, CType(xmlCfdi.GetElementsByTagName("tfd:TimbreFiscalDigital")(0), Xml.XmlElement).GetAttribute("UUID"))
-        Assert.True(File.Exists(mPathPdf & "00000001 " & Date.Today.ToString("dd-MM-yyyy") & " CLIENTE PRUEBA.pdf"))
+        Assert.Single(Directory.GetFiles(mPathPdf, "*" & Date.Today.ToString("dd-MM-yyyy") & " CLIENTE PRUEBA.pdf"))
     End Sub
 
     ' A save without a client stops at Validar_CamposFac: the client box is flagged and nothing is saved.

@@ -1,0 +1,139 @@
+Imports System.IO
+Imports System.Reflection
+
+Public Class FacturarTests
+    ' The company's seal, address and flags in OpePrm (Fact. Electrónica > Datos generales, Parámetros); a client, a
+    ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets.
+    Private Shared Sub Configurar()
+        Conectar()
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA"
+        Dim strDir = Path.Combine(CertificadoPrueba.Carpeta, "docs") & "/"
+        Directory.CreateDirectory(strDir & "Receptor")
+        mPathDocTrf = strDir : mPathCfd = strDir : mPathPdf = strDir : modPathBmp = strDir
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpePrm WHERE OpePrm_Cve = '0001') INSERT INTO OpePrm (OpePrm_Cve) VALUES ('0001')")
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_FeRutSel = @p0, OpePrm_FeSelPsw = @p1, OpePrm_FeRutCer = @p2, OpePrm_FeCadCer = @p3, OpePrm_VecFac = @p4, OpePrm_Rfc = 'EKU9003173C9', OpePrm_Dom = 'REFORMA', OpePrm_Num = '1', OpePrm_Col = 'CENTRO', OpePrm_Ciu = 'MEXICO', OpePrm_Cp = '06000', OpePrm_Mun = 'CUAUHTEMOC', OpePrm_CveCiu = '00001', OpePrm_Per = '1', OpePrm_RetIsr = 10, OpePrm_RetIva = 0, OpePrm_Dig = 8 WHERE OpePrm_Cve = '0001'",
+                 CertificadoPrueba.RutaKey, CertificadoPrueba.Password, CertificadoPrueba.RutaCer, Date.Today.AddDays(30).ToString("yyyy-MM-dd"), Banderas(3, 8, 25, 96))
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCiu WHERE OpeCiu_Cve = '00001') INSERT INTO OpeCiu VALUES ('00001', 'MEXICO', 'CDMX', 'MEXICO')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'GENERAL')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '1') INSERT INTO OpeIva VALUES ('1', 16, 'IVA 16'), ('2', 0, 'IVA 0')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00070') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00070', 'XAXX010101000', 'CLIENTE PRUEBA', 'JUAREZ', 'CENTRO', '00001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES ('000001', 'SERVICIO', 'PZA', 0, '1', 100, '80111600', 'E48'), ('000002', 'LIBRO', 'PZA', 0, '2', 50, '55101500', 'H87')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0001') INSERT INTO OpeAge VALUES ('0001', 'MOSTRADOR', '')")
+        mUsuPac = "USUARIO" : mPswPac = "CLAVE" : mNumSuc = "000"
+        ' The code reads the cadena's XSLT under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40.
+        Dim strCfdi = Path.Combine(CertificadoPrueba.Carpeta, "Sistemas SIERRA", "Facturación", "Cfdi40")
+        Directory.CreateDirectory(strCfdi)
+        File.WriteAllText(Path.Combine(strCfdi, "cadenaoriginal_4_0.xslt"), Xslt)
+        ' The invoice layout (a Crystal .rpt the installation ships) under Reps: the report stand-in only needs it to exist.
+        Directory.CreateDirectory(Path.Combine(strCfdi, "..", "Reps"))
+        File.WriteAllText(Path.Combine(strCfdi, "..", "Reps", "cyrCfdiHonS.rpt"), "")
+        Environment.SetEnvironmentVariable("programfiles", CertificadoPrueba.Carpeta)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy(Internet.Prefixes.First().Replace("+", "127.0.0.1"))
+        ' The table the start's Verifica_Version adds to the catalog.
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM sys.objects WHERE name = 'OpeMovDsc') CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))")
+        modMesOpe = "01" : modEdo = "CDMX" : modPai = "MEXICO" : mdecPorRetIsr = 10 : mdecPorRetIva = 0
+        modVecFac = CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_VecFac FROM OpePrm").Rows(0)(0))
+    End Sub
+
+    ' Test stand-in for the SAT's cadenaoriginal_4_0.xslt (not served here): the attribute order of the stamping
+    ' stand-in's cadena (stubs/SF_ConectorWS/Timbrado.vb) for the nodes this invoice has.
+    Private Shared ReadOnly Xslt As String = "<xsl:stylesheet version='1.0' xmlns:xsl='http://www.w3.org/1999/XSL/Transform' xmlns:c='http://www.sat.gob.mx/cfd/4'><xsl:output method='text'/>" &
+        "<xsl:template match='/'>|<xsl:apply-templates/>||</xsl:template><xsl:template match='text()'/><xsl:template match='@*'>|<xsl:value-of select='normalize-space(.)'/></xsl:template>" &
+        Nodo("c:Comprobante", "Version Serie Folio Fecha FormaPago NoCertificado CondicionesDePago SubTotal Descuento Moneda TipoCambio Total TipoDeComprobante Exportacion MetodoPago LugarExpedicion", "*") &
+        Nodo("c:Emisor", "Rfc Nombre RegimenFiscal", "") & Nodo("c:Receptor", "Rfc Nombre DomicilioFiscalReceptor RegimenFiscalReceptor UsoCFDI", "") &
+        Nodo("c:Concepto", "ClaveProdServ NoIdentificacion Cantidad ClaveUnidad Unidad Descripcion ValorUnitario Importe Descuento ObjetoImp", "*") &
+        Nodo("c:Traslado|c:Retencion", "Base Impuesto TipoFactor TasaOCuota Importe", "") &
+        "<xsl:template match='c:Comprobante/c:Impuestos'><xsl:apply-templates select='c:Retenciones/c:Retencion'/><xsl:apply-templates select='@TotalImpuestosRetenidos'/><xsl:apply-templates select='c:Traslados/c:Traslado'/><xsl:apply-templates select='@TotalImpuestosTrasladados'/></xsl:template></xsl:stylesheet>"
+    Private Shared Function Nodo(ByVal strNodo As String, ByVal strAtributos As String, ByVal strHijos As String) As String
+        Return "<xsl:template match='" & strNodo & "'>" & String.Concat(strAtributos.Split(" "c).Select(Function(a) "<xsl:apply-templates select='@" & a & "'/>")) &
+            If(strHijos = "", "", "<xsl:apply-templates select='*'/>") & "</xsl:template>"
+    End Function
+
+    ''' <summary>The code asks a web page before stamping: a local listener, reached as the proxy, answers it.</summary>
+    Private Shared ReadOnly Internet As Net.HttpListener = Escuchar()
+    Private Shared Function Escuchar() As Net.HttpListener
+        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        lsn.Start() : Dim intPuerto = CType(lsn.LocalEndpoint, Net.IPEndPoint).Port : lsn.Stop()
+        Dim htt As New Net.HttpListener
+        htt.Prefixes.Add("http://+:" & intPuerto & "/") : htt.Start()
+        Dim hilo As New Threading.Thread(Sub()
+                                              Do
+                                                  Dim ctx = htt.GetContext() : ctx.Response.StatusCode = 200 : ctx.Response.Close()
+                                              Loop
+                                          End Sub) With {.IsBackground = True}
+        hilo.Start()
+        Return htt
+    End Function
+
+    ''' <summary>OpePrm_VecFac with the flags given on: 3 VAT by item, 8 price typed, 25 sale without stock, 96 stamping.</summary>
+    Private Shared Function Banderas(ParamArray intPos() As Integer) As String
+        Return String.Concat(Enumerable.Range(1, 250).Select(Function(i) If(intPos.Contains(i), "1", "0")))
+    End Function
+
+    Private Shared Sub Enter(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    Private Shared Sub Renglon(ByVal frm As frmFac_Facturar, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+        frm.txtTipIns.Text = "0" : frm.txtIns.Text = strIns
+        frm.txtCan.Text = strCan : Enter(frm.txtCan)
+        frm.txtUni.Text = strUni : Enter(frm.txtUni)
+    End Sub
+
+    ' Captures the invoice as a user does: warehouse, client, agent, invoice type with withholdings, two items.
+    Private Shared Function Capturar(ByVal strCli As String) As frmFac_Facturar
+        Dim frm As New frmFac_Facturar
+        frm.Show()
+        frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070" : frm.txtAge.Text = "0001"
+        frm.cmbTipoFac.SelectedIndex = 1
+        Renglon(frm, "00001", "2", "100")
+        Renglon(frm, "00002", "1", "50")
+        frm.txtCli.Text = strCli
+        frm.GuardarToolStripButton1.PerformClick()
+        Return frm
+    End Function
+
+    ' Altas > Facturar: saved with its totals and taxes, its CFDI sealed with the company's key, stamped, and its PDF made.
+    <Fact>
+    Public Sub InvoiceIsSavedSealedStampedAndPrinted()
+        Dim frm As frmFac_Facturar = Nothing
+        Dim lstMsg = Responder(Sub()
+                                   Configurar()
+                                   frm = Capturar("00070")
+                               End Sub, "Yes")
+        frm.Close()
+        Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
+        Dim xmlCfdi As New Xml.XmlDocument
+        xmlCfdi.Load(mPathCfd & "CFDITimbrado.xml")
+        Dim cmp = xmlCfdi.DocumentElement
+        Dim strUuid = CType(xmlCfdi.GetElementsByTagName("tfd:TimbreFiscalDigital")(0), Xml.XmlElement).GetAttribute("UUID")
+        Assert.Equal(36, strUuid.Length)
+        Dim doc = Ejecutar(modstrcnnBDOpe, "SELECT OpeDoc_SubTot, OpeDoc_Iva, OpeDoc_RetIsr, OpeDoc_Cve FROM OpeDoc WHERE OpeDoc_Uuid = @p0", strUuid).Rows(0)
+        Assert.Equal({250D, 32D, 25D}, {CDec(doc(0)), CDec(doc(1)), CDec(doc(2))})
+        Assert.Equal(2, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeMov WHERE OpeMov_Cve = @p0", doc(3)).Rows.Count)
+        Assert.Equal("257.00", cmp.GetAttribute("Total"))
+        Dim xsl As New Xml.Xsl.XslCompiledTransform
+        xsl.Load(Xml.XmlReader.Create(New StringReader(Xslt)))
+        Dim sw As New StringWriter
+        xsl.Transform(xmlCfdi, Nothing, sw)
+        Dim cer As New Security.Cryptography.X509Certificates.X509Certificate2(CertificadoPrueba.RutaCer)
+        Assert.Equal(Convert.ToBase64String(cer.RawData), cmp.GetAttribute("Certificado"))
+        Assert.True(CType(cer.PublicKey.Key, Security.Cryptography.RSACryptoServiceProvider).VerifyData(Text.Encoding.UTF8.GetBytes(sw.ToString()), "SHA256", Convert.FromBase64String(cmp.GetAttribute("Sello"))))
+        Assert.Single(Directory.GetFiles(mPathPdf, "*" & Date.Today.ToString("dd-MM-yyyy") & " CLIENTE PRUEBA.pdf"))
+    End Sub
+
+    ' A save without a client stops at Validar_CamposFac: the client box is flagged and nothing is saved.
+    <Fact>
+    Public Sub SaveWithoutClientIsRefused()
+        Dim frm As frmFac_Facturar = Nothing
+        Dim intDocs As Integer
+        Responder(Sub()
+                      Configurar()
+                      intDocs = Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc").Rows.Count
+                      frm = Capturar("")
+                  End Sub, "Yes")
+        Assert.Equal("No existe el cliente", frm.ErrorProv.GetError(frm.txtCli))
+        frm.Close()
+        Assert.Equal(intDocs, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDoc").Rows.Count)
+    End Sub
+End Class

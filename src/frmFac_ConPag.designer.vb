@@ -35,7 +35,7 @@ Partial Class frmFac_ConPag
     Friend WithEvents lblFpVta As System.Windows.Forms.Label
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents grdCdxFp As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdxFp As clase_DataGrid
     Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
     Friend WithEvents lblTitulo As System.Windows.Forms.Label
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
@@ -76,7 +76,7 @@ Partial Class frmFac_ConPag
         Me.GroupBox11 = New System.Windows.Forms.GroupBox
         Me.GroupBox10 = New System.Windows.Forms.GroupBox
         Me.GroupBox12 = New System.Windows.Forms.GroupBox
-        Me.grdCdxFp = New System.Windows.Forms.DataGrid
+        Me.grdCdxFp = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.FpoCve = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.FpDes = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -521,7 +521,7 @@ Partial Public Class frmFac_FacturarRetail
             If Val(Today.Month.ToString) = Val(modMesOpe) Then
                 dtpFec.MinDate = New DateTime(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = Today.Date
-                dtpFec.Text = Today.ToString
+                dtpFec.Text = Today.ToShortDateString
             Else
                 dtpFec.MinDate = New DateTime(modAno, modMesOpe, 1)
                 ' modDia must be a valid day of modMesOpe in modAno, or the DateTime constructor

@@ -56,7 +56,7 @@ Partial Class frmFac_FacturarRetail
         Me.mnuModFacCom = New System.Windows.Forms.MenuItem
         Me.lblDom = New System.Windows.Forms.Label
         Me.lblCiu = New System.Windows.Forms.Label
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.InsumoX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DescX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -70,7 +70,7 @@ Partial Class frmFac_FacturarRetail
         Me.Label5 = New System.Windows.Forms.Label
         Me.lblNomMes = New System.Windows.Forms.Label
         Me.lblMsgBD = New System.Windows.Forms.Label
-        Me.grdCdx2 = New System.Windows.Forms.DataGrid
+        Me.grdCdx2 = New clase_DataGrid
         Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle
         Me.CuentaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.DescripcionX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -9,7 +9,7 @@ Partial Class frmFac_FacturarRetail
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents lblDom As System.Windows.Forms.Label
     Friend WithEvents lblCiu As System.Windows.Forms.Label
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents cmnuIns As System.Windows.Forms.ContextMenu
     Friend WithEvents mnuConIns As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAltIns As System.Windows.Forms.MenuItem
@@ -25,7 +25,7 @@ Partial Class frmFac_FacturarRetail
     Friend WithEvents Concepto As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Debe As DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Haber As DataGridTextBoxColumnNoActiveCell
-    Friend WithEvents grdCdx2 As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx2 As clase_DataGrid
     Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Insumo As DataGridTextBoxColumnNoActiveCell

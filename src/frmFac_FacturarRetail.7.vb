@@ -401,6 +401,9 @@ Partial Public Class frmFac_FacturarRetail
 
 
     Private Sub Proceso_Grabar()
+        ' The ticket folio counter advances before saving, as in frmFac_Facturar (position 93: after stamping).
+        strIncFolio = "EXEC dbo.sp_FolioTkt "
+        If Mid(modVecFac, 93, 1) <> "1" Then Genera_FolioInterno()
         mFec = Format(CDate(dtpFec.Value.Date), "dd-MM-yyyy").ToString
         mNomPac = ""
         mFec = Format(CDate(dtpFec.Value.Date), "dd-MM-yyyy").ToString
@@ -414,6 +417,7 @@ Partial Public Class frmFac_FacturarRetail
         End Try
         ' An empty account is sent as "0000".
         If Len(mCtaPag) = 0 Then mCtaPag = "0000"
+        AsigarCampos_FacElec()
         ' The certification fields are cleared so values from a previous invoice are not carried
         ' into this one.
         mUuid = ""

@@ -440,7 +440,7 @@ Partial Public Class frmFac_FacturarRetail
     'para almacenar un path
 
     'para validación de datos
-    Private strRfc As String
+    Private strRfc As String = ""
     Private strRfcAnt As String
     Private strVecDv As String
     Private strDv As String

@@ -6,12 +6,14 @@ Public Class RetailTests
 
     ''' <summary>
     ''' The retail counter as the start leaves it: the issuer's data, public client 99999, agent 0000, VAT table 1 (16%), warehouse 001,
-    ''' no stock control (position 25), the note previewed (position 23); two products with their UPC. Also what
+    ''' no stock control (position 25), the note previewed (position 23), CFDI on (56, 64: Parámetros always saves
+    ''' them so); two products with their UPC. Also what
     ''' the installation and the main menu provide: the table Verifica_Version creates, the log folder, Nota.rpt.
     ''' </summary>
     Private Shared Sub Preparar()
-        Conectar()
-        modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "PRUEBA" : mNumSuc = "000" : modintDigFac = 8 : modNombreEmpresa = "EMPRESA PRUEBA"
+        ' A year of its own: its catalogs hold only these tests' documents and parameters.
+        Conectar(CStr(Today.Year + 1))
+        modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "PRUEBA" : mNumSuc = "000" : modintDigFac = 8 : modNombreEmpresa = "EMPRESA PRUEBA" : modEdo = "NUEVO LEON" : modPai = "MEXICO"
         modMesOpe = Today.Month.ToString : modDia = Today.Day
         For Each strSql In {"IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')",
                             "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '99999') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('99999', 'XAXX010101000', 'PUBLICO EN GENERAL')",
@@ -22,8 +24,10 @@ Public Class RetailTests
                             "IF OBJECT_ID('OpeMovDsc') IS NULL CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))"}
             Ejecutar(modstrcnnBDOpe, strSql)
         Next
+        ' The menu's Leer_Parametros has read the same vector and the series.
+        modVecFac = "01" & StrDup(20, "0") & "1" & "0" & "1" & StrDup(30, "0") & "1" & StrDup(7, "0") & "1" & StrDup(186, "0") : mFeSer = "A"
         Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_CliPub = '99999', OpePrm_Per = @p0, OpePrm_CtaIvaF = '2080-001', OpePrm_CtaVta = '4010-001', OpePrm_VecFac = @p1 WHERE OpePrm_Cve = '0001'",
-                 Today.Month.ToString, "01" & StrDup(20, "0") & "1" & "0" & "1" & StrDup(225, "0"))
+                 Today.Month.ToString, modVecFac)
         For Each strIns In {"100901|750100000001|CAFE|100", "100902|750100000002|AZUCAR|50"}
             Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = @p0) INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Upc, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Pve) VALUES (@p0, @p1, @p2, 'PZA', '1', @p3)", strIns.Split("|"c))
         Next

@@ -417,6 +417,26 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.Default
     End Sub
 
+    Private Sub ManAltaTablaXmlToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManAltaTablaXmlToolStripMenuItem.Click
+        Dim Fac As New frmFac_AltaTabXml
+        Fac.ShowDialog()
+        Fac.Dispose()
+    End Sub
+
+    Private Sub ManCostoDeVentaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManCostoDeVentaToolStripMenuItem.Click
+        Dim Fac As New frmFac_AsignarCtoVta
+        Fac.ShowDialog()
+        Fac.Dispose()
+    End Sub
+
+    Private Sub RepServiciosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepServiciosToolStripMenuItem.Click
+        Dim Fac As New frmFac_ConsultarServicios
+        modStaRep = 1
+        Fac.ShowDialog()
+        Fac.Dispose()
+        modStaRep = 0
+    End Sub
+
     ''' <summary>
     ''' Loads license and server settings from parameter row "0001" of PdvPrm; every value starts
     ''' empty, so a missing row or a failed read leaves blanks, never values from an earlier call.

@@ -52,4 +52,5 @@ Partial Public Class frmFac_MenuPrincipal
     Friend WithEvents RepAnuPorAgenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RepClientesPorAgenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RepCostoDeVentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepServiciosToolStripMenuItem, ManAltaTablaXmlToolStripMenuItem, ManCostoDeVentaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

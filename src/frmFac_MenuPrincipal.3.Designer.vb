@@ -73,6 +73,7 @@ Partial Class frmFac_MenuPrincipal
         Me.RepGruposToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.RepSeleccionesToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.RepAgrupacionesToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RepServiciosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripSeparator()
         Me.RepFacturasToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -116,6 +117,7 @@ Partial Class frmFac_MenuPrincipal
         Me.ManCuentasParaAplicaciónContableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripSeparator()
         Me.ManALtaDeZonasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ManAltaTablaXmlToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AplicaciónContableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ManAltaDeGruposParaPólizaDeIngresosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ManAsignarGrupoAInsumosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -124,6 +126,7 @@ Partial Class frmFac_MenuPrincipal
         Me.AsignarToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ManGrupoAInsumosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ManSeleccionesAInsumosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ManCostoDeVentaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem19 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem11 = New System.Windows.Forms.ToolStripSeparator()
         Me.ManCancelarFacturasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -499,7 +502,7 @@ Partial Class frmFac_MenuPrincipal
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         Me.ToolStripSeparator7.Size = New System.Drawing.Size(149, 6)
         'CatálogosToolStripMenuItem
-        Me.CatálogosToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem9, Me.RepInsumosToolStripMenuItem1, Me.RepClientesToolStripMenuItem1, Me.RepAgentesToolStripMenuItem1, Me.ToolStripMenuItem4, Me.RepAlmacenesToolStripMenuItem1, Me.RepCiudadesToolStripMenuItem1, Me.RepTablasDeIvaToolStripMenuItem1, Me.ToolStripMenuItem8, Me.RepGruposToolStripMenuItem1, Me.RepSeleccionesToolStripMenuItem1, Me.RepAgrupacionesToolStripMenuItem1, Me.ToolStripSeparator4})
+        Me.CatálogosToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem9, Me.RepInsumosToolStripMenuItem1, Me.RepClientesToolStripMenuItem1, Me.RepAgentesToolStripMenuItem1, Me.ToolStripMenuItem4, Me.RepAlmacenesToolStripMenuItem1, Me.RepCiudadesToolStripMenuItem1, Me.RepTablasDeIvaToolStripMenuItem1, Me.ToolStripMenuItem8, Me.RepGruposToolStripMenuItem1, Me.RepSeleccionesToolStripMenuItem1, Me.RepAgrupacionesToolStripMenuItem1, Me.RepServiciosToolStripMenuItem, Me.ToolStripSeparator4})
         Me.CatálogosToolStripMenuItem.Image = CType(resources.GetObject("CatálogosToolStripMenuItem.Image"), System.Drawing.Image)
         Me.CatálogosToolStripMenuItem.Name = "CatálogosToolStripMenuItem"
         Me.CatálogosToolStripMenuItem.Size = New System.Drawing.Size(152, 24)
@@ -558,6 +561,9 @@ Partial Class frmFac_MenuPrincipal
         Me.RepAgrupacionesToolStripMenuItem1.Name = "RepAgrupacionesToolStripMenuItem1"
         Me.RepAgrupacionesToolStripMenuItem1.Size = New System.Drawing.Size(161, 24)
         Me.RepAgrupacionesToolStripMenuItem1.Text = "Ag&rupaciones"
+        Me.RepServiciosToolStripMenuItem.Name = "RepServiciosToolStripMenuItem"
+        Me.RepServiciosToolStripMenuItem.Size = New System.Drawing.Size(161, 24)
+        Me.RepServiciosToolStripMenuItem.Text = "Ser&vicios"
         'ToolStripSeparator4
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripSeparator4.Size = New System.Drawing.Size(158, 6)
@@ -728,7 +734,7 @@ Partial Class frmFac_MenuPrincipal
         Me.ManParámetrosToolStripMenuItem.Size = New System.Drawing.Size(288, 24)
         Me.ManParámetrosToolStripMenuItem.Text = "Parámetros"
         'DefinirToolStripMenuItem
-        Me.DefinirToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator5, Me.ManPeríodoToolStripMenuItem, Me.ManMensajesToolStripMenuItem, Me.ManCuentasParaAplicaciónContableToolStripMenuItem, Me.ToolStripMenuItem17, Me.ManALtaDeZonasToolStripMenuItem, Me.AplicaciónContableToolStripMenuItem, Me.ToolStripMenuItem18, Me.AsignarToolStripMenuItem, Me.ToolStripMenuItem19})
+        Me.DefinirToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator5, Me.ManPeríodoToolStripMenuItem, Me.ManMensajesToolStripMenuItem, Me.ManCuentasParaAplicaciónContableToolStripMenuItem, Me.ToolStripMenuItem17, Me.ManALtaDeZonasToolStripMenuItem, Me.ManAltaTablaXmlToolStripMenuItem, Me.AplicaciónContableToolStripMenuItem, Me.ToolStripMenuItem18, Me.AsignarToolStripMenuItem, Me.ToolStripMenuItem19})
         Me.DefinirToolStripMenuItem.Image = CType(resources.GetObject("DefinirToolStripMenuItem.Image"), System.Drawing.Image)
         Me.DefinirToolStripMenuItem.Name = "DefinirToolStripMenuItem"
         Me.DefinirToolStripMenuItem.Size = New System.Drawing.Size(288, 24)
@@ -759,6 +765,9 @@ Partial Class frmFac_MenuPrincipal
         Me.ManALtaDeZonasToolStripMenuItem.Name = "ManALtaDeZonasToolStripMenuItem"
         Me.ManALtaDeZonasToolStripMenuItem.Size = New System.Drawing.Size(278, 24)
         Me.ManALtaDeZonasToolStripMenuItem.Text = "&Alta de zonas"
+        Me.ManAltaTablaXmlToolStripMenuItem.Name = "ManAltaTablaXmlToolStripMenuItem"
+        Me.ManAltaTablaXmlToolStripMenuItem.Size = New System.Drawing.Size(278, 24)
+        Me.ManAltaTablaXmlToolStripMenuItem.Text = "Alta tabla de referencia &XML"
         'AplicaciónContableToolStripMenuItem
         Me.AplicaciónContableToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ManAltaDeGruposParaPólizaDeIngresosToolStripMenuItem, Me.ManAsignarGrupoAInsumosToolStripMenuItem, Me.ManDefinirTablaParaAplicaciónContableToolStripMenuItem})
         Me.AplicaciónContableToolStripMenuItem.Image = CType(resources.GetObject("AplicaciónContableToolStripMenuItem.Image"), System.Drawing.Image)
@@ -784,7 +793,7 @@ Partial Class frmFac_MenuPrincipal
         Me.ToolStripMenuItem18.Name = "ToolStripMenuItem18"
         Me.ToolStripMenuItem18.Size = New System.Drawing.Size(275, 6)
         'AsignarToolStripMenuItem
-        Me.AsignarToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ManGrupoAInsumosToolStripMenuItem, Me.ManSeleccionesAInsumosToolStripMenuItem})
+        Me.AsignarToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ManGrupoAInsumosToolStripMenuItem, Me.ManSeleccionesAInsumosToolStripMenuItem, Me.ManCostoDeVentaToolStripMenuItem})
         Me.AsignarToolStripMenuItem.Image = CType(resources.GetObject("AsignarToolStripMenuItem.Image"), System.Drawing.Image)
         Me.AsignarToolStripMenuItem.Name = "AsignarToolStripMenuItem"
         Me.AsignarToolStripMenuItem.Size = New System.Drawing.Size(278, 24)
@@ -799,6 +808,9 @@ Partial Class frmFac_MenuPrincipal
         Me.ManSeleccionesAInsumosToolStripMenuItem.Name = "ManSeleccionesAInsumosToolStripMenuItem"
         Me.ManSeleccionesAInsumosToolStripMenuItem.Size = New System.Drawing.Size(213, 24)
         Me.ManSeleccionesAInsumosToolStripMenuItem.Text = "&Selecciones a Insumos"
+        Me.ManCostoDeVentaToolStripMenuItem.Name = "ManCostoDeVentaToolStripMenuItem"
+        Me.ManCostoDeVentaToolStripMenuItem.Size = New System.Drawing.Size(213, 24)
+        Me.ManCostoDeVentaToolStripMenuItem.Text = "Para &Costo de Venta"
         'ToolStripMenuItem19
         Me.ToolStripMenuItem19.Name = "ToolStripMenuItem19"
         Me.ToolStripMenuItem19.Size = New System.Drawing.Size(275, 6)

@@ -6,15 +6,15 @@ Public Class CartaPorteTests
     Private Shared strCatalogo As String
 
     ''' <summary>
-    ''' The OpeCaPo* and OpeCat*_c tables come from Verifica_Version (frmFac_MenuPrincipal, not in the
-    ''' build yet): its own CREATE TABLE texts are run once per catalog.
+    ''' The OpeCaPo* and OpeCat*_c tables come from Verifica_Version (frmFac_MenuPrincipal's start):
+    ''' its own CREATE TABLE texts are run once per catalog; a table the start already made stays.
     ''' </summary>
     Private Shared Sub Preparar()
         Conectar()
         If strCatalogo = modstrBDOpe Then Return
         Dim strFuente = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
         For Each m As Match In Regex.Matches(File.ReadAllText(strFuente), "strNvaTab = ""(CREATE TABLE [^""]+)""")
-            Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+            Try : Ejecutar(modstrcnnBDOpe, m.Groups(1).Value) : Catch ex As SqlClient.SqlException When ex.Message.Contains("already") : End Try
         Next
         strCatalogo = modstrBDOpe
     End Sub

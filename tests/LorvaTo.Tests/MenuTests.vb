@@ -2,6 +2,11 @@ Imports System.Reflection
 
 Public Class MenuTests
     Private Const Privado = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private ReadOnly salida As Abstractions.ITestOutputHelper
+
+    Public Sub New(ByVal salida As Abstractions.ITestOutputHelper)
+        Me.salida = salida
+    End Sub
 
     <Fact>
     Public Sub MainWindowHoldsTheJobMenus()
@@ -18,7 +23,7 @@ Public Class MenuTests
     Private Function Menu(ByVal strUsuario As String, ByVal strVector As String) As frmFac_MenuPrincipal
         Conectar()
         Ejecutar(modstrCnnBDSEG, "DELETE FROM SegOpciones WHERE SegOpciones_ClaveUsuarioSistema = @p0; INSERT INTO SegOpciones VALUES (@p0, @p1, @p2)", strUsuario, "Usuario " & strUsuario, strVector)
-        modClaveUsuarioAcceso = strUsuario : modNombreUsuarioAcceso = "Usuario " & strUsuario
+        modClaveUsuarioAcceso = strUsuario : modNombreUsuarioAcceso = "Usuario " & strUsuario : modNombreEmpresa = "Empresa de prueba"
         Dim frm As New frmFac_MenuPrincipal
         For Each fld In GetType(frmFac_MenuPrincipal).GetFields(Privado).Where(Function(f) f.FieldType.Namespace = "System.Data.SqlClient" AndAlso f.FieldType.GetConstructor(Type.EmptyTypes) IsNot Nothing)
             fld.SetValue(frm, Activator.CreateInstance(fld.FieldType))
@@ -28,7 +33,7 @@ Public Class MenuTests
             GetType(frmFac_MenuPrincipal).GetField(par.Key, Privado).SetValue(frm, par.Value)
         Next
         mVecCnx = StrDup(4, "0")
-        For Each strRutina In {"Leer_Opciones", "Autoriza_Opciones", "Carga_Combos", "Leer_Parametros", "Nombre_Mes"}
+        For Each strRutina In {"Leer_Opciones", "Autoriza_Opciones", "Verifica_Version", "Carga_Combos", "Leer_Parametros", "Nombre_Mes"}
             Assert.Empty(Responder(Sub() GetType(frmFac_MenuPrincipal).GetMethod(strRutina, Privado).Invoke(frm, Nothing)))
         Next
         Return frm
@@ -96,7 +101,7 @@ Public Class MenuTests
             Next
         End Using
         RemoveHandler Application.ThreadException, hndFalla
-        IO.File.WriteAllLines(IO.Path.Combine(IO.Path.GetTempPath(), "MenuBarrido.txt"), lstInforme)
+        salida.WriteLine(String.Join(vbLf, lstInforme))
         Assert.Empty(lstFallas)
     End Sub
 End Class

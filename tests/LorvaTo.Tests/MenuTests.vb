@@ -103,5 +103,8 @@ Public Class MenuTests
         RemoveHandler Application.ThreadException, hndFalla
         salida.WriteLine(String.Join(vbLf, lstInforme))
         Assert.Empty(lstFallas)
+        For Each strItem In {"ManAltaTablaXmlToolStripMenuItem -> frmFac_AltaTabXml", "ManCostoDeVentaToolStripMenuItem -> frmFac_AsignarCtoVta", "RepServiciosToolStripMenuItem -> frmFac_ConsultarServicios"}
+            Assert.Contains(strItem & " | ", lstInforme)
+        Next
     End Sub
 End Class

@@ -35,6 +35,11 @@ Friend Module BaseDatosPrueba
             strServidor = "127.0.0.1," & intPuerto
         End If
         modSvrSql = strServidor : modPswSql = "Prueba.1"
+        ' Each test class works in per-year catalogs of its own (the licence key part of their names), so
+        ' what one class saves (parameters, period, the start's Verifica_Version) does not reach another.
+        Dim typPrueba = New StackFrame(1).GetMethod().DeclaringType
+        Do While typPrueba.DeclaringType IsNot Nothing : typPrueba = typPrueba.DeclaringType : Loop
+        modClaveLicencia = typPrueba.Name
         Dim strBase = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog="
         modstrBDSEG = "BDSeg" : modstrCnnBDSEG = strBase & modstrBDSEG & ";POOLING=FALSE"
         modstrBDPol = "BDPol" : modstrcnnBDPol = strBase & modstrBDPol & ";POOLING=FALSE"

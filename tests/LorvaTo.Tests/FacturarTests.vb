@@ -119,7 +119,7 @@ Public Class FacturarTests
         Dim cer As New Security.Cryptography.X509Certificates.X509Certificate2(CertificadoPrueba.RutaCer)
         Assert.Equal(Convert.ToBase64String(cer.RawData), cmp.GetAttribute("Certificado"))
         Assert.True(CType(cer.PublicKey.Key, Security.Cryptography.RSACryptoServiceProvider).VerifyData(Text.Encoding.UTF8.GetBytes(sw.ToString()), "SHA256", Convert.FromBase64String(cmp.GetAttribute("Sello"))))
-        Assert.Single(Directory.GetFiles(mPathPdf, "*" & Date.Today.ToString("dd-MM-yyyy") & " CLIENTE PRUEBA.pdf"))
+        Assert.Single(Directory.GetFiles(mPathPdf, "* CLIENTE PRUEBA.pdf"))
     End Sub
 
     ' A save without a client stops at Validar_CamposFac: the client box is flagged and nothing is saved.

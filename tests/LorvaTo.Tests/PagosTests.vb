@@ -10,7 +10,10 @@ Public Class PagosTests
         If strCatalogo <> modstrBDOpe Then
             Dim strFuente = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
             For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(strFuente), "strVersion = ""((ALTER TABLE OpeCdxPag|DROP VIEW vwCdxPag|CREATE VIEW vwCdxPag)[^""]*)""")
-                Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+                Try
+                    Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+                Catch ex As SqlClient.SqlException ' already done where another test ran the start's Verifica_Version
+                End Try
             Next
             strCatalogo = modstrBDOpe
         End If

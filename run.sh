@@ -5,6 +5,8 @@ set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build LorvaTo.slnx -v q -nologo
 export MONO_IOMAP=all
+# The forms find the SAT cadena-original XSLT under %programfiles% (the build copies src/ProgramFiles there).
+export programfiles="$PWD/src/bin/Debug/net48/ProgramFiles"
 mkdir -p data
 mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe --port 1433 --password LorvaTo.Sa1 --data data --schema src/BD &
 sql=$!

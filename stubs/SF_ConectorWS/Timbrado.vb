@@ -20,7 +20,7 @@ Namespace SF_ConectorWSLocal
         Public Shared ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "SF_ConectorWS")
         Private Shared ReadOnly Candado As New Object()
 
-        ' Attribute order of the CFDI 4.0 nodes in the cadena original; other nodes keep document order.
+        ' Attribute order of the CFDI 4.0 nodes in the cadena original (Anexo 20); nodes of other complements keep document order.
         Private Shared ReadOnly Orden As New Dictionary(Of String, String()) From {
             {"Comprobante", {"Version", "Serie", "Folio", "Fecha", "FormaPago", "NoCertificado", "CondicionesDePago", "SubTotal", "Descuento", "Moneda", "TipoCambio", "Total", "TipoDeComprobante", "Exportacion", "MetodoPago", "LugarExpedicion", "Confirmacion"}},
             {"InformacionGlobal", {"Periodicidad", "Meses", "Año"}},
@@ -34,6 +34,30 @@ Namespace SF_ConectorWSLocal
             {"InformacionAduanera", {"NumeroPedimento"}}, {"CuentaPredial", {"Numero"}},
             {"Parte", {"ClaveProdServ", "NoIdentificacion", "Cantidad", "Unidad", "Descripcion", "ValorUnitario", "Importe"}},
             {"Impuestos", {}}, {"Conceptos", {}}, {"Traslados", {}}, {"Retenciones", {}}, {"Complemento", {}}, {"ComplementoConcepto", {}}}
+        ' The same for the Pagos 2.0 and Carta Porte 3.1 complements the program writes.
+        Private Shared ReadOnly OrdenComplementos As New Dictionary(Of String, String()) From {
+            {"Pagos", {"Version"}},
+            {"Totales", {"TotalRetencionesIVA", "TotalRetencionesISR", "TotalRetencionesIEPS", "TotalTrasladosBaseIVA16", "TotalTrasladosImpuestoIVA16", "TotalTrasladosBaseIVA8", "TotalTrasladosImpuestoIVA8", "TotalTrasladosBaseIVA0", "TotalTrasladosImpuestoIVA0", "TotalTrasladosBaseIVAExento", "MontoTotalPagos"}},
+            {"Pago", {"FechaPago", "FormaDePagoP", "MonedaP", "TipoCambioP", "Monto", "NumOperacion", "RfcEmisorCtaOrd", "NomBancoOrdExt", "CtaOrdenante", "RfcEmisorCtaBen", "CtaBeneficiario", "TipoCadPago", "CertPago", "CadPago", "SelloPago"}},
+            {"DoctoRelacionado", {"IdDocumento", "Serie", "Folio", "MonedaDR", "EquivalenciaDR", "NumParcialidad", "ImpSaldoAnt", "ImpPagado", "ImpSaldoInsoluto", "ObjetoImpDR"}},
+            {"RetencionDR", {"BaseDR", "ImpuestoDR", "TipoFactorDR", "TasaOCuotaDR", "ImporteDR"}},
+            {"TrasladoDR", {"BaseDR", "ImpuestoDR", "TipoFactorDR", "TasaOCuotaDR", "ImporteDR"}}, {"RetencionP", {"ImpuestoP", "ImporteP"}},
+            {"TrasladoP", {"BaseP", "ImpuestoP", "TipoFactorP", "TasaOCuotaP", "ImporteP"}},
+            {"CartaPorte", {"Version", "IdCCP", "TranspInternac", "EntradaSalidaMerc", "PaisOrigenDestino", "ViaEntradaSalida", "TotalDistRec", "RegistroISTMO", "UbicacionPoloOrigen", "UbicacionPoloDestino"}},
+            {"RegimenAduaneroCCP", {"RegimenAduanero"}},
+            {"Ubicacion", {"TipoUbicacion", "IDUbicacion", "RFCRemitenteDestinatario", "NombreRemitenteDestinatario", "NumRegIdTrib", "ResidenciaFiscal", "NumEstacion", "NombreEstacion", "NavegacionTrafico", "FechaHoraSalidaLlegada", "TipoEstacion", "DistanciaRecorrida"}},
+            {"Domicilio", {"Calle", "NumeroExterior", "NumeroInterior", "Colonia", "Localidad", "Referencia", "Municipio", "Estado", "Pais", "CodigoPostal"}},
+            {"Mercancias", {"PesoBrutoTotal", "UnidadPeso", "PesoNetoTotal", "NumTotalMercancias", "CargoPorTasacion", "LogisticaInversaRecoleccionDevolucion"}},
+            {"Mercancia", {"BienesTransp", "ClaveSTCC", "Descripcion", "Cantidad", "ClaveUnidad", "Unidad", "Dimensiones", "MaterialPeligroso", "CveMaterialPeligroso", "Embalaje", "DescripEmbalaje", "SectorCOFEPRIS", "NombreIngredienteActivo", "NomQuimico", "DenominacionGenericaProd", "DenominacionDistintivaProd", "Fabricante", "FechaCaducidad", "LoteMedicamento", "FormaFarmaceutica", "CondicionesEspTransp", "RegistroSanitarioFolioAutorizacion", "PermisoImportacion", "FolioImpoVUCEM", "NumCAS", "RazonSocialEmpImp", "NumRegSanPlagCOFEPRIS", "DatosFabricante", "DatosFormulador", "DatosMaquilador", "UsoAutorizado", "PesoEnKg", "ValorMercancia", "Moneda", "FraccionArancelaria", "UUIDComercioExt", "TipoMateria", "DescripcionMateria"}},
+            {"DocumentacionAduanera", {"TipoDocumento", "NumPedimento", "IdentDocAduanero", "RFCImpo"}},
+            {"GuiasIdentificacion", {"NumeroGuiaIdentificacion", "DescripGuiaIdentificacion", "PesoGuiaIdentificacion"}},
+            {"CantidadTransporta", {"Cantidad", "IDOrigen", "IDDestino", "CvesTransporte"}},
+            {"DetalleMercancia", {"UnidadPesoMerc", "PesoBruto", "PesoNeto", "PesoTara", "NumPiezas"}}, {"Autotransporte", {"PermSCT", "NumPermisoSCT"}},
+            {"IdentificacionVehicular", {"ConfigVehicular", "PesoBrutoVehicular", "PlacaVM", "AnioModeloVM"}},
+            {"Seguros", {"AseguraRespCivil", "PolizaRespCivil", "AseguraMedAmbiente", "PolizaMedAmbiente", "AseguraCarga", "PolizaCarga", "PrimaSeguro"}},
+            {"Remolque", {"SubTipoRem", "Placa"}},
+            {"TiposFigura", {"TipoFigura", "RFCFigura", "NumLicencia", "NombreFigura", "NumRegIdTribFigura", "ResidenciaFiscalFigura"}},
+            {"PartesTransporte", {"ParteTransporte"}}}
         Private Shared ReadOnly Domicilio As String() = {"calle", "noExterior", "noInterior", "colonia", "localidad", "referencia", "municipio", "estado", "pais", "codigoPostal"}
         ' The same for CFDI 3.2 (namespace cfd/3).
         Private Shared ReadOnly Orden32 As New Dictionary(Of String, String()) From {
@@ -51,7 +75,7 @@ Namespace SF_ConectorWSLocal
 
         Private Shared Sub Agregar(e As XmlElement, v As List(Of String))
             If e.NamespaceURI = NsTfd OrElse e.LocalName = "Addenda" Then Return
-            Dim tabla = If(e.NamespaceURI = NsCfdi, Orden, If(e.NamespaceURI = NsCfdi32, Orden32, Nothing))
+            Dim tabla = If(e.NamespaceURI = NsCfdi, Orden, If(e.NamespaceURI = NsCfdi32, Orden32, If(e.NamespaceURI = "http://www.sat.gob.mx/Pagos20" OrElse e.NamespaceURI = "http://www.sat.gob.mx/CartaPorte31", OrdenComplementos, Nothing)))
             If tabla IsNot Nothing AndAlso e.LocalName = "Impuestos" AndAlso e.ParentNode.LocalName = "Comprobante" Then
                 For Each r As XmlElement In e.GetElementsByTagName("Retencion", e.NamespaceURI) : Agregar(r, v) : Next
                 Valor(e, If(tabla Is Orden, "T", "t") & "otalImpuestosRetenidos", v)

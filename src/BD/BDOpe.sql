@@ -1161,7 +1161,7 @@ GO
 CREATE VIEW vwIfi2 AS SELECT OpeIfi.OpeIfi_Cve AS aCve, OpeIfi.OpeIfi_00 AS Ini FROM OpeIfi
 GO
 -- Yearly report grids: one row per classification, product, client, group or agent; the form fills the months.
-CREATE VIEW vwComTip AS SELECT OpeIva.OpeIva_Clave AS aCve, OpeIva.OpeIva_Des AS aDes, 0.00 AS aUco, 0.00 AS Ene, 0.00 AS Feb, 0.00 AS Mar, 0.00 AS Abr, 0.00 AS May, 0.00 AS Jun, 0.00 AS Jul, 0.00 AS Ago, 0.00 AS Sep, 0.00 AS Oct, 0.00 AS Nov, 0.00 AS Dic, 0.00 AS aTot, 0.00 AS aPrm, 0.00 AS aExi, 0.00 AS aSug, 0.00 AS aSic, 0.00 AS aCan, 0.00 AS aExt, '-' AS aSta FROM OpeIva
+CREATE VIEW vwComTip AS SELECT OpeTip.OpeTip_Cve AS aCve, OpeTip.OpeTip_Des AS aDes, OpeTip.OpeTip_Cve AS aTip, 0.00 AS aUco, 0.00 AS Ene, 0.00 AS Feb, 0.00 AS Mar, 0.00 AS Abr, 0.00 AS May, 0.00 AS Jun, 0.00 AS Jul, 0.00 AS Ago, 0.00 AS Sep, 0.00 AS Oct, 0.00 AS Nov, 0.00 AS Dic, 0.00 AS aTot, 0.00 AS aPrm, 0.00 AS aExi, 0.00 AS aSug, 0.00 AS aSic, 0.00 AS aCan, 0.00 AS aExt, '-' AS aSta FROM OpeTip
 GO
 CREATE VIEW vwComSug AS SELECT OpeIns.OpeIns_Cve AS aCve, OpeIns.OpeIns_Des AS aDes, OpeIns.OpeIns_Uco AS aUco, OpeIns.OpeIns_Gpo AS aGpo, 0.00 AS Ene, 0.00 AS Feb, 0.00 AS Mar, 0.00 AS Abr, 0.00 AS May, 0.00 AS Jun, 0.00 AS Jul, 0.00 AS Ago, 0.00 AS Sep, 0.00 AS Oct, 0.00 AS Nov, 0.00 AS Dic, 0.00 AS aTot, 0.00 AS aPrm, 0.00 AS aExi, 0.00 AS aSug, 0.00 AS aSic, 0.00 AS aCan, 0.00 AS aExt, '-' AS aSta FROM OpeIns
 GO
@@ -1594,13 +1594,13 @@ BEGIN
         GROUP BY OpeDoc.OpeDoc_Age, OpeAge.OpeAge_Nom, OpeDoc.OpeDoc_Num ORDER BY aNag, aNom
 END
 GO
--- Sales of VAT type @cve of the items in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
+-- Sales of the items of type (classification, OpeTip) @cve in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.
 CREATE PROCEDURE sp_VtaTipMes @tip1 char(1), @tip2 char(1), @cve char(2), @mes int AS
 BEGIN
     SELECT SUM(OpeMov.OpeMov_Can) AS aCan, SUM(OpeMov.OpeMov_Can * OpeMov.OpeMov_Uni) AS aExt
         FROM OpeDoc INNER JOIN OpeMov ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve LEFT OUTER JOIN OpeIns ON OpeIns.OpeIns_Cve = OpeMov.OpeMov_Ins
-        WHERE OpeIns.OpeIns_Iva = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
-        GROUP BY OpeIns.OpeIns_Iva
+        WHERE OpeIns.OpeIns_Tip = @cve AND MONTH(OpeDoc.OpeDoc_Fec) = @mes AND (OpeDoc.OpeDoc_Tip = @tip1 OR OpeDoc.OpeDoc_Tip = @tip2)
+        GROUP BY OpeIns.OpeIns_Tip
 END
 GO
 -- Sales of item @cve in month @mes, documents of types @tip1/@tip2: one row (aCan, aExt), none without sales.

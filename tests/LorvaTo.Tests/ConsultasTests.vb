@@ -7,12 +7,12 @@ Public Class ConsultasTests
     End Sub
 
     ''' <summary>A document as Facturar saves it: OpeDoc header and one OpeMov line (quantity × price, cost, VAT).</summary>
-    Private Shared Sub Documento(ByVal strCve As String, ByVal strTip As String, ByVal strCli As String, ByVal strFac As String, ByVal strFec As String, ByVal decUni As Decimal, ByVal decIva As Decimal, Optional ByVal decCto As Decimal = 0, Optional ByVal strCc As String = "1")
+    Private Shared Sub Documento(ByVal strCve As String, ByVal strTip As String, ByVal strCli As String, ByVal strFac As String, ByVal strFec As String, ByVal decUni As Decimal, ByVal decIva As Decimal, Optional ByVal decCto As Decimal = 0, Optional ByVal strCc As String = "1", Optional ByVal strIns As String = "INS771")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAlm WHERE OpeAlm_Clave = '001') INSERT INTO OpeAlm (OpeAlm_Clave, OpeAlm_Desc) VALUES ('001', 'MATRIZ')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = @p0) INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli, "CONSULTA " & strCli)
         Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Ald, OpeDoc_Fec, OpeDoc_Tca, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon, OpeDoc_Cc, OpeDoc_SubTot) " &
                  "VALUES (@p0, @p1, @p2, @p3, @p4, '001', '000', @p5, 1, 16, @p6, '0', @p7, @p8)", strCve, strTip, strCli, strFac, "CONSULTA " & strCli, strFec, decIva, strCc, 2 * decUni)
-        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES (@p0, 'INS771', 2, @p1, @p2, @p3, 0, '')", strCve, decUni, decCto, decIva)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES (@p0, @p4, 2, @p1, @p2, @p3, 0, '')", strCve, decUni, decCto, decIva, strIns)
     End Sub
 
     ''' <summary>Runs an action that opens frmFac_ImpReportes; the report shown is taken and the window closed.</summary>
@@ -129,5 +129,150 @@ Public Class ConsultasTests
             frm.InsertarToolStripButton.PerformClick()
         End Using
         Assert.Equal("SRV-771", modClaveSer)
+    End Sub
+
+    Private Shared Function Renglones(ByVal dav As DataView, ByVal strCve As String, ByVal strVal As String) As String
+        Return String.Join(";", Enumerable.Range(0, dav.Count).Select(Function(i) CStr(dav(i)(strCve)).Trim & "=" & CDec(dav(i)(strVal)).ToString("0.00")).OrderBy(Function(s) s))
+    End Function
+
+    ''' <summary>Waits (pumping messages) until the condition holds, as the user waits for a background run.</summary>
+    Private Shared Sub Esperar(ByVal condicion As Func(Of Boolean))
+        Dim datLimite = Now.AddSeconds(60)
+        Do Until condicion() OrElse Now > datLimite
+            Application.DoEvents() : Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>The five item types of vwTipos; "Todos" (index 5) follows them in the type list.</summary>
+    Private Shared Sub Tipos()
+        For intT = 0 To 4
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeTip WHERE OpeTip_Cve = @p0) INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES (@p0, @p1)", CStr(intT), "TIPO " & intT)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AnualPorClienteSumaLosMesesDelAnoYFiltraPorNombre()
+        Tipos()
+        Documento("ANU-1", "F", "00761", "ANU00001", "20260105", 100, 16)
+        Documento("ANU-2", "F", "00761", "ANU00002", "20260310", 50, 0)
+        Documento("ANU-3", "K", "00761", "ANU00003", "20260311", 40, 0)
+        Documento("ANU-4", "F", "00761", "ANU00004", "20261110", 30, 0)
+        Documento("ANU-5", "F", "00762", "ANU00005", "20260105", 70, 0)
+        modTip = 5 : modRep = 30 : modStaRep = 1 : modVecFac = StrDup(120, "0")
+        Using frm As New frmFac_ConsultarAnualIns
+            frm.Show()
+            frm.cmbMes.SelectedIndex = 2
+            frm.txtNombre.Text = "CONSULTA 0076"
+            frm.CalcularToolStripButton.PerformClick()
+            ' January to March of the year's catalog, F documents only (the public client reads K).
+            Assert.Equal("00761=300.00;00762=140.00", Renglones(frm.grdCdx.DataSource, "aCve", "aTot"))
+            Assert.Equal(100D, CDec(CType(frm.grdCdx.DataSource, DataView)(0)("Mar")))
+            frm.txtNombre.Text = "CONSULTA 00769"
+            Assert.Equal("0", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnualPorClasificacionSumaLosInsumosDeCadaTipo()
+        Tipos()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS764') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip) VALUES ('INS764', 'TIPO CUATRO', '4')")
+        Documento("ANU-6", "F", "00763", "ANU00006", "20260210", 25, 0, 0, "1", "INS764")
+        Documento("ANU-7", "K", "00763", "ANU00007", "20260211", 10, 0, 0, "1", "INS764")
+        modTip = 5 : modRep = 26 : modStaRep = 1 : modVecFac = StrDup(120, "0")
+        Using frm As New frmFac_ConsultarAnualIns
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.cmbMes.SelectedIndex = 1
+            Assert.Empty(Responder(Sub() frm.CalcularToolStripButton.PerformClick()))
+            ' Both invoices and sales notes ("Todo"), by the type of the item sold.
+            Assert.Contains("4=70.00", Renglones(frm.grdCdx.DataSource, "aCve", "aTot").Split(";"c))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComparativoAnualDelGrupoDeClientesPorAno()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '779') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('779', 'CONSULTA')")
+        For Each strCli In {"00783", "00784"}
+            Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Gpo) VALUES (@p0, @p1, '779')", strCli, "CONSULTA " & strCli)
+        Next
+        Documento("CMP-1", "F", "00783", "CMP00001", "20260215", 100, 16)
+        Documento("CMP-2", "K", "00783", "CMP00002", "20260216", 40, 0)
+        modMesOpe = "5"
+        Using frm As New frmFac_CompAnual
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.cmbAno.SelectedItem = "2026"
+            frm.txtGpoCli.Text = "779"
+            Assert.Equal("2", frm.lblReg.Text)
+            Assert.Empty(Responder(Sub()
+                                       frm.CalcularToolStripButton1.PerformClick()
+                                       Esperar(Function() frm.ImprimirToolStripButton.Enabled)
+                                   End Sub))
+            Assert.Equal("00783=200.00;00784=0.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
+            ' "> 0" keeps only the clients with sales in the five years.
+            frm.cmbOpc.SelectedIndex = 1
+            Assert.Equal("00783=200.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AuditoriaContabilidadListaLasFacturasSinPoliza()
+        Documento("ACN-1", "F", "00785", "ACN00001", "20260512", 100, 32)
+        Documento("ACN-2", "F", "00785", "ACN00002", "20260513", 40, 0)
+        Documento("ACN-3", "F", "00785", "ACN00003", "20260513", 30, 0, 0, "0")
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpeDoc SET OpeDoc_Pol = 'PACN1' WHERE OpeDoc_Cve = 'ACN-1'")
+        Ejecutar(modstrcnnBDCnt, "INSERT INTO CntPol (CntPol_Clave, CntPol_Tip, CntPol_Fec) VALUES ('PACN1', 'DI', '20260512')")
+        modVecFac = StrDup(120, "1")
+        Using frm As New frmFac_ConsultarAudFacCnt
+            frm.Show()
+            frm.dtpFechaIni.Value = #5/12/2026# : frm.dtpFechaFin.Value = #5/13/2026#
+            Responder(Sub() frm.CalcularToolStripButton.PerformClick(), "Yes")
+            frm.txtNombre.Text = "CONSULTA 00785"
+            ' It opens on credit invoices without a journal entry.
+            Assert.Equal("ACN00002=80.00", Filas(CType(frm.grdCdx.DataSource, DataView)))
+            frm.cmbAudCxc.SelectedIndex = 1
+            Assert.Equal("ACN00001=232.00", Filas(CType(frm.grdCdx.DataSource, DataView)))
+            frm.dtpFechaFin.Value = #5/12/2026# : frm.cmbAudCxc.SelectedIndex = 2
+            Assert.Equal("0", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComprasPorProveedorYFechasConSusTotales()
+        Documento("FCC-1", "C", "00787", "FCC00001", "20260514", 100, 16)
+        Documento("FCC-2", "E", "00787", "FCC00002", "20260515", 50, 0)
+        Documento("FCC-3", "C", "00787", "FCC00003", "20260620", 70, 0)
+        Documento("FCC-4", "C", "00788", "FCC00004", "20260515", 80, 0)
+        modTip = 0 : modRep = 15 : modStaRep = 0 : modOpciones = StrDup(200, "1")
+        Using frm As New frmFac_ConsultarFacComp
+            frm.Show()
+            frm.dtpFechaIni.Value = #5/14/2026# : frm.dtpFechaFin.Value = #5/31/2026#
+            frm.txtNombre.Text = "CONSULTA 00787"
+            Assert.Equal("FCC00001=216.00", Filas(CType(frm.grdDoc.DataSource, DataView)))
+            frm.dtpFechaIni.Value = #5/15/2026#
+            Assert.Equal(0, CType(frm.grdDoc.DataSource, DataView).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeriesPorClienteYSerieDevuelvenLaElegida()
+        Ejecutar(modstrcnnBDOpe, "IF OBJECT_ID('OpeSerie') IS NULL " & Text.RegularExpressions.Regex.Match(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")), "CREATE TABLE OpeSerie [^""]+").Value)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS789') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('INS789', 'BOMBA SUMERGIBLE')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpePrv WHERE OpePrv_Cve = '00789') INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom) VALUES ('00789', 'PROVEEDOR 00789')")
+        For Each strCli In {"00789", "00790"}
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = @p0) INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli, "CONSULTA " & strCli)
+        Next
+        For Each strSer In {"SER789A|00789|PED1", "SER789B|00789|PED2", "SER790A|00790|PED3"}
+            Dim v = strSer.Split("|"c)
+            Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeSerie VALUES (@p0, 'INS789', '00789', 'C1', '20260501', @p2, '20260502', @p1, 'V1', '20260510', '20260503', '470')", v(0), v(1), v(2))
+        Next
+        modStaRep = 0
+        Using frm As New frmFac_ConsultarSeries
+            frm.Show()
+            frm.txtCli.Text = "00789"
+            Assert.Equal("2", frm.lblTot.Text)
+            frm.txtSerie.Text = "SER789B"
+            Assert.Equal("1", frm.lblTot.Text)
+            frm.InsertarToolStripButton.PerformClick()
+        End Using
+        Assert.Equal({"SER789B", "PED2", "470"}, {modClaveSerie, modPedImpX, modAduImpX})
     End Sub
 End Class

@@ -11,7 +11,7 @@ Partial Class frmFac_CompAnual
         MyBase.Dispose(disposing)
     End Sub
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents lblNomMes As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
@@ -75,7 +75,7 @@ Partial Class frmFac_CompAnual
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_CompAnual))
         Me.GroupBox4 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Cve = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.NombreFiscal = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -7,13 +7,17 @@
 Public Class clase_DataGrid
     Inherits System.Windows.Forms.DataGrid
 
+    ''' <summary>
+    ''' Asignado desde otro hilo (el DoWork de un BackgroundWorker) se mueve en el hilo de la ventana: la de Mono,
+    ''' al desplazarse a la celda desde otro hilo, espera en X11 un evento que consume el hilo de la ventana.
+    ''' </summary>
     Public Shadows Property CurrentRowIndex() As Integer
         Get
             If ListManager Is Nothing Then Return -1
             Return ListManager.Position
         End Get
         Set(ByVal value As Integer)
-            ListManager.Position = value
+            If InvokeRequired Then Invoke(Sub() ListManager.Position = value) Else ListManager.Position = value
         End Set
     End Property
 

@@ -135,12 +135,18 @@ Public Class ConsultasTests
         Return String.Join(";", Enumerable.Range(0, dav.Count).Select(Function(i) CStr(dav(i)(strCve)).Trim & "=" & CDec(dav(i)(strVal)).ToString("0.00")).OrderBy(Function(s) s))
     End Function
 
-    ''' <summary>Waits (pumping messages) until the condition holds, as the user waits for a background run.</summary>
-    Private Shared Sub Esperar(ByVal condicion As Func(Of Boolean))
-        Dim datLimite = Now.AddSeconds(60)
-        Do Until condicion() OrElse Now > datLimite
-            Application.DoEvents() : Threading.Thread.Sleep(20)
-        Loop
+    ''' <summary>Starts a background run and pumps messages until the condition holds; the worker reports to the window's thread, as under Application.Run.</summary>
+    Private Shared Sub Esperar(ByVal accion As Action, ByVal condicion As Func(Of Boolean))
+        Dim ctx = Threading.SynchronizationContext.Current, datLimite = Now.AddSeconds(60)
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Try
+            accion()
+            Do Until condicion() OrElse Now > datLimite
+                Application.DoEvents() : Threading.Thread.Sleep(20)
+            Loop
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(ctx)
+        End Try
     End Sub
 
     ''' <summary>The five item types of vwTipos; "Todos" (index 5) follows them in the type list.</summary>
@@ -202,10 +208,7 @@ Public Class ConsultasTests
             frm.cmbAno.SelectedItem = "2026"
             frm.txtGpoCli.Text = "779"
             Assert.Equal("2", frm.lblReg.Text)
-            Assert.Empty(Responder(Sub()
-                                       frm.CalcularToolStripButton1.PerformClick()
-                                       Esperar(Function() frm.ImprimirToolStripButton.Enabled)
-                                   End Sub))
+            Assert.Empty(Responder(Sub() Esperar(Sub() frm.CalcularToolStripButton1.PerformClick(), Function() frm.ImprimirToolStripButton.Enabled)))
             Assert.Equal("00783=200.00;00784=0.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
             ' "> 0" keeps only the clients with sales in the five years.
             frm.cmbOpc.SelectedIndex = 1

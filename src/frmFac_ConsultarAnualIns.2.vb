@@ -598,13 +598,16 @@ Partial Public Class frmFac_ConsultarAnualIns
    End Sub
 
    ''' <summary>
-   ''' Only types 26, 29, 31 and 44 reload the grid here. For any other type, such as 28 or 30, the
-   ''' rows already shown are used.
+   ''' The grid is reloaded unfiltered, so that the loop of Carga_VentasMes pairs each view row with its table row.
+   ''' Type 28 uses the rows already shown.
    ''' </summary>
    Private Sub Reasigna_ModRep()
       Select Case modRep
          Case 26    'Imprimir facturación anual por clasificación
             strCdx = "SELECT * FROM vwComTip  ORDER BY aCve"
+            Exhibe_grid()
+         Case 30    'Imprimir facturación anual por cliente
+            strCdx = "SELECT * FROM vwFacCli  ORDER BY aCve"
             Exhibe_grid()
          Case 29     'Imprimir facturación anual por insumo
             strCdx = "SELECT * FROM vwComSug  ORDER BY aCve"

@@ -159,6 +159,7 @@ Public Class ConsultasTests
     <Fact>
     Public Sub AnualPorClienteSumaLosMesesDelAnoYFiltraPorNombre()
         Tipos()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00760') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES ('00760', 'OTRO 00760')")
         Documento("ANU-1", "F", "00761", "ANU00001", "20260105", 100, 16)
         Documento("ANU-2", "F", "00761", "ANU00002", "20260310", 50, 0)
         Documento("ANU-3", "K", "00761", "ANU00003", "20260311", 40, 0)

@@ -13,8 +13,8 @@ Public Class CartaPorteTests
         Conectar()
         If strCatalogo = modstrBDOpe Then Return
         Dim strFuente = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
-        For Each m As Match In Regex.Matches(File.ReadAllText(strFuente), "strNvaTab = ""(CREATE TABLE [^""]+)""")
-            Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)
+        For Each m As Match In Regex.Matches(File.ReadAllText(strFuente), "strNvaTab = ""(CREATE TABLE (\w+)[^""]+)""")
+            Ejecutar(modstrcnnBDOpe, "IF OBJECT_ID('" & m.Groups(2).Value & "') IS NULL " & m.Groups(1).Value)
         Next
         strCatalogo = modstrBDOpe
     End Sub

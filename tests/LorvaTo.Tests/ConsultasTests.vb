@@ -246,14 +246,19 @@ Public Class ConsultasTests
         Documento("FCC-3", "C", "00787", "FCC00003", "20260620", 70, 0)
         Documento("FCC-4", "C", "00788", "FCC00004", "20260515", 80, 0)
         modTip = 0 : modRep = 15 : modStaRep = 0 : modOpciones = StrDup(200, "1")
-        Using frm As New frmFac_ConsultarFacComp
-            frm.Show()
-            frm.dtpFechaIni.Value = #5/14/2026# : frm.dtpFechaFin.Value = #5/31/2026#
-            frm.txtNombre.Text = "CONSULTA 00787"
-            Assert.Equal("FCC00001=216.00", Filas(CType(frm.grdDoc.DataSource, DataView)))
-            frm.dtpFechaIni.Value = #5/15/2026#
-            Assert.Equal(0, CType(frm.grdDoc.DataSource, DataView).Count)
-        End Using
+        Try
+            Using frm As New frmFac_ConsultarFacComp
+                frm.Show()
+                frm.dtpFechaIni.Value = #5/14/2026# : frm.dtpFechaFin.Value = #5/31/2026#
+                frm.txtNombre.Text = "CONSULTA 00787"
+                Assert.Equal("FCC00001=216.00", Filas(CType(frm.grdDoc.DataSource, DataView)))
+                frm.dtpFechaIni.Value = #5/15/2026#
+                Assert.Equal(0, CType(frm.grdDoc.DataSource, DataView).Count)
+            End Using
+        Finally
+            ' DataGridTests opens this form on a catalog without purchases.
+            Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve LIKE 'FCC-%'")
+        End Try
     End Sub
 
     <Fact>

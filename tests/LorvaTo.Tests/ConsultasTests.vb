@@ -160,20 +160,20 @@ Public Class ConsultasTests
     Public Sub AnualPorClienteSumaLosMesesDelAnoYFiltraPorNombre()
         Tipos()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00760') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES ('00760', 'OTRO 00760')")
-        Documento("ANU-1", "F", "00761", "ANU00001", "20260105", 100, 16)
-        Documento("ANU-2", "F", "00761", "ANU00002", "20260310", 50, 0)
-        Documento("ANU-3", "K", "00761", "ANU00003", "20260311", 40, 0)
-        Documento("ANU-4", "F", "00761", "ANU00004", "20261110", 30, 0)
-        Documento("ANU-5", "F", "00762", "ANU00005", "20260105", 70, 0)
+        Documento("ANU-1", "F", "00761", "ANU00001", "20260505", 100, 16)
+        Documento("ANU-2", "F", "00761", "ANU00002", "20260510", 50, 0)
+        Documento("ANU-3", "K", "00761", "ANU00003", "20260511", 40, 0)
+        Documento("ANU-4", "F", "00761", "ANU00004", "20260605", 30, 0)
+        Documento("ANU-5", "F", "00762", "ANU00005", "20260506", 70, 0)
         modTip = 5 : modRep = 30 : modStaRep = 1 : modVecFac = StrDup(120, "0")
         Using frm As New frmFac_ConsultarAnualIns
             frm.Show()
-            frm.cmbMes.SelectedIndex = 2
+            frm.cmbMes.SelectedIndex = 4
             frm.txtNombre.Text = "CONSULTA 0076"
             frm.CalcularToolStripButton.PerformClick()
-            ' January to March of the year's catalog, F documents only (the public client reads K).
+            ' January to May of the year's catalog, F documents only (the public client reads K).
             Assert.Equal("00761=300.00;00762=140.00", Renglones(frm.grdCdx.DataSource, "aCve", "aTot"))
-            Assert.Equal(100D, CDec(CType(frm.grdCdx.DataSource, DataView)(0)("Mar")))
+            Assert.Equal(300D, CDec(CType(frm.grdCdx.DataSource, DataView)(0)("May")))
             frm.txtNombre.Text = "CONSULTA 00769"
             Assert.Equal("0", frm.lblReg.Text)
         End Using
@@ -183,12 +183,12 @@ Public Class ConsultasTests
     Public Sub AnualPorClasificacionSumaLosInsumosDeCadaTipo()
         Tipos()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS764') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip) VALUES ('INS764', 'TIPO CUATRO', '4')")
-        Documento("ANU-6", "F", "00763", "ANU00006", "20260210", 25, 0, 0, "1", "INS764")
-        Documento("ANU-7", "K", "00763", "ANU00007", "20260211", 10, 0, 0, "1", "INS764")
+        Documento("ANU-6", "F", "00763", "ANU00006", "20260512", 25, 0, 0, "1", "INS764")
+        Documento("ANU-7", "K", "00763", "ANU00007", "20260513", 10, 0, 0, "1", "INS764")
         modTip = 5 : modRep = 26 : modStaRep = 1 : modVecFac = StrDup(120, "0")
         Using frm As New frmFac_ConsultarAnualIns
             Assert.Empty(Responder(Sub() frm.Show()))
-            frm.cmbMes.SelectedIndex = 1
+            frm.cmbMes.SelectedIndex = 4
             Assert.Empty(Responder(Sub() frm.CalcularToolStripButton.PerformClick()))
             ' Both invoices and sales notes ("Todo"), by the type of the item sold.
             Assert.Contains("4=70.00", Renglones(frm.grdCdx.DataSource, "aCve", "aTot").Split(";"c))
@@ -199,10 +199,10 @@ Public Class ConsultasTests
     Public Sub ComparativoAnualDelGrupoDeClientesPorAno()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '779') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('779', 'CONSULTA')")
         For Each strCli In {"00783", "00784"}
-            Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Gpo) VALUES (@p0, @p1, '779')", strCli, "CONSULTA " & strCli)
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = @p0) INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Gpo) VALUES (@p0, @p1, '779')", strCli, "CONSULTA " & strCli)
         Next
-        Documento("CMP-1", "F", "00783", "CMP00001", "20260215", 100, 16)
-        Documento("CMP-2", "K", "00783", "CMP00002", "20260216", 40, 0)
+        Documento("CMP-1", "F", "00783", "CMP00001", "20260515", 100, 16)
+        Documento("CMP-2", "K", "00783", "CMP00002", "20260516", 40, 0)
         modMesOpe = "5"
         Using frm As New frmFac_CompAnual
             Assert.Empty(Responder(Sub() frm.Show()))
@@ -243,7 +243,7 @@ Public Class ConsultasTests
     Public Sub ComprasPorProveedorYFechasConSusTotales()
         Documento("FCC-1", "C", "00787", "FCC00001", "20260514", 100, 16)
         Documento("FCC-2", "E", "00787", "FCC00002", "20260515", 50, 0)
-        Documento("FCC-3", "C", "00787", "FCC00003", "20260620", 70, 0)
+        Documento("FCC-3", "C", "00787", "FCC00003", "20260610", 70, 0)
         Documento("FCC-4", "C", "00788", "FCC00004", "20260515", 80, 0)
         modTip = 0 : modRep = 15 : modStaRep = 0 : modOpciones = StrDup(200, "1")
         Try

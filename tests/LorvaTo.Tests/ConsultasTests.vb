@@ -167,7 +167,7 @@ Public Class ConsultasTests
         Documento("ANU-5", "F", "00762", "ANU00005", "20260506", 70, 0)
         modTip = 5 : modRep = 30 : modStaRep = 1 : modVecFac = StrDup(120, "0")
         Using frm As New frmFac_ConsultarAnualIns
-            frm.Show()
+            Assert.Empty(Responder(Sub() frm.Show()))
             frm.cmbMes.SelectedIndex = 4
             frm.txtNombre.Text = "CONSULTA 0076"
             frm.CalcularToolStripButton.PerformClick()
@@ -226,7 +226,7 @@ Public Class ConsultasTests
         Ejecutar(modstrcnnBDCnt, "INSERT INTO CntPol (CntPol_Clave, CntPol_Tip, CntPol_Fec) VALUES ('PACN1', 'DI', '20260512')")
         modVecFac = StrDup(120, "1")
         Using frm As New frmFac_ConsultarAudFacCnt
-            frm.Show()
+            Assert.Empty(Responder(Sub() frm.Show()))
             frm.dtpFechaIni.Value = #5/12/2026# : frm.dtpFechaFin.Value = #5/13/2026#
             Responder(Sub() frm.CalcularToolStripButton.PerformClick(), "Yes")
             frm.txtNombre.Text = "CONSULTA 00785"
@@ -248,7 +248,7 @@ Public Class ConsultasTests
         modTip = 0 : modRep = 15 : modStaRep = 0 : modOpciones = StrDup(200, "1")
         Try
             Using frm As New frmFac_ConsultarFacComp
-                frm.Show()
+                Assert.Empty(Responder(Sub() frm.Show()))
                 frm.dtpFechaIni.Value = #5/14/2026# : frm.dtpFechaFin.Value = #5/31/2026#
                 frm.txtNombre.Text = "CONSULTA 00787"
                 Assert.Equal("FCC00001=216.00", Filas(CType(frm.grdDoc.DataSource, DataView)))
@@ -258,6 +258,7 @@ Public Class ConsultasTests
         Finally
             ' DataGridTests opens this form on a catalog without purchases.
             Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve LIKE 'FCC-%'")
+            Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeMov WHERE OpeMov_Cve LIKE 'FCC-%'")
         End Try
     End Sub
 
@@ -275,7 +276,7 @@ Public Class ConsultasTests
         Next
         modStaRep = 0
         Using frm As New frmFac_ConsultarSeries
-            frm.Show()
+            Assert.Empty(Responder(Sub() frm.Show()))
             frm.txtCli.Text = "00789"
             Assert.Equal("2", frm.lblTot.Text)
             frm.txtSerie.Text = "SER789B"

@@ -17,6 +17,7 @@ Friend Module BaseDatosPrueba
             Dim lsnPuerto As New TcpListener(IPAddress.Loopback, 0)
             lsnPuerto.Start() : Dim intPuerto = CType(lsnPuerto.LocalEndpoint, IPEndPoint).Port : lsnPuerto.Stop()
             Dim strDatos = Path.Combine(Path.GetTempPath(), "LorvaToPruebas" & intPuerto)
+            If Directory.Exists(strDatos) Then Directory.Delete(strDatos, True) ' catalogs left by an earlier run on that port
             Dim inf As New ProcessStartInfo("mono", String.Join(" ", """" & Path.Combine(strRaiz, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe") & """",
                 "--port", intPuerto, "--password", "Prueba.1", "--data", """" & strDatos & """", "--schema", """" & Path.Combine(strRaiz, "src", "BD") & """", "--stdin"))
             ' The stand-in ends when its standard input closes, that is when the test run ends.

@@ -16,7 +16,7 @@ Public Class frmFac_AltaInsMp
 
     Friend Sub Proceso_clave()
         bolExisteReg = Cat_Leer(modstrcnnBDOpe, "OpeIns", "OpeIns_Cve", txtCve.Text, strCols, ctlCampos)
-        ' La clave empieza con el tipo del insumo (la consulta la devuelve como tipo & clave).
+        ' La clave empieza con el tipo del insumo.
         If txtTip.Text = "" Then txtTip.Text = Mid(txtCve.Text, 1, 1)
         ActivarInactivar_campos(True)
         txtCve.Enabled = False

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Items. modTip 4 lists every type, any other value only that type. The pick returns type and key
-''' joined in modClaveIns (character 1 the type, the rest the key).
+''' Items. modTip 4 lists every type, any other value only that type. The pick returns the key in
+''' modClaveIns (character 1 is the type, the rest the code).
 ''' </summary>
 Public Class frmFac_ConsultaInsumos
     Protected Overrides Sub Configura()
@@ -19,7 +19,7 @@ Public Class frmFac_ConsultaInsumos
         modClaveIns = ""
     End Sub
     Protected Overrides Sub Asigna_campos()
-        modClaveIns = Valor("OpeIns_Tip") & Valor("OpeIns_Cve")
+        modClaveIns = Valor("OpeIns_Cve")
     End Sub
     Protected Overrides Sub Prepara_reporte()
         modRep = 3

@@ -4,7 +4,7 @@ Imports System.Net.Sockets
 
 Public Class CorreoTests
     ' SMTP sink on 127.0.0.1 for one session: answers every command and returns what it received.
-    Private Shared Function Buzon(ByRef intPuerto As Integer) As Threading.Tasks.Task(Of String)
+    Friend Shared Function Buzon(ByRef intPuerto As Integer) As Threading.Tasks.Task(Of String)
         Dim lis As New TcpListener(IPAddress.Loopback, 0)
         lis.Start() : intPuerto = CType(lis.LocalEndpoint, IPEndPoint).Port
         Return Threading.Tasks.Task.Run(Function()

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 Public Class LookupDbTests
-    Private Shared Sub Tecla(ByVal ctlDes As Control, ByVal keyTec As Keys)
+    Friend Shared Sub Tecla(ByVal ctlDes As Control, ByVal keyTec As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlDes, New Object() {New KeyEventArgs(keyTec)})
     End Sub
 

@@ -9,22 +9,26 @@ Public Class CatalogDbTests
 
     ''' <summary>Altas > Clientes: key, Enter, the required fields, Guardar.</summary>
     Private Shared Sub Alta_Cliente(ByVal strCve As String, ByVal strNom As String)
-        Using frm As New frmFac_AltaClientes
-            frm.Show()
-            frm.txtCve.Text = strCve : LookupDbTests.Tecla(frm.txtCve, Keys.Return)
-            frm.txtRfc.Text = "XAXX010101000" : frm.txtNom.Text = strNom : frm.txtCp.Text = "64000"
-            Assert.Empty(Responder(Sub() frm.GuardarToolStripButton.PerformClick()))
-        End Using
+        Assert.Empty(Responder(Sub()
+                                   Using frm As New frmFac_AltaClientes
+                                       frm.Show()
+                                       frm.txtCve.Text = strCve : LookupDbTests.Tecla(frm.txtCve, Keys.Return)
+                                       frm.txtRfc.Text = "XAXX010101000" : frm.txtNom.Text = strNom : frm.txtCp.Text = "64000"
+                                       frm.GuardarToolStripButton.PerformClick()
+                                   End Using
+                               End Sub))
     End Sub
 
     ''' <summary>Altas > Insumos: key (type + code), Enter, the required fields and list price, Guardar.</summary>
     Private Shared Sub Alta_Insumo(ByVal strCve As String, ByVal strDes As String, ByVal strPre As String)
-        Using frm As New frmFac_AltaInsMp
-            frm.Show()
-            frm.txtCve.Text = strCve : LookupDbTests.Tecla(frm.txtCve, Keys.Return)
-            frm.txtDes.Text = strDes : frm.txtUco.Text = "PZA" : frm.txtIva.Text = "1" : frm.txtPve.Text = strPre : frm.txtPre.Text = strPre
-            Assert.Empty(Responder(Sub() frm.GuardarToolStripButton.PerformClick()))
-        End Using
+        Assert.Empty(Responder(Sub()
+                                   Using frm As New frmFac_AltaInsMp
+                                       frm.Show()
+                                       frm.txtCve.Text = strCve : LookupDbTests.Tecla(frm.txtCve, Keys.Return)
+                                       frm.txtDes.Text = strDes : frm.txtUco.Text = "PZA" : frm.txtIva.Text = "1" : frm.txtPve.Text = strPre : frm.txtPre.Text = strPre
+                                       frm.GuardarToolStripButton.PerformClick()
+                                   End Using
+                               End Sub))
     End Sub
 
     ''' <summary>Runs routines of frmFac_Facturar's load, in order, on a form not shown.</summary>
@@ -65,12 +69,12 @@ Public Class CatalogDbTests
     Public Sub PresupuestoGuardadoSeListaEnLaConsultaDePresupuestos()
         Alta_Cliente("CT902", "PRESUPUESTO OMEGA SC")
         Alta_Insumo("200902", "SERVICIO CATALOGO OMEGA", "250")
-        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '1') INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por, OpeIva_Des) VALUES ('1', 16, 'IVA 16')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '77') INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por, OpeIva_Des) VALUES ('77', 16, 'IVA 16')")
         Dim strPre As String
         Using frm As New frmFac_Presupuesto
             frm.Show()
             frm.txtCli.Text = "CT902" : LookupDbTests.Tecla(frm.txtCli, Keys.Return)
-            frm.txtTabIva.Text = "1" : LookupDbTests.Tecla(frm.txtTabIva, Keys.Return)
+            frm.txtTabIva.Text = "77" : LookupDbTests.Tecla(frm.txtTabIva, Keys.Return)
             frm.txtIns.Text = "200902" : LookupDbTests.Tecla(frm.txtIns, Keys.Return)
             frm.txtCan.Text = "2"
             frm.btnAgregar.PerformClick()
@@ -115,19 +119,21 @@ Public Class CatalogDbTests
     <Fact>
     Public Sub AgrupacionGuardadaLaLeeFacturarPorVwStk()
         Alta_Insumo("200903", "CAJA CATALOGO OMEGA", "30")
-        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '901') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('901', 'GRUPO OMEGA')")
-        Using frm As New frmFac_AltaAgrupaciones
-            frm.Show()
-            frm.txtGpo.Text = "901" : LookupDbTests.Tecla(frm.txtGpo, Keys.Return)
-            Assert.Equal("GRUPO OMEGA", frm.lblGpo.Text)
-            frm.txtCan.Text = "3"
-            Dim intRen = frm.grdIns.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("aCve").Value).Trim = "200903").Index
-            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdIns, New Object() {New DataGridViewCellEventArgs(0, intRen)})
-            Assert.Equal("1", frm.lblTotGpo.Text)
-        End Using
-        modClaveGpo = "901"
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '977') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('977', 'GRUPO OMEGA')")
+        Assert.Empty(Responder(Sub()
+                                   Using frm As New frmFac_AltaAgrupaciones
+                                       frm.Show()
+                                       frm.txtGpo.Text = "977" : LookupDbTests.Tecla(frm.txtGpo, Keys.Return)
+                                       Assert.Equal("GRUPO OMEGA", frm.lblGpo.Text)
+                                       frm.txtCan.Text = "3"
+                                       Dim intRen = frm.grdIns.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("aCve").Value).Trim = "200903").Index
+                                       GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdIns, New Object() {New DataGridViewCellEventArgs(0, intRen)})
+                                       Assert.Equal("1", frm.lblTotGpo.Text)
+                                   End Using
+                               End Sub))
+        modClaveGpo = "977"
         Using frm As New frmFac_Facturar
-            Facturar(frm, "Exhibe_Cdx3")
+            Assert.Empty(Responder(Sub() Facturar(frm, "Exhibe_Cdx3")))
             Assert.Equal(1, frm.davCdx3.Count)
             Assert.Equal({"200903", "3", "90"}, {CStr(frm.davCdx3(0)("aIns")).Trim, CDec(frm.davCdx3(0)("aCan")).ToString("0"), CDec(frm.davCdx3(0)("aExt")).ToString("0")})
         End Using

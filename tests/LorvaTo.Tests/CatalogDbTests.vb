@@ -70,17 +70,19 @@ Public Class CatalogDbTests
         Alta_Cliente("CT902", "PRESUPUESTO OMEGA SC")
         Alta_Insumo("200902", "SERVICIO CATALOGO OMEGA", "250")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '77') INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por, OpeIva_Des) VALUES ('77', 16, 'IVA 16')")
-        Dim strPre As String
-        Using frm As New frmFac_Presupuesto
-            frm.Show()
-            frm.txtCli.Text = "CT902" : LookupDbTests.Tecla(frm.txtCli, Keys.Return)
-            frm.txtTabIva.Text = "77" : LookupDbTests.Tecla(frm.txtTabIva, Keys.Return)
-            frm.txtIns.Text = "200902" : LookupDbTests.Tecla(frm.txtIns, Keys.Return)
-            frm.txtCan.Text = "2"
-            frm.btnAgregar.PerformClick()
-            Assert.Empty(Responder(Sub() frm.btnGrabar.PerformClick()))
-            strPre = frm.lblPre.Text
-        End Using
+        Dim strPre As String = ""
+        Assert.Empty(Responder(Sub()
+                                   Using frm As New frmFac_Presupuesto
+                                       frm.Show()
+                                       frm.txtCli.Text = "CT902" : LookupDbTests.Tecla(frm.txtCli, Keys.Return)
+                                       frm.txtTabIva.Text = "77" : LookupDbTests.Tecla(frm.txtTabIva, Keys.Return)
+                                       frm.txtIns.Text = "200902" : LookupDbTests.Tecla(frm.txtIns, Keys.Return)
+                                       frm.txtCan.Text = "2"
+                                       frm.btnAgregar.PerformClick()
+                                       frm.btnGrabar.PerformClick()
+                                       strPre = frm.lblPre.Text
+                                   End Using
+                               End Sub))
         mTipPre = 0 : modTip = 0 : modRep = 0 : modFac = 0 : modOpciones = StrDup(200, "1")
         Using frm As New frmFac_ConsultarPresupuestos
             Responder(Sub() frm.Show())
@@ -96,12 +98,14 @@ Public Class CatalogDbTests
     <Fact>
     Public Sub SmtpGuardadoEsElQueUsaElEnvio()
         Dim intPuerto As Integer, tarea = CorreoTests.Buzon(intPuerto)
-        Using frm As New frmFac_ManEmail
-            frm.Show()
-            frm.txtSvrSmtp.Text = "127.0.0.1" : frm.txtPtoSmtp.Text = intPuerto.ToString : frm.chkSegSmtp.Checked = False
-            frm.txtDeEmi.Text = "catalogo@emisor.test" : frm.txtPswEmi.Text = "clave"
-            Assert.Empty(Responder(Sub() frm.btnAceptar.PerformClick()))
-        End Using
+        Assert.Empty(Responder(Sub()
+                                   Using frm As New frmFac_ManEmail
+                                       frm.Show()
+                                       frm.txtSvrSmtp.Text = "127.0.0.1" : frm.txtPtoSmtp.Text = intPuerto.ToString : frm.chkSegSmtp.Checked = False
+                                       frm.txtDeEmi.Text = "catalogo@emisor.test" : frm.txtPswEmi.Text = "clave"
+                                       frm.btnAceptar.PerformClick()
+                                   End Using
+                               End Sub))
         ' Facturar reads them back from OpePrm before it mails the invoice.
         mSvrSmtp = "" : mPtoSmtp = "" : mSegSmtp = "" : mDeEmi = ""
         Using frm As New frmFac_Facturar

@@ -71,10 +71,12 @@ Friend Module MensajesPrueba
     Friend Function Responder(ByVal accion As Action, Optional ByVal strBoton As String = Nothing) As List(Of String)
         Dim lstTextos As New List(Of String)
         Dim tmr As New Timer With {.Interval = 50}
+        Dim vistos As New HashSet(Of Form)
+        ' A box is answered once it is on screen (until then a click does nothing), and read only once.
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     If frm.GetType().Name = "MessageBoxForm" Then
-                                         lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
+                                     If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
+                                         If vistos.Add(frm) Then lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
                                          Dim btn = frm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = strBoton)
                                          If btn Is Nothing Then frm.Close() Else btn.PerformClick()
                                      End If

@@ -6,7 +6,7 @@ Public Class FacturarTests
     ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets.
     Private Shared Sub Configurar()
         Conectar()
-        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA"
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA" : mNomEmpXml = modNombreEmpresa
         Dim strDir = Path.Combine(CertificadoPrueba.Carpeta, "docs") & "/"
         Directory.CreateDirectory(strDir & "Receptor")
         mPathDocTrf = strDir : mPathCfd = strDir : mPathPdf = strDir : modPathBmp = strDir
@@ -20,10 +20,10 @@ Public Class FacturarTests
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000001') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES ('000001', 'SERVICIO', 'PZA', 0, '1', 100, '80111600', 'E48'), ('000002', 'LIBRO', 'PZA', 0, '2', 50, '55101500', 'H87')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0001') INSERT INTO OpeAge VALUES ('0001', 'MOSTRADOR', '')")
         mUsuPac = "USUARIO" : mPswPac = "CLAVE" : mNumSuc = "000"
-        ' The code reads the cadena's XSLT under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40.
+        ' The code reads the shipped cadena XSLT under %programfiles%\Sistemas SIERRA\Facturación\Cfdi40.
         Dim strCfdi = Path.Combine(CertificadoPrueba.Carpeta, "Sistemas SIERRA", "Facturación", "Cfdi40")
         Directory.CreateDirectory(strCfdi)
-        File.WriteAllText(Path.Combine(strCfdi, "cadenaoriginal_4_0.xslt"), Xslt)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Xslt), Path.Combine(strCfdi, "cadenaoriginal_4_0.xslt"), True)
         ' The invoice layout (a Crystal .rpt the installation ships) under Reps: the report stand-in only needs it to exist.
         Directory.CreateDirectory(Path.Combine(strCfdi, "..", "Reps"))
         File.WriteAllText(Path.Combine(strCfdi, "..", "Reps", "cyrCfdiHonS.rpt"), "")
@@ -35,19 +35,7 @@ Public Class FacturarTests
         modVecFac = CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_VecFac FROM OpePrm").Rows(0)(0))
     End Sub
 
-    ' Test stand-in for the SAT's cadenaoriginal_4_0.xslt (not served here): the attribute order of the stamping
-    ' stand-in's cadena (stubs/SF_ConectorWS/Timbrado.vb) for the nodes this invoice has.
-    Private Shared ReadOnly Xslt As String = "<xsl:stylesheet version='1.0' xmlns:xsl='http://www.w3.org/1999/XSL/Transform' xmlns:c='http://www.sat.gob.mx/cfd/4'><xsl:output method='text'/>" &
-        "<xsl:template match='/'>|<xsl:apply-templates/>||</xsl:template><xsl:template match='text()'/><xsl:template match='@*'>|<xsl:value-of select='normalize-space(.)'/></xsl:template>" &
-        Nodo("c:Comprobante", "Version Serie Folio Fecha FormaPago NoCertificado CondicionesDePago SubTotal Descuento Moneda TipoCambio Total TipoDeComprobante Exportacion MetodoPago LugarExpedicion", "*") &
-        Nodo("c:Emisor", "Rfc Nombre RegimenFiscal", "") & Nodo("c:Receptor", "Rfc Nombre DomicilioFiscalReceptor RegimenFiscalReceptor UsoCFDI", "") &
-        Nodo("c:Concepto", "ClaveProdServ NoIdentificacion Cantidad ClaveUnidad Unidad Descripcion ValorUnitario Importe Descuento ObjetoImp", "*") &
-        Nodo("c:Traslado|c:Retencion", "Base Impuesto TipoFactor TasaOCuota Importe", "") &
-        "<xsl:template match='c:Comprobante/c:Impuestos'><xsl:apply-templates select='c:Retenciones/c:Retencion'/><xsl:apply-templates select='@TotalImpuestosRetenidos'/><xsl:apply-templates select='c:Traslados/c:Traslado'/><xsl:apply-templates select='@TotalImpuestosTrasladados'/></xsl:template></xsl:stylesheet>"
-    Private Shared Function Nodo(ByVal strNodo As String, ByVal strAtributos As String, ByVal strHijos As String) As String
-        Return "<xsl:template match='" & strNodo & "'>" & String.Concat(strAtributos.Split(" "c).Select(Function(a) "<xsl:apply-templates select='@" & a & "'/>")) &
-            If(strHijos = "", "", "<xsl:apply-templates select='*'/>") & "</xsl:template>"
-    End Function
+    Private Const Xslt As String = "ProgramFiles/Sistemas SIERRA/Facturación/Cfdi40/cadenaoriginal_4_0.xslt"
 
     ''' <summary>The code asks a web page before stamping: a local listener, reached as the proxy, answers it.</summary>
     Private Shared ReadOnly Internet As Net.HttpListener = Escuchar()
@@ -113,7 +101,7 @@ Public Class FacturarTests
         Assert.Equal(2, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeMov WHERE OpeMov_Cve = @p0", doc(3)).Rows.Count)
         Assert.Equal("257.00", cmp.GetAttribute("Total"))
         Dim xsl As New Xml.Xsl.XslCompiledTransform
-        xsl.Load(Xml.XmlReader.Create(New StringReader(Xslt)))
+        xsl.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Xslt))
         Dim sw As New StringWriter
         xsl.Transform(xmlCfdi, Nothing, sw)
         Dim cer As New Security.Cryptography.X509Certificates.X509Certificate2(CertificadoPrueba.RutaCer)

@@ -100,7 +100,7 @@ Partial Public Class frmFac_Facturar
 
             xmls.WriteStartElement(CFDI_NIVEL_CFDI, "Comprobante", CFDI_NIVEL_CFDI_NS)
 
-            xmls.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.sat.gob.mx/cfd40 http://www.sat.gob.mx/sitio_internet/cfd/4/cfdv40.xsd http://www.sat.gob.mx/CartaPorte30 http://www.sat.gob.mx/sitio_internet/cfd/CartaPorte/CartaPorte30.xsd")
+            xmls.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.sat.gob.mx/cfd/4 http://www.sat.gob.mx/sitio_internet/cfd/4/cfdv40.xsd http://www.sat.gob.mx/CartaPorte31 http://www.sat.gob.mx/sitio_internet/cfd/CartaPorte/CartaPorte31.xsd")
 
             xmls.WriteAttributeString("Version", "4.0")
             xmls.WriteAttributeString("Fecha", mFeFecDoc)
@@ -160,19 +160,6 @@ Partial Public Class frmFac_Facturar
                 xmls.WriteAttributeString("Total", decTotTot.ToString("##0.00"))
             End If
 
-            If txtFacCxc.Text <> "" Then
-                xmls.WriteStartElement(CFDI_NIVEL_CFDI, "CfdiRelacionados", CFDI_NIVEL_CFDI_NS)
-
-                xmls.WriteAttributeString("TipoRelacion", Mid(cmbTipRel.SelectedItem, 1, 2))
-
-                xmls.WriteStartElement(CFDI_NIVEL_CFDI, "CfdiRelacionado", CFDI_NIVEL_CFDI_NS)
-                xmls.WriteAttributeString("UUID", mUuidRel)
-                xmls.WriteEndElement()
-
-                xmls.WriteEndElement()
-            End If
-
-
             ' The global-information block is for sales to the general public, not credit notes.
             ' Month and year come from the clock, not from mFeFecDoc; for example, March gives
             ' "03".
@@ -188,6 +175,19 @@ Partial Public Class frmFac_Facturar
 
                 xmls.WriteEndElement()
             End If
+
+            If txtFacCxc.Text <> "" Then
+                xmls.WriteStartElement(CFDI_NIVEL_CFDI, "CfdiRelacionados", CFDI_NIVEL_CFDI_NS)
+
+                xmls.WriteAttributeString("TipoRelacion", Mid(cmbTipRel.SelectedItem, 1, 2))
+
+                xmls.WriteStartElement(CFDI_NIVEL_CFDI, "CfdiRelacionado", CFDI_NIVEL_CFDI_NS)
+                xmls.WriteAttributeString("UUID", mUuidRel)
+                xmls.WriteEndElement()
+
+                xmls.WriteEndElement()
+            End If
+
 
             xmls.WriteStartElement(CFDI_NIVEL_CFDI, "Emisor", CFDI_NIVEL_CFDI_NS)
             xmls.WriteAttributeString("Rfc", modRfc) 'Registro Federal de Contribuyente del Emisor
@@ -892,8 +892,6 @@ Partial Public Class frmFac_Facturar
                             xmls.WriteAttributeString("UUIDComercioExt", CType(mdavCdx2(intI)("aUuid_me"), String))
 
                             If Not mdavCdx2(intI)("aPedImp_me") = "" Then
-                                xmls.WriteStartElement(CFDI_NIVEL_CP, "Pedimentos", CFDI_NIVEL_CP_NS)
-
                                 strLinea = CType(mdavCdx2(intI)("aPedImp_me"), String)
                                 Dim arrSplitresult() As String
                                 arrSplitresult = Split(strLinea, ";")
@@ -910,11 +908,11 @@ Partial Public Class frmFac_Facturar
                                         Exit For
                                     End If
 
-                                    xmls.WriteStartElement(CFDI_NIVEL_CP, "Pedimento", CFDI_NIVEL_CP_NS)
-                                    xmls.WriteAttributeString("Pedimento", strPed)
+                                    xmls.WriteStartElement(CFDI_NIVEL_CP, "DocumentacionAduanera", CFDI_NIVEL_CP_NS)
+                                    xmls.WriteAttributeString("TipoDocumento", "01")
+                                    xmls.WriteAttributeString("NumPedimento", strPed)
                                     xmls.WriteEndElement()
                                 Next
-                                xmls.WriteEndElement()
                             End If
                         End If
 
@@ -937,14 +935,13 @@ Partial Public Class frmFac_Facturar
                             Next
 
                             If bolExiste = True Then
-                                xmls.WriteStartElement(CFDI_NIVEL_CP, "GuiasIdentificacion", CFDI_NIVEL_CP_NS)
                                 ' The filters stay applied to mdavCdx4, mdavCdx5 and mdavCdx6
                                 ' after this method returns.
                                 mdavCdx4.RowFilter = ""
                                 mdavCdx4.RowFilter = "aInsGi_me = " & PreparaStr(strInsX)
 
                                 For intJ = 0 To mdavCdx4.Count - 1
-                                    xmls.WriteStartElement(CFDI_NIVEL_CP, "NumeroGuiaIdentificacion", CFDI_NIVEL_CP_NS)
+                                    xmls.WriteStartElement(CFDI_NIVEL_CP, "GuiasIdentificacion", CFDI_NIVEL_CP_NS)
                                     xmls.WriteAttributeString("NumeroGuiaIdentificacion", CType(mdavCdx4(intJ)("aNumGui_me"), String))
                                     xmls.WriteAttributeString("DescripGuiaIdentificacion", CType(mdavCdx4(intJ)("aDesGui_me"), String))
 
@@ -952,7 +949,6 @@ Partial Public Class frmFac_Facturar
 
                                     xmls.WriteEndElement()
                                 Next
-                                xmls.WriteEndElement()
                             End If
                         End If
 

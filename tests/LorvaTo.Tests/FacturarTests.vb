@@ -3,7 +3,8 @@ Imports System.Reflection
 
 Public Class FacturarTests
     ' The company's seal, address and flags in OpePrm (Fact. Electrónica > Datos generales, Parámetros); a client, a
-    ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets.
+    ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets
+    ' (mNomEmpXml, the issuer's name for the CFDI, is set by no code yet: the start's Asignar_NomEmpXml is never called).
     Private Shared Sub Configurar()
         Conectar()
         modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA" : mNomEmpXml = modNombreEmpresa

@@ -150,12 +150,11 @@ Partial Public Class frmFac_ManCancRecElePag
             Catch ex As Exception
                 intFacRel = 0
             End Try
-            intFac = intFacRel
             ErrorProv.SetError(txtFacCxc, "")
             ' Searches the current database first, then strcnnBDOpeAnt only if bolCnxBDOpeAnt is
             ' set, then strcnnBDOpeAnt2 only if bolCnxBDOpeAnt2 is set. The error is shown only
             ' when all three lookups run and miss. If either flag is off, a miss shows nothing.
-            If intFac > 0 Then
+            If intFacRel > 0 Then
                 intFacBD = 0
                 Leer_FacRel()
                 If bolExisteFac = False Then
@@ -326,10 +325,9 @@ Partial Public Class frmFac_ManCancRecElePag
             Catch ex As Exception
                 intFacRel = 0
             End Try
-            intFac = intFacRel
             ' When the related type is chosen, cancelling needs a document number that exists in
             ' one of the reachable databases. Otherwise the method exits before Proceso_borrar.
-            If intFac = 0 Then
+            If intFacRel = 0 Then
                 Beep()
                 ErrorProv.SetError(txtFacCxc, "Debe indicar el documento relacionado para este cliente.")
                 txtFacCxc.Focus()

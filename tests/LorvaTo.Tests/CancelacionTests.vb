@@ -39,20 +39,23 @@ Partial Public Class CancelacionTests
         Assert.Equal(CStr(row(1)), xml.Root.Attribute("sello").Value)
     End Sub
 
+    ''' <summary>Receipt intFol of client strCli paying invoice strFac, saved as frmFac_RecElePago does: OpeDocPag, OpeCdxPag, its CxcCdx credit.</summary>
+    Private Shared Sub Recibo(ByVal intFol As Integer, ByVal strCli As String, ByVal strNom As String, ByVal strFac As String)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES (@p0, 'XAXX010101000', @p1)", strCli, strNom)
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDocPag VALUES (@p0, 'A', '20260305 10:00:00', @p1, 1160, '2026-03-05T12:00:00', '01', 'MXN', 1, '', '', '', '', '', '', '', '', '', '', '', " &
+                 "'2026-03-05T10:00:01', '', '', '', '', '', '', '2026-03-05T10:00:00', @p2, 'PAGO', '', @p3)", intFol, strCli, Timbrar(intFol.ToString), Format(intFol, "00000000"))
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCdxPag (OpeCdxPag_Fol, OpeCdxPag_Fac, OpeCdxPag_Ser, OpeCdxPag_SalAnt, OpeCdxPag_NumPar, OpeCdxPag_Imp, OpeCdxPag_Cli, OpeCdxPag_Uuid, OpeCdxPag_Mon, OpeCdxPag_Tca, OpeCdxPag_MetPag) " &
+                 "VALUES (@p0, @p1, 'A', 1160, 1, 1160, @p2, '', 'MXN', 1, 'PPD')", intFol, strFac, strCli)
+        Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcCdx VALUES (@p0, @p1, '01', @p2, @p3, '1', 0, 1160, '20260305', '20260305', @p4, 1, '01', '', '', @p5)", strFac & "01", strFac, strCli, strNom, "REP/" & intFol & ", PAGO", intFol)
+        modVecFac = StrDup(63, "0") & "1" & StrDup(60, "0")
+        modStaCnxCxc = "1" : mNumPac = 0 : mUsuPac = "usuario" : mPswPac = "clave"
+    End Sub
+
     <Fact>
     Public Sub CancellingAStampedPaymentReceiptMarksItCancelledAndRemovesItsPayments()
         Conectar()
         Facturar("RECP-1", "00000131", "")
-        Dim strUuid = Timbrar("9001")
-        ' Receipt 9001 of client 00902 paying invoice 00000131, saved as frmFac_RecElePago does: OpeDocPag, OpeCdxPag, its CxcCdx credit.
-        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('00902', 'XAXX010101000', 'CLIENTE RECIBO CANCELADO')")
-        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDocPag VALUES (9001, 'A', '20260305 10:00:00', '00902', 1160, '2026-03-05T12:00:00', '01', 'MXN', 1, '', '', '', '', '', '', '', '', '', '', '', " &
-                 "'2026-03-05T10:00:01', '', '', '', '', '', '', '2026-03-05T10:00:00', @p0, 'PAGO', '', '00009001')", strUuid)
-        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeCdxPag (OpeCdxPag_Fol, OpeCdxPag_Fac, OpeCdxPag_Ser, OpeCdxPag_SalAnt, OpeCdxPag_NumPar, OpeCdxPag_Imp, OpeCdxPag_Cli, OpeCdxPag_Uuid, OpeCdxPag_Mon, OpeCdxPag_Tca, OpeCdxPag_MetPag) " &
-                 "VALUES (9001, '00000131', 'A', 1160, 1, 1160, '00902', '', 'MXN', 1, 'PPD')")
-        Ejecutar(modstrcnnBDCxc, "INSERT INTO CxcCdx VALUES ('0000013101', '00000131', '01', '00902', 'CLIENTE RECIBO CANCELADO', '1', 0, 1160, '20260305', '20260305', 'REP/9001, PAGO', 1, '01', '', '', 9001)")
-        modVecFac = StrDup(63, "0") & "1" & StrDup(60, "0")
-        modStaCnxCxc = "1" : mNumPac = 0 : mUsuPac = "usuario" : mPswPac = "clave"
+        Recibo(9001, "00902", "CLIENTE RECIBO CANCELADO", "00000131")
         Using frm As New frmFac_ManCancRecElePag
             frm.Show()
             frm.txtNombre.Text = "RECIBO CANCELADO"
@@ -62,6 +65,21 @@ Partial Public Class CancelacionTests
         Assert.Equal(0, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeCdxPag WHERE OpeCdxPag_Fol = 9001").Rows.Count)
         Assert.Equal(0, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '1'").Rows.Count)
         Assert.Equal(1, Ejecutar(modstrcnnBDCxc, "SELECT * FROM CxcCdx WHERE CxcCdx_Doc = '00000131' AND CxcCdx_Nat = '0'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingAReceiptWithARelatedInvoiceCancelsTheReceiptShownNotTheRelatedNumber()
+        Conectar()
+        Facturar("RECP-2", "00000134", Timbrar("134"))
+        Recibo(9003, "00903", "CLIENTE RECIBO RELACIONADO", "00000134")
+        Using frm As New frmFac_ManCancRecElePag
+            frm.Show()
+            frm.txtNombre.Text = "RECIBO RELACIONADO"
+            frm.cmbTipRel.SelectedIndex = 0 : frm.txtFacCxc.Text = "134"
+            Assert.Contains(Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes"), Function(m) m.Contains("Recibo electrónico de pago cancelado con exito."))
+        End Using
+        Assert.Equal(1, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeDocPag WHERE OpeDocPag_Fol = 9003 AND OpeDocPag_Des = 'C A N C E L A D A'").Rows.Count)
+        Assert.Equal(0, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpeCdxPag WHERE OpeCdxPag_Fol = 9003").Rows.Count)
     End Sub
 
     <Fact>

@@ -141,10 +141,9 @@ Public Class frmFac_ManCierreAnual
         pbar1.PerformStep()
         '==== Crea carpeta de nuevo ejercicio ====
         strNuevoAno = Format((Val(modAno) + 1), "0000").ToString
-        ' The new name keeps the first 13 characters of the current database name and appends the
-        ' next year, padded to four digits. With modAno "2023" the suffix is "2024". A name
-        ' shorter than 13 characters is kept whole.
-        strBDNva = Mid(modstrBDOpe, 1, 13) + strNuevoAno
+        ' The new name is the current database name without its year plus the next year, padded to
+        ' four digits: BDOpe_<licence>_2023 gives BDOpe_<licence>_2024, the name frmFac_AnoOperacion opens.
+        strBDNva = Mid(modstrBDOpe, 1, Len(modstrBDOpe) - 4) + strNuevoAno
 
         ' Case 0 uses the local database folder and case 1 the server's share. The existence check
         ' below looks for the new MDF in that folder.
@@ -671,7 +670,7 @@ Public Class frmFac_ManCierreAnual
         strBDAnt = modstrBDOpe
         strNuevoAno = Format((Val(modAno) + 1), "0000").ToString
 
-        strBDNva = Mid(modstrBDOpe, 1, 13) + strNuevoAno
+        strBDNva = Mid(modstrBDOpe, 1, Len(modstrBDOpe) - 4) + strNuevoAno
 
         Select Case modCnx
             Case 0

@@ -898,6 +898,18 @@ CREATE TABLE OpeTip (
     OpeTip_Des varchar(100) NULL
 )
 GO
+-- The five item types (OpeIns_Tip): the annual reports list vwTipos in a combo, then "Todos" at index 5, and filter
+-- on aTip = the combo's index, so the keys are '0' to '4' in that order.
+INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES ('0', 'Tipo 0')
+GO
+INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES ('1', 'Tipo 1')
+GO
+INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES ('2', 'Tipo 2')
+GO
+INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES ('3', 'Tipo 3')
+GO
+INSERT INTO OpeTip (OpeTip_Cve, OpeTip_Des) VALUES ('4', 'Tipo 4')
+GO
 -- Tables the year-end close truncates (and reseeds when DBCC CHECKIDENT is run on them); no column is named by the code.
 CREATE TABLE OpeAnv (
     OpeAnv_Cve varchar(30) NULL,

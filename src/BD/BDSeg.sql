@@ -37,6 +37,7 @@ CREATE TABLE SegSeguridad (
     CONSTRAINT PK_SegSeguridad PRIMARY KEY (SegSeguridad_Con)
 )
 GO
--- The years row read at start (key guessed: the start routine that sets strClaveAnos is not in the code).
-INSERT INTO SegAnos (SegAnos_Clave, SegAnos_VectorAnos) VALUES ('0001', '2026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026')
+-- The years row read at start (key guessed: the start routine that sets strClaveAnos is not in the code); 40 four-digit
+-- slots, as far as the year-end close writes (positions 157-160).
+INSERT INTO SegAnos (SegAnos_Clave, SegAnos_VectorAnos) VALUES ('0001', '2026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026202620262026')
 GO

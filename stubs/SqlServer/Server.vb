@@ -9,7 +9,8 @@
 ' body), run by EXEC[UTE] name arg, ... / @p = arg and by RPC name, the body with its parameters bound to
 ' their declared types, DECLARE/SET/SELECT @v = ..., IF/ELSE; its statements answer with DONEINPROC.
 ' Not handled: transactions through SqlTransaction (the program uses none), MARS, encryption, OUTPUT
-' parameters, RETURN, the year-end close's copy of .MDF files (sp_attach_db only opens or creates the catalog).
+' parameters, RETURN. sp_attach_db takes the named data file as the catalog and sp_detach_db closes one (master.sqlite's
+' sysdatabases keeps both), so the year-end close copies a catalog's file and attaches the copy under the new name.
 ' Usage: mono SqlServer.exe [--port 1433] --password <sa> [--data <folder>] [--schema <folder>] [--create <Catalog>]
 Imports System.Globalization
 Imports System.Net
@@ -72,6 +73,7 @@ Public Module Server
         SyncLock Candado
             Dim archivo = Archivo_(catalogo)
             If File.Exists(archivo) Then Return archivo
+            If archivo = "" Then Throw New SqlError(4060, "Cannot open database """ & catalogo & """ requested by the login. The login failed.")
             Dim guion = If(Directory.Exists(Guiones), Directory.GetFiles(Guiones, "*.sql").FirstOrDefault(
                 Function(g) Path.GetFileNameWithoutExtension(g).Equals(catalogo.Split("_"c)(0), StringComparison.OrdinalIgnoreCase)), Nothing)
             If guion Is Nothing AndAlso Not catalogo.Equals("master", StringComparison.OrdinalIgnoreCase) Then
@@ -92,9 +94,33 @@ Public Module Server
         End SyncLock
     End Function
 
+    ' The catalog's file: the one sp_attach_db named ("" once detached, as in master..sysdatabases), else <data>/<Catalog>.sqlite.
     Public Function Archivo_(catalogo As String) As String
+        If Not catalogo.Equals("master", StringComparison.OrdinalIgnoreCase) Then
+            Dim adjunto = Registro("SELECT IFNULL(filename, '') FROM sysdatabases WHERE name = @n", catalogo, Nothing)
+            If adjunto IsNot Nothing Then Return CStr(adjunto)
+        End If
         Dim existente = Directory.GetFiles(Datos, "*.sqlite").FirstOrDefault(Function(f) Path.GetFileNameWithoutExtension(f).Equals(catalogo, StringComparison.OrdinalIgnoreCase))
         Return If(existente, Path.Combine(Datos, catalogo & ".sqlite"))
+    End Function
+
+    ' master's sysdatabases (name, filename): catalogs attached from a named file, or detached (filename NULL).
+    Public Function Registro(sql As String, nombre As String, archivo As String) As Object
+        SyncLock Candado
+            Using c As New SqliteConnection("Data Source=" & Path.Combine(Datos, "master.sqlite")), cmd As New SqliteCommand("PRAGMA busy_timeout = 10000; CREATE TABLE IF NOT EXISTS sysdatabases (name TEXT PRIMARY KEY COLLATE NOCASE, filename TEXT)", c)
+                c.Open()
+                cmd.ExecuteNonQuery() : cmd.CommandText = sql
+                cmd.Parameters.Add(New SqliteParameter("@n", nombre)) : cmd.Parameters.Add(New SqliteParameter("@f", archivo))
+                Return cmd.ExecuteScalar()
+            End Using
+        End SyncLock
+    End Function
+
+    ' A Windows file name as the program sends it: backslashes as "/", the file's name matched case-insensitively.
+    Public Function Fisico(ruta As String) As String
+        Dim f = Path.GetFullPath(ruta.Replace("\"c, "/"c)), carpeta = Path.GetDirectoryName(f)
+        If Not Directory.Exists(carpeta) Then Return Nothing
+        Return Directory.GetFiles(carpeta).FirstOrDefault(Function(x) Path.GetFileName(x).Equals(Path.GetFileName(f), StringComparison.OrdinalIgnoreCase))
     End Function
 
     ' Any value as a date (stored text in any literal form, or a DateTime).
@@ -372,9 +398,16 @@ Public Class Sesion
                     Throw New SqlError(15211, "Old (current) password incorrect for user. The password was not changed.")
                 End If
                 Server.Clave = CStr(args(1).Valor)
-            Case "sp_attach_db" : Asegurar(CStr(args(0).Valor))
-            Case "sp_detach_db"
+            Case "sp_attach_db"      ' the named data file becomes the catalog; a missing log file is made anew
+                Dim catalogo = CStr(args(0).Valor), archivo = If(args.Count > 1, Fisico(CStr(args(1).Valor)), Nothing)
+                If File.Exists(Archivo_(catalogo)) Then Throw New SqlError(1801, "Database '" & catalogo & "' already exists. Choose a different database name.")
+                If archivo Is Nothing Then Throw New SqlError(5120, "Unable to open the physical file """ & If(args.Count > 1, CStr(args(1).Valor), "") & """. Operating system error 2: ""2(The system cannot find the file specified.)"".")
+                If args.Count > 2 AndAlso Fisico(CStr(args(2).Valor)) Is Nothing Then File.WriteAllBytes(CStr(args(2).Valor).Replace("\"c, "/"c), {})
+                Registro("INSERT OR REPLACE INTO sysdatabases VALUES (@n, @f)", catalogo, archivo)
+            Case "sp_detach_db"      ' the catalog is closed and no longer known; its file stays for copying
                 If Not File.Exists(Archivo_(CStr(args(0).Valor))) Then Throw New SqlError(15010, "The database '" & CStr(args(0).Valor) & "' does not exist.")
+                SqliteConnection.ClearAllPools()
+                Registro("INSERT OR REPLACE INTO sysdatabases VALUES (@n, NULL)", CStr(args(0).Valor), Nothing)
             Case Else : Propio(nombre, args)
         End Select
     End Sub

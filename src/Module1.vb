@@ -128,7 +128,7 @@ Module Module1
 
 #Region "DID"
 
-    Public modNombreEmpresa As String
+    Public modNombreEmpresa As String = ""
 
 #End Region
 

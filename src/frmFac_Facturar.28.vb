@@ -601,7 +601,7 @@ Partial Public Class frmFac_Facturar
         Dim uriAddress As Uri
 
         ' create Uri object
-        uriAddress = New Uri("http://www.google.com/")
+        uriAddress = New Uri(My.Settings.UrlBuzonFiscal)
 
         ' create webrequest object
         objWebReq = System.Net.WebRequest.Create(uriAddress)

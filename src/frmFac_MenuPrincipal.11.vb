@@ -91,7 +91,9 @@ Partial Public Class frmFac_MenuPrincipal
 
         'Carpetas, versión de la base y parámetros
         Validar_CarpetaDocTrf()
+        Asignar_Rutas()
         If System.IO.File.Exists(Mid$(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt") = False Then Crear_SocMerc()
+        If modNombreEmpresa <> "" Then strNombreEmpresa = modNombreEmpresa : Asignar_NomEmpXml() : mNomEmpXml = strNomEmpXml.TrimEnd
         Verifica_FactDup()
         Verifica_Version()
         Carga_Combos()
@@ -109,6 +111,27 @@ Partial Public Class frmFac_MenuPrincipal
         sbaPrincipal.Panels(6).Text = modLicPc
         sbaPrincipal.Visible = True
         Timer2.Enabled = True
+    End Sub
+
+    ''' <summary>Folders of the electronic documents under SierraDocs, as frmFac_ManCancFac's Reasignar_PathPdf builds them.</summary>
+    Private Sub Asignar_Rutas()
+        Select Case modCnx
+            Case 0, 2
+                strPath = Mid(CurDir(), 1, 2) & "\SierraDocs\"
+            Case 1
+                strPath = "\\" & modNomSvrSql & "\c\SierraDocs\"
+        End Select
+        mPathDocTrf = strPath & "DocTrf\"
+        mPathCfd = strPath & "FE\Ventas\Cfd\" & modAno & "\"
+        mPathPdf = strPath & "FE\Ventas\Pdf\" & modAno & "\"
+        mPathImce = strPath & "FE\Imce\"
+        mPathCer = strPath & "FE\Cer\"
+        For Each strRuta As String In {mPathCfd, mPathPdf, mPathImce, mPathCer}
+            Try
+                System.IO.Directory.CreateDirectory(strRuta)
+            Catch ex As Exception
+            End Try
+        Next
     End Sub
 
     Private Function comparar(ByVal x As String, ByVal y As String) As Integer

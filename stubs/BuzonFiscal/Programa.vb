@@ -1,7 +1,7 @@
 ' Stand-in for the Buzón Fiscal stamping web service that src/Web References/BuzonFiscal (TimbradoCFDI.timbradoCFD)
 ' calls: an HttpListener on 127.0.0.1 (port from the command line, default 8085) that takes the SOAP request,
 ' stamps the CFDI in Documento/Archivo with the shared stamping stand-in (stubs/SF_ConectorWS) and answers the
-' TimbreFiscalDigital, or a SOAP fault with the refusal's status and message.
+' TimbreFiscalDigital, or a SOAP fault with the refusal's status and message; a GET answers 200.
 Imports SF_ConectorWSLocal
 
 Module Programa
@@ -14,6 +14,9 @@ Module Programa
         Console.WriteLine("Buzón Fiscal (stand-in) en " & oyente.Prefixes.First())
         Do
             Dim ctx = oyente.GetContext()
+            If ctx.Request.HttpMethod = "GET" Then ' the service's page, as the program's connection check asks it
+                ctx.Response.StatusCode = 200 : ctx.Response.Close() : Continue Do
+            End If
             Dim respuesta As String, codigo = 200
             Try
                 Dim peticion As New XmlDocument

@@ -28,7 +28,7 @@ Public Class FacturarTests
         Directory.CreateDirectory(Path.Combine(strCfdi, "..", "Reps"))
         File.WriteAllText(Path.Combine(strCfdi, "..", "Reps", "cyrCfdiHonS.rpt"), "")
         Environment.SetEnvironmentVariable("programfiles", CertificadoPrueba.Carpeta)
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy(Internet.Prefixes.First().Replace("+", "127.0.0.1"))
+        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = Internet.Prefixes.First().Replace("+", "127.0.0.1")
         ' The table the start's Verifica_Version adds to the catalog.
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM sys.objects WHERE name = 'OpeMovDsc') CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))")
         modMesOpe = "01" : modEdo = "CDMX" : modPai = "MEXICO" : mdecPorRetIsr = 10 : mdecPorRetIva = 0
@@ -49,7 +49,7 @@ Public Class FacturarTests
             If(strHijos = "", "", "<xsl:apply-templates select='*'/>") & "</xsl:template>"
     End Function
 
-    ''' <summary>The code asks a web page before stamping: a local listener, reached as the proxy, answers it.</summary>
+    ''' <summary>The code asks the stamping service's address before stamping: a local listener, set as that address, answers it.</summary>
     Private Shared ReadOnly Internet As Net.HttpListener = Escuchar()
     Private Shared Function Escuchar() As Net.HttpListener
         Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

@@ -113,7 +113,7 @@ Partial Public Class frmFac_MenuPrincipal
         Timer2.Enabled = True
     End Sub
 
-    ''' <summary>Folders of the electronic documents under SierraDocs, as frmFac_ManCancFac's Reasignar_PathPdf builds them.</summary>
+    ''' <summary>Folders of the electronic documents under SierraDocs, as frmFac_ManCancFac's Reasignar_PathPdf builds them; the QR bitmap in the BitMaps folder Validar_CarpetaDocTrf makes.</summary>
     Private Sub Asignar_Rutas()
         Select Case modCnx
             Case 0, 2
@@ -126,6 +126,7 @@ Partial Public Class frmFac_MenuPrincipal
         mPathPdf = strPath & "FE\Ventas\Pdf\" & modAno & "\"
         mPathImce = strPath & "FE\Imce\"
         mPathCer = strPath & "FE\Cer\"
+        modPathBmp = (strPath & "BitMaps\").Replace("\", IO.Path.DirectorySeparatorChar) ' the QR image is saved through GDI+, which takes the system's separator
         For Each strRuta As String In {mPathCfd, mPathPdf, mPathImce, mPathCer}
             Try
                 System.IO.Directory.CreateDirectory(strRuta)

@@ -21,7 +21,7 @@ Public Class CertificadoPrueba
     Private Shared Function Crear() As String
         Dim dir = Path.Combine(Path.GetTempPath(), "lorvato-csd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        For Each args In {"req -x509 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 30 -subj /CN=EMPRESA_PRUEBA/x500UniqueIdentifier=EKU9003173C9/serialNumber=EKU9003173C9",
+        For Each args In {"req -x509 -set_serial 0x3330303031303030303030353030303033343136 -newkey rsa:2048 -nodes -keyout k.pem -out c.pem -days 30 -subj /CN=EMPRESA_PRUEBA/x500UniqueIdentifier=EKU9003173C9/serialNumber=EKU9003173C9",
                           "x509 -in c.pem -outform DER -out csd.cer",
                           "pkcs8 -topk8 -in k.pem -outform DER -out csd.key -v2 des3 -passout pass:" & Password,
                           "pkcs12 -export -in c.pem -inkey k.pem -out csd.pfx -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 -passout pass:" & Password}

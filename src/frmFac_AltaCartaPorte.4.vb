@@ -7,7 +7,17 @@ Imports System.Data.sqlclient
 Partial Public Class frmFac_AltaCartaPorte
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>Mono gives every TextBox an edit menu of its own and shows it before the ContextMenuStrip the designer
+    ''' sets (the SAT and saved-record pickers); it is dropped where a strip is set, as .NET has none.</summary>
+    Private Sub Quitar_MenuEdicion(ByVal ctlPadre As Control)
+        For Each ctl As Control In ctlPadre.Controls
+            If TypeOf ctl Is TextBox AndAlso ctl.ContextMenuStrip IsNot Nothing Then ctl.ContextMenu = Nothing
+            Quitar_MenuEdicion(ctl)
+        Next
+    End Sub
+
     Private Sub frmFac_AltaCartaPorte_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Quitar_MenuEdicion(Me)
         If RevisarBDOpe() = False Then
             MsgBox("Error al crear las tablas adicionales para carta porte.")
             Close()

@@ -255,7 +255,8 @@ Public Class frmFac_CartaPorteData
     End Sub
 
     Private Sub DataGridView1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged
-        UpdateRowData()
+        ' Mono's grid drops its selection while the form is disposed; the pick the caller reads after Dispose stays.
+        If Not Disposing Then UpdateRowData()
     End Sub
 
     Private Sub UpdateRowData()

@@ -69,8 +69,8 @@ Public Class CartaPorteTests
         Using frm As New frmFac_CartaPorteData
             frm.Show()
             frm.DataGridView1.Rows(0).Selected = True
-            Assert.StartsWith("50132,", mRowData)
         End Using
+        Assert.StartsWith("50132,", mRowData) ' read by the caller after the picker is disposed
     End Sub
 
     <Fact>

@@ -64,30 +64,40 @@ Friend Module BaseDatosPrueba
 End Module
 
 ''' <summary>
-''' Runs an action that may show message boxes: each one is answered as it appears (its strBoton button
-''' clicked when it has one, else closed), and its text is returned, so a test reads what the program told the user.
+''' Runs an action while atender is handed each visible form whenever the UI thread waits for input (Application.Idle:
+''' under Mono it is raised in a dialog's modal loop once the dialog is mapped and active, never while it is being shown).
+''' One handler is not re-entered; a nested call's handler answers the dialogs the outer one's work opens.
 ''' </summary>
 Friend Module MensajesPrueba
-    Friend Function Responder(ByVal accion As Action, Optional ByVal strBoton As String = Nothing) As List(Of String)
-        Dim lstTextos As New List(Of String)
-        Dim tmr As New Timer With {.Interval = 50}
-        Dim vistos As New HashSet(Of Form)
-        ' A box is answered once it is on screen (until then a click does nothing), and read only once.
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
-                                         If vistos.Add(frm) Then lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
-                                         Dim btn = frm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = strBoton)
-                                         If btn Is Nothing Then frm.Close() Else btn.PerformClick()
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
+    Friend Sub Atender(ByVal accion As Action, ByVal atender As Action(Of Form))
+        Dim bolDentro = False
+        Dim hnd As EventHandler = Sub()
+                                      If bolDentro Then Return
+                                      bolDentro = True
+                                      Try
+                                          Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList().ForEach(atender)
+                                      Finally
+                                          bolDentro = False
+                                      End Try
+                                  End Sub
+        AddHandler Application.Idle, hnd
         Try
             accion()
         Finally
-            tmr.Stop()
+            RemoveHandler Application.Idle, hnd
         End Try
+    End Sub
+
+    ''' <summary>Runs an action that may show message boxes: each one is answered (its strBoton button clicked when it has one,
+    ''' else closed) and its text returned once, so a test reads what the program told the user.</summary>
+    Friend Function Responder(ByVal accion As Action, Optional ByVal strBoton As String = Nothing) As List(Of String)
+        Dim lstTextos As New List(Of String), vistos As New HashSet(Of Form)
+        Atender(accion, Sub(frm)
+                            If frm.GetType().Name <> "MessageBoxForm" Then Return
+                            If vistos.Add(frm) Then lstTextos.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frm)))
+                            Dim btn = frm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = strBoton)
+                            If btn Is Nothing Then frm.Close() Else btn.PerformClick()
+                        End Sub)
         Return lstTextos
     End Function
 End Module

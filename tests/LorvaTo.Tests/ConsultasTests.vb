@@ -18,19 +18,11 @@ Public Class ConsultasTests
     ''' <summary>Runs an action that opens frmFac_ImpReportes; the report shown is taken and the window closed.</summary>
     Friend Shared Function Reporte(ByVal accion As Action) As ReportDocument
         Dim rpt As ReportDocument = Nothing
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm In Application.OpenForms.OfType(Of frmFac_ImpReportes).ToList()
-                                     rpt = CType(frm.CrystalReportViewer1.ReportSource, ReportDocument)
-                                     frm.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            accion()
-        Finally
-            tmr.Stop()
-        End Try
+        Atender(accion, Sub(frm)
+                            If TypeOf frm IsNot frmFac_ImpReportes Then Return
+                            rpt = CType(CType(frm, frmFac_ImpReportes).CrystalReportViewer1.ReportSource, ReportDocument)
+                            frm.Close()
+                        End Sub)
         Return rpt
     End Function
 

@@ -56,21 +56,15 @@ Public Class LookupDbTests
         Clientes()
         modStaRep = 1
         Dim datRep As DataTable = Nothing
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frmRep = Application.OpenForms.OfType(Of frmFac_ImpReportes).FirstOrDefault()
-                                 If frmRep Is Nothing Then Exit Sub
-                                 datRep = CType(Rejilla(frmRep.CrystalReportViewer1).DataSource, DataTable)
-                                 frmRep.Close()
-                             End Sub
         Try
             Using frm As New frmFac_ConsultaClientes
                 frm.Show()
-                tmr.Start()
-                Assert.Empty(Responder(Sub() frm.ImprimirToolStripButton.PerformClick()))
+                Atender(Sub() Assert.Empty(Responder(Sub() frm.ImprimirToolStripButton.PerformClick())),
+                        Sub(f)
+                            If TypeOf f Is frmFac_ImpReportes Then datRep = CType(Rejilla(CType(f, frmFac_ImpReportes).CrystalReportViewer1).DataSource, DataTable) : f.Close()
+                        End Sub)
             End Using
         Finally
-            tmr.Stop()
             modStaRep = 0
         End Try
         Dim lstTabla = Ejecutar(modstrcnnBDOpe, "SELECT OpeCli_Cve FROM OpeCli ORDER BY OpeCli_Cve").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim)

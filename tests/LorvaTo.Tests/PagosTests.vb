@@ -52,14 +52,9 @@ Public Class PagosTests
 
     ''' <summary>Runs a print job answering its messages; the report window (frmFac_ImpReportes) is closed as it opens.</summary>
     Private Shared Function Imprimir(ByVal accion As Action) As List(Of String)
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub() Application.OpenForms.OfType(Of frmFac_ImpReportes).ToList().ForEach(Sub(f) f.Close())
-        tmr.Start()
-        Try
-            Return Responder(accion)
-        Finally
-            tmr.Stop()
-        End Try
+        Dim lstTextos As List(Of String) = Nothing
+        Atender(Sub() lstTextos = Responder(accion), Sub(f) If TypeOf f Is frmFac_ImpReportes Then f.Close())
+        Return lstTextos
     End Function
 
     ''' <summary>A local HTTP proxy that answers every request with 200, so that IsConnectionAvailable finds the internet.</summary>

@@ -44,21 +44,13 @@ Public Class RetailTests
         Return Responder(Sub() GetType(frmFac_FacturarRetail).GetMethod("txtUpc_KeyDown", Privado).Invoke(frm, {frm.txtUpc, New KeyEventArgs(Keys.Return)}))
     End Function
 
-    ''' <summary>Runs an action while a timer hands each form that opens to atender (closing the ones it leaves open).</summary>
+    ''' <summary>Runs an action handing each modal form that opens to atender (closing the ones it leaves open).</summary>
     Private Shared Sub Atender(ByVal accion As Action, ByVal atender As Action(Of Form), ByVal principal As Form)
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x IsNot principal AndAlso x.Modal).ToList()
-                                     atender(f)
-                                     If f.Visible Then f.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            accion()
-        Finally
-            tmr.Stop()
-        End Try
+        MensajesPrueba.Atender(accion, Sub(f)
+                                           If f Is principal OrElse Not f.Modal Then Return
+                                           atender(f)
+                                           If f.Visible Then f.Close()
+                                       End Sub)
     End Sub
 
     ' Two scanned items, 100 + 50 plus 16% VAT (the retail unit carries it: 116 + 58 = 174), paid 100 cash

@@ -67,6 +67,8 @@ End Module
 ''' Runs an action while atender is handed each visible form whenever the UI thread waits for input (Application.Idle:
 ''' under Mono it is raised in a dialog's modal loop once the dialog is mapped and active, never while it is being shown).
 ''' One handler is not re-entered; a nested call's handler answers the dialogs the outer one's work opens.
+''' A quit message Mono leaves in the queue (seen after a form was closed and disposed while it was being shown) would
+''' end the next dialog's modal loop before it is answered: DoEvents takes it out first.
 ''' </summary>
 Friend Module MensajesPrueba
     Friend Sub Atender(ByVal accion As Action, ByVal atender As Action(Of Form))
@@ -80,6 +82,7 @@ Friend Module MensajesPrueba
                                           bolDentro = False
                                       End Try
                                   End Sub
+        Application.DoEvents()
         AddHandler Application.Idle, hnd
         Try
             accion()

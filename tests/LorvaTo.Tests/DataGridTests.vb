@@ -19,6 +19,7 @@ Public Class DataGridTests
     <Fact>
     Public Sub SinRenglonesElRenglonActualEsMenosUno()
         ' Load filters the purchases; with none, CurrentRowIndex is -1 and the grid is not positioned.
+        modRep = 0 : modTip = 0 ' as frmFac_AltaSeries sets them (Load selects type modTip)
         Using frm As New frmFac_ConsultarFacComp
             Assert.Empty(Responder(Sub() frm.Show()))
             Assert.Equal(0, CType(frm.grdDoc.DataSource, DataView).Count)

@@ -25,7 +25,7 @@ Partial Class frmFac_CatSat
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFac_CatSat))
         Me.imlToolBar = New System.Windows.Forms.ImageList(Me.components)
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.Cve = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.Des1 = New LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -244,7 +244,7 @@ Partial Class frmFac_CatSat
 
     End Sub
     Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents Label2 As System.Windows.Forms.Label

@@ -60,6 +60,16 @@ Public Class clase_DataGrid
         If Not SinRenglones() Then MyBase.OnEnter(e)
     End Sub
 
+    ''' <summary>
+    ''' Un clic en un renglon lo hace el actual. La de Mono deja de mover su celda actual si moverla fallo una vez
+    ''' (al agregar renglones a su lista vacia ya enlazada aun no tiene el renglon nuevo): se mueve la posicion.
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        Dim hti = HitTest(e.X, e.Y)
+        MyBase.OnMouseDown(e)
+        If (hti.Type = HitTestType.Cell OrElse hti.Type = HitTestType.RowHeader) AndAlso CurrentCell.RowNumber <> hti.Row Then CurrentRowIndex = hti.Row
+    End Sub
+
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If SinRenglones() Then Return False
         Return MyBase.ProcessDialogKey(keyData)

@@ -102,4 +102,19 @@ Public Class CartaPorteTests
         End Using
         Assert.Equal({"NLE", "Nuevo León"}, {mCve, mDes})
     End Sub
+
+    <Fact>
+    Public Sub ClickedRowOfSatCatalogueIsInserted()
+        Preparar()
+        mTip = 18
+        Using frm As New frmFac_CatSat
+            frm.Show()
+            ' The rows come from TxtSat\c_Estado.csv into the table already bound; a click on the third row picks it.
+            Dim rc = frm.grdCdx.GetCellBounds(2, 0)
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCdx, {New MouseEventArgs(MouseButtons.Left, 1, rc.X + 5, rc.Y + 5, 0)})
+            Clic(frm.grdCdx)
+            frm.InsertarToolStripButton.PerformClick()
+        End Using
+        Assert.Equal({"BCS", "Baja California Sur"}, {mCve, mDes})
+    End Sub
 End Class

@@ -61,8 +61,8 @@ Public Class clase_DataGrid
     End Sub
 
     ''' <summary>
-    ''' Un clic en un renglon lo hace el actual. La de Mono deja de mover su celda actual si moverla fallo una vez
-    ''' (al agregar renglones a su lista vacia ya enlazada aun no tiene el renglon nuevo): se mueve la posicion.
+    ''' Un clic en un renglon lo hace el actual. La de Mono deja de mover su celda actual en cuanto moverla falla una
+    ''' vez (al agregar el primer renglon a su lista vacia ya enlazada aun no lo tiene): se mueve entonces la posicion.
     ''' </summary>
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         Dim hti = HitTest(e.X, e.Y)

@@ -189,7 +189,7 @@ Partial Public Class frmFac_RecElePago
         xmlAttrCollection = CFDICompleto.GetElementsByTagName("Comprobante", "http://www.sat.gob.mx/cfd/4").Item(0).Attributes
         Dim certFromB64 As X509Certificate2
         Try
-            certFromB64 = New X509Certificate2(Convert.FromBase64String(xmlAttrCollection.Item("Certificado").Value))
+            certFromB64 = New X509Certificate2(Convert.FromBase64String(xmlAttrCollection("Certificado").Value))
         Catch ex As Exception
             Return False
         End Try
@@ -207,7 +207,7 @@ Partial Public Class frmFac_RecElePago
                 hexSerial += serial(i)
             End If
         Next
-        If hexSerial = xmlAttrCollection.Item("NoCertificado").Value Then
+        If hexSerial = xmlAttrCollection("NoCertificado").Value Then
         Else
             Validado = False
         End If

@@ -139,7 +139,8 @@ Public Class PagosTests
         mPathCfdRe = IO.Path.Combine(IO.Path.GetTempPath(), "pag" & Guid.NewGuid.ToString("N")) & "/" : mPathPdfRe = mPathCfdRe
         IO.Directory.CreateDirectory(mPathCfdRe)
         mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
-        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000"
+        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1"
+        Environment.SetEnvironmentVariable("programfiles", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
         Dim prx = Net.WebRequest.DefaultWebProxy, lsn = Internet()
         Try
             Using frm = Capturar("204", "300")
@@ -149,7 +150,9 @@ Public Class PagosTests
         Finally
             lsn.Stop() : Net.WebRequest.DefaultWebProxy = prx
         End Try
-        Dim xml = XDocument.Load(mPathCfdRe & "CFDINoTimbrado.xml")
+        ' Stamped and kept under its folio (the working files are cleared for the next receipt).
+        Dim xml = XDocument.Load(IO.Directory.GetFiles(mPathCfdRe, "P*.xml").Single())
+        Assert.Single(xml.Descendants(XName.Get("TimbreFiscalDigital", "http://www.sat.gob.mx/TimbreFiscalDigital")))
         Assert.Equal("P", xml.Root.Attribute("TipoDeComprobante").Value)
         Dim doc = xml.Descendants(XName.Get("DoctoRelacionado", "http://www.sat.gob.mx/Pagos20")).Single()
         Assert.Equal({"00000204", "2", "660.00", "300.00", "360.00"}, {"Folio", "NumParcialidad", "ImpSaldoAnt", "ImpPagado", "ImpSaldoInsoluto"}.Select(Function(a) doc.Attribute(a).Value))

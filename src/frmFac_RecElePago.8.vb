@@ -176,6 +176,7 @@ Partial Public Class frmFac_RecElePago
                 drwCdx("aPagOri") = decPagOri
                 drwCdx("aPagMon") = strPagMon
                 drwCdx("aAplIva") = decAplIva
+                drwCdx.EndEdit()
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)

@@ -96,6 +96,7 @@ Public Class PagosTests
             Assert.Equal("2", frm.txtPar.Text)
             frm.txtPago.Text = "300" : Tecla(frm.txtPago)
             Assert.Equal(1, Pagos(frm).Count)
+            Assert.Equal(1, frm.grdCdx.VisibleRowCount) ' the payment row is committed, so the grid shows it
             Assert.Equal(2, CInt(Pagos(frm)(0)("aNumPar")))
             Assert.Equal(300D, CDec(Pagos(frm)(0)("aCdxPag")))
             Assert.Equal(41.38D, CDec(Pagos(frm)(0)("aAplIva")))

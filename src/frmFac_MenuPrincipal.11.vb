@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 
 Partial Public Class frmFac_MenuPrincipal
     Inherits System.Windows.Forms.Form
@@ -124,10 +124,12 @@ Partial Public Class frmFac_MenuPrincipal
         mPathDocTrf = strPath & "DocTrf\"
         mPathCfd = strPath & "FE\Ventas\Cfd\" & modAno & "\"
         mPathPdf = strPath & "FE\Ventas\Pdf\" & modAno & "\"
+        mPathCfdRe = strPath & "FE\Ventas\CfdRe\" & modAno & "\"
+        mPathPdfRe = strPath & "FE\Ventas\PdfRe\" & modAno & "\"
         mPathImce = strPath & "FE\Imce\"
         mPathCer = strPath & "FE\Cer\"
         modPathBmp = (strPath & "BitMaps\").Replace("\", IO.Path.DirectorySeparatorChar) ' the QR image is saved through GDI+, which takes the system's separator
-        For Each strRuta As String In {mPathCfd, mPathPdf, mPathImce, mPathCer}
+        For Each strRuta As String In {mPathCfd, mPathPdf, mPathCfdRe, mPathPdfRe, mPathImce, mPathCer, mPathDocTrf & "Receptor"}
             Try
                 System.IO.Directory.CreateDirectory(strRuta)
             Catch ex As Exception

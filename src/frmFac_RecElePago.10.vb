@@ -388,7 +388,7 @@ Partial Public Class frmFac_RecElePago
         ' Initialize the return value to False.
         Dim returnValue As Boolean = False
         ' Declare the URL to use.
-        Dim url As New System.Uri("http://www.google.com/")
+        Dim url As New System.Uri(My.Settings.UrlBuzonFiscal)
         ' Declare and set the WebRequest.
         Dim request As System.Net.WebRequest
         request = System.Net.WebRequest.Create(url)

@@ -285,8 +285,8 @@ Partial Public Class frmFac_RecElePago
         strMsgTim = ""
         strMsgError = ""
 
+        bolTimbrar = False
         If IsConnectionAvailable() Then
-            bolTimbrar = False
 
             ' Order: build the XML, remove blanks, sign, then validate. Stamping is attempted only
             ' when signing set okValida and validation passed.

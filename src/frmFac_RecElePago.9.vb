@@ -58,7 +58,7 @@ Partial Public Class frmFac_RecElePago
             ' later uses this declared encoding for the file.
             foja.WriteProcessingInstruction("xml", "version='1.0' encoding='UTF-8'")
             foja.WriteStartElement(cfdi, "Comprobante", cfdi_url)
-            foja.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.sat.gob.mx/cfd/4 http://www.sat.gob.mx/sitio_internet/cfd/4/cfdv40.xsd")
+            foja.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.sat.gob.mx/cfd/4 http://www.sat.gob.mx/sitio_internet/cfd/4/cfdv40.xsd http://www.sat.gob.mx/Pagos20 http://www.sat.gob.mx/sitio_internet/cfd/Pagos/Pagos20.xsd")
             foja.WriteAttributeString("Version", "4.0")
             foja.WriteAttributeString("Fecha", mFeFecDoc)
             foja.WriteAttributeString("Folio", intFolio)

@@ -57,7 +57,7 @@ Public Class PagosTests
         Return lstTextos
     End Function
 
-    ''' <summary>A local HTTP proxy that answers every request with 200, so that IsConnectionAvailable finds the internet.</summary>
+    ''' <summary>A local HTTP server, set as the stamping service's address, that answers every request with 200, so that IsConnectionAvailable finds the service.</summary>
     Private Shared Function Internet() As Net.Sockets.TcpListener
         Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         lsn.Start()
@@ -74,7 +74,7 @@ Public Class PagosTests
                                            End Try
                                        End Sub) With {.IsBackground = True}
         th.Start()
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(lsn.LocalEndpoint, Net.IPEndPoint).Port & "/")
+        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = "http://127.0.0.1:" & CType(lsn.LocalEndpoint, Net.IPEndPoint).Port & "/"
         Return lsn
     End Function
 
@@ -137,14 +137,14 @@ Public Class PagosTests
         mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
         mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1"
         Environment.SetEnvironmentVariable("programfiles", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
-        Dim prx = Net.WebRequest.DefaultWebProxy, lsn = Internet()
+        Dim lsn = Internet()
         Try
             Using frm = Capturar("204", "300")
                 frm.txtPago.Text = "300" : Tecla(frm.txtPago)
                 Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
             End Using
         Finally
-            lsn.Stop() : Net.WebRequest.DefaultWebProxy = prx
+            lsn.Stop()
         End Try
         ' Stamped and kept under its folio (the working files are cleared for the next receipt).
         Dim xml = XDocument.Load(IO.Directory.GetFiles(mPathCfdRe, "P*.xml").Single())

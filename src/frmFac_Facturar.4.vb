@@ -271,7 +271,7 @@ Partial Public Class frmFac_Facturar
 
     Private Sub txtNotVta_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtNotVta.TextChanged
         If bLoad = False Then
-            If Len(txtNotVta.Text) = txtNotVta.MaxLength Then
+            If Len(txtNotVta.Text) = modintDigFac Then
                 Proceso_NotaVta()
                 ' A sale note that is already invoiced is rejected and cleared. Otherwise it
                 ' is copied to txtHoj and locked.

@@ -22,6 +22,7 @@ Partial Public Class frmFac_Facturar
             ' aIns, aUco and aTiv have no fallback, so a null in any of them raises an exception
             ' out of the loop.
             strClaveIns = dr3.Item("aIns")
+            Leer_Ins()
             Try
                 lblIns.Text = dr3.Item("aTxt").Trim
             Catch ex As Exception

@@ -673,8 +673,9 @@ Partial Public Class frmFac_FacturarRetail
             decIva = decIva * decTca
         End If
 
+        ' The default table is written with bLoad set: its TextChanged would total the sale again and lose the change frmFac_ConPag left.
         If Len(Me.txtTabIva.Text.Trim) = 0 Then
-            Me.txtTabIva.Text = Mid(modVecFac, 2, 1)
+            bLoad = True : Me.txtTabIva.Text = Mid(modVecFac, 2, 1) : bLoad = False
         End If
 
         Generar_FolioDespuesDeTimbrar()

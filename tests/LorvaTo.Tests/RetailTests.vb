@@ -6,7 +6,7 @@ Public Class RetailTests
 
     ''' <summary>
     ''' The retail counter as the start leaves it: the issuer's data, public client 99999, agent 0000, VAT table 1 (16%), warehouse 001,
-    ''' no stock control (position 25), the note previewed (position 23), CFDI on (56, 64: Parámetros always saves
+    ''' VAT by the item's table (position 3), no stock control (position 25), the note previewed (position 23), CFDI on (56, 64: Parámetros always saves
     ''' them so); two products with their UPC. Also what
     ''' the installation and the main menu provide: the table Verifica_Version creates, the log folder, Nota.rpt.
     ''' </summary>
@@ -25,7 +25,7 @@ Public Class RetailTests
             Ejecutar(modstrcnnBDOpe, strSql)
         Next
         ' The menu's Leer_Parametros has read the same vector and the series.
-        modVecFac = "01" & StrDup(20, "0") & "1" & "0" & "1" & StrDup(30, "0") & "1" & StrDup(7, "0") & "1" & StrDup(186, "0") : mFeSer = "A"
+        modVecFac = "011" & StrDup(19, "0") & "1" & "0" & "1" & StrDup(30, "0") & "1" & StrDup(7, "0") & "1" & StrDup(186, "0") : mFeSer = "A"
         Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_CliPub = '99999', OpePrm_Per = @p0, OpePrm_CtaIvaF = '2080-001', OpePrm_CtaVta = '4010-001', OpePrm_VecFac = @p1 WHERE OpePrm_Cve = '0001'",
                  Today.Month.ToString, modVecFac)
         For Each strIns In {"100901|750100000001|CAFE|100", "100902|750100000002|AZUCAR|50"}

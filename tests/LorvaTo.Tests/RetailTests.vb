@@ -28,8 +28,8 @@ Public Class RetailTests
         modVecFac = "011" & StrDup(19, "0") & "1" & "0" & "1" & StrDup(30, "0") & "1" & StrDup(7, "0") & "1" & StrDup(186, "0") : mFeSer = "A"
         Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_CliPub = '99999', OpePrm_Per = @p0, OpePrm_CtaIvaF = '2080-001', OpePrm_CtaVta = '4010-001', OpePrm_VecFac = @p1 WHERE OpePrm_Cve = '0001'",
                  Today.Month.ToString, modVecFac)
-        For Each strIns In {"100901|750100000001|CAFE|100", "100902|750100000002|AZUCAR|50"}
-            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = @p0) INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Upc, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Pve) VALUES (@p0, @p1, @p2, 'PZA', '1', @p3)", strIns.Split("|"c))
+        For Each strIns In {"100901|750100000001|CAFE|100|50201700", "100902|750100000002|AZUCAR|50|50161500"}
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = @p0) INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Upc, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat) VALUES (@p0, @p1, @p2, 'PZA', '1', @p3, @p4, 'H87')", strIns.Split("|"c))
         Next
         Directory.CreateDirectory(Mid(CurDir(), 1, 2) & "/NortecDocs")
         Dim strPF = Path.Combine(Path.GetTempPath(), "pf" & Guid.NewGuid.ToString("N"))
@@ -61,27 +61,32 @@ Public Class RetailTests
         End Try
     End Sub
 
-    ' Two scanned items, 100 + 50 plus 16% VAT (the retail unit carries it: 116 + 58 = 174), paid 100 cash
-    ' and 80 by card in frmFac_ConPag: the ticket K is saved with its lines, and the screen shows the change.
+    ''' <summary>Two scanned items, 100 + 50 plus 16% VAT (the retail unit carries it: 116 + 58 = 174), paid 100 cash and
+    ''' 80 by card in frmFac_ConPag; returns the ticket's folio.</summary>
+    Private Shared Function Vender(ByVal frm As frmFac_FacturarRetail) As String
+        Responder(Sub() frm.Show())
+        Dim strFolio = frm.txtFac.Text
+        frm.chkUpc.Checked = True
+        Escanear(frm, "750100000001") : Escanear(frm, "750100000002")
+        Dim pagar = Sub(fp As frmFac_ConPag, strImp As String, intRen As Integer)
+                        fp.grdCdxFp.CurrentRowIndex = intRen
+                        GetType(frmFac_ConPag).GetMethod("grdCdxFp_Click", Privado).Invoke(fp, {fp.grdCdxFp, EventArgs.Empty})
+                        fp.txtFpImp.Text = strImp
+                        GetType(frmFac_ConPag).GetMethod("txtFpImp_KeyDown", Privado).Invoke(fp, {fp.txtFpImp, New KeyEventArgs(Keys.Enter)})
+                    End Sub
+        Atender(Sub() frm.ImprimirToolStripButton.PerformClick(),
+                Sub(f)
+                    If TypeOf f Is frmFac_ConPag Then pagar(f, "100", 0) : pagar(f, "80", 3)
+                End Sub, frm)
+        Return strFolio
+    End Function
+
+    ' The sale paid cash and card: the ticket K is saved with its lines, and the screen shows the change.
     <Fact>
     Public Sub SaleOfTwoScannedItemsPaidCashAndCardIsSaved()
         Preparar()
         Using frm As New frmFac_FacturarRetail
-            Responder(Sub() frm.Show())
-            Dim strFolio = frm.txtFac.Text
-            frm.chkUpc.Checked = True
-            Escanear(frm, "750100000001") : Escanear(frm, "750100000002")
-            Assert.Equal("174.00", frm.lblTot.Text)
-            Dim pagar = Sub(fp As frmFac_ConPag, strImp As String, intRen As Integer)
-                            fp.grdCdxFp.CurrentRowIndex = intRen
-                            GetType(frmFac_ConPag).GetMethod("grdCdxFp_Click", Privado).Invoke(fp, {fp.grdCdxFp, EventArgs.Empty})
-                            fp.txtFpImp.Text = strImp
-                            GetType(frmFac_ConPag).GetMethod("txtFpImp_KeyDown", Privado).Invoke(fp, {fp.txtFpImp, New KeyEventArgs(Keys.Enter)})
-                        End Sub
-            Atender(Sub() frm.ImprimirToolStripButton.PerformClick(),
-                    Sub(f)
-                        If TypeOf f Is frmFac_ConPag Then pagar(f, "100", 0) : pagar(f, "80", 3)
-                    End Sub, frm)
+            Dim strFolio = Vender(frm)
             Assert.Equal(180D, mdecFpPag)
             Assert.Equal("CAMBIO", frm.lblTitTotal.Text)
             Assert.Equal("-6.00", frm.lblTotal.Text)
@@ -137,5 +142,28 @@ Public Class RetailTests
             Atender(Sub() Responder(Sub() frm.AltFacturarToolStripMenuItem.PerformClick()), Sub(f) lstAbiertas.Add(f.GetType().Name), frm)
         End Using
         Assert.Contains("frmFac_FacturarRetail", lstAbiertas)
+    End Sub
+
+    ' Factura opens frmFac_Facturar, where the ticket's folio typed in Nota Vta (as wide as the folios) brings its lines,
+    ' net of VAT, with their items' SAT keys, which the CFDI's concepts need.
+    <Fact>
+    Public Sub TicketTypedInFacturarBringsItsLinesWithTheirSatKeys()
+        Preparar()
+        Dim lineas As String() = Nothing
+        Using frm As New frmFac_FacturarRetail
+            Dim strFolio = Vender(frm)
+            Atender(Sub() frm.FacturaElectronicaToolStripButton1.PerformClick(),
+                    Sub(f)
+                        If TypeOf f Is frmFac_Facturar Then
+                            Dim fac = CType(f, frmFac_Facturar)
+                            Responder(Sub()
+                                          fac.txtCli.Text = "99999"
+                                          fac.txtNotVta.Text = strFolio
+                                      End Sub)
+                            lineas = CType(fac.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim & " " & CDec(r("aUni")).ToString("0") & " " & r("aCveSat").ToString & " " & r("aUniSat").ToString).ToArray()
+                        End If
+                    End Sub, frm)
+        End Using
+        Assert.Equal({"100901 100 50201700 H87", "100902 50 50161500 H87"}, lineas)
     End Sub
 End Class

@@ -27,14 +27,10 @@ Partial Public Class CancelacionTests
     Public Sub CancellingAStampedInvoiceMarksItCancelledReversesItsReceivableAndWatermarksItsPdf()
         Conectar()
         Facturar("CANC-1", "00000125", Timbrar("125"))
-        ' The issued PDF, and the watermark image where the code looks for it (%programfiles%\Soluciones NORTE\Facturación\Logos).
+        ' The issued PDF; the watermark image is the one shipped where the code looks for it (%programfiles%\Soluciones NORTE\Facturación\Logos).
         Dim strDir = Path.Combine(Path.GetTempPath(), "canc" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(Path.Combine(strDir, "Soluciones NORTE", "Facturación", "Logos"))
-        Using bmp As New Drawing.Bitmap(300, 80), g = Drawing.Graphics.FromImage(bmp)
-            g.DrawString("CANCELADO", New Drawing.Font(Drawing.FontFamily.GenericSansSerif, 28), Drawing.Brushes.Red, 0, 0)
-            bmp.Save(Path.Combine(strDir, "Soluciones NORTE", "Facturación", "Logos", "Cancelado.png"), Drawing.Imaging.ImageFormat.Png)
-        End Using
-        Environment.SetEnvironmentVariable("programfiles", strDir)
+        Directory.CreateDirectory(strDir)
+        Environment.SetEnvironmentVariable("programfiles", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
         mPathPdf = strDir & "/"
         Using fs As New FileStream(mPathPdf & "A00000125 02-03-2026 CLIENTE UNO SA.pdf", FileMode.Create)
             Dim pdf As New iTextSharp.text.Document : iTextSharp.text.pdf.PdfWriter.GetInstance(pdf, fs) : pdf.Open() : pdf.Add(New iTextSharp.text.Paragraph("Factura 125")) : pdf.Close()

@@ -124,7 +124,7 @@ Partial Public Class frmFac_MenuPrincipal
         mPathDocTrf = strPath & "DocTrf\"
         mPathCfd = strPath & "FE\Ventas\Cfd\" & modAno & "\"
         mPathPdf = strPath & "FE\Ventas\Pdf\" & modAno & "\"
-        mPathCfdRe = strPath & "FE\Ventas\CfdRe\" & modAno & "\"
+        mPathCfdRe = (strPath & "FE\Ventas\CfdRe\" & modAno & "\").Replace("\", IO.Path.DirectorySeparatorChar) ' the receipt's QR image is saved through GDI+ too
         mPathPdfRe = strPath & "FE\Ventas\PdfRe\" & modAno & "\"
         mPathImce = strPath & "FE\Imce\"
         mPathCer = strPath & "FE\Cer\"

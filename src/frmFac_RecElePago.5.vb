@@ -226,7 +226,7 @@ Partial Public Class frmFac_RecElePago
 
             End Try
             Try
-                If File.Exists(modPathBmp & modQrCodeBmp) Then
+                If File.Exists(mPathCfdRe & "QRcfdi.jpg") Then
                     fs = New FileStream(mPathCfdRe & "QRcfdi.jpg", FileMode.Open)
                 Else
                     fs = New FileStream("C:\SierraDocs\Imag\sierra1x.png", FileMode.Open)

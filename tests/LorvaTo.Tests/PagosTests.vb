@@ -135,7 +135,7 @@ Public Class PagosTests
         mPathCfdRe = IO.Path.Combine(IO.Path.GetTempPath(), "pag" & Guid.NewGuid.ToString("N")) & "/" : mPathPdfRe = mPathCfdRe
         IO.Directory.CreateDirectory(mPathCfdRe)
         mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
-        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1"
+        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1" : Mid(modVecFac, 64, 1) = "1"
         Environment.SetEnvironmentVariable("programfiles", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
         Dim lsn = Internet()
         Try
@@ -153,5 +153,6 @@ Public Class PagosTests
         Dim doc = xml.Descendants(XName.Get("DoctoRelacionado", "http://www.sat.gob.mx/Pagos20")).Single()
         Assert.Equal({"00000204", "2", "660.00", "300.00", "360.00"}, {"Folio", "NumParcialidad", "ImpSaldoAnt", "ImpPagado", "ImpSaldoInsoluto"}.Select(Function(a) doc.Attribute(a).Value))
         Assert.Equal("41.379310", xml.Descendants(XName.Get("TrasladoDR", "http://www.sat.gob.mx/Pagos20")).Single().Attribute("ImporteDR").Value)
+        Assert.NotEmpty(CType(modDataView(0)("aJpg"), Byte())) ' the printed receipt carries its own QR image
     End Sub
 End Class

@@ -1,4 +1,4 @@
-﻿Imports System.Data.SqlClient
+Imports System.Data.SqlClient
 
 Partial Public Class frmFac_MenuPrincipal
     Inherits System.Windows.Forms.Form

@@ -4,7 +4,7 @@ Imports System.Reflection
 Public Class FacturarTests
     ' The company's seal, address and flags in OpePrm (Fact. Electrónica > Datos generales, Parámetros); a client, a
     ' warehouse, an agent, VAT tables 16% and 0% and two items in the catalogs; the module values the start sets
-    ' (mNomEmpXml, the issuer's name for the CFDI, is set by no code yet: the start's Asignar_NomEmpXml is never called).
+    ' (mNomEmpXml, the issuer's name for the CFDI, as the start's Asignar_NomEmpXml gives it from the company name).
     Private Shared Sub Configurar()
         Conectar()
         modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA" : modNombreEmpresa = "EMPRESA PRUEBA" : mNomEmpXml = modNombreEmpresa
@@ -29,7 +29,7 @@ Public Class FacturarTests
         Directory.CreateDirectory(Path.Combine(strCfdi, "..", "Reps"))
         File.WriteAllText(Path.Combine(strCfdi, "..", "Reps", "cyrCfdiHonS.rpt"), "")
         Environment.SetEnvironmentVariable("programfiles", CertificadoPrueba.Carpeta)
-        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = Internet.Prefixes.First().Replace("+", "127.0.0.1")
+        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = Servicio
         ' The table the start's Verifica_Version adds to the catalog.
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM sys.objects WHERE name = 'OpeMovDsc') CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))")
         modMesOpe = "01" : modEdo = "CDMX" : modPai = "MEXICO" : mdecPorRetIsr = 10 : mdecPorRetIva = 0
@@ -39,7 +39,7 @@ Public Class FacturarTests
     Private Const Xslt As String = "ProgramFiles/Sistemas SIERRA/Facturación/Cfdi40/cadenaoriginal_4_0.xslt"
 
     ''' <summary>The code asks the stamping service's address before stamping: a local listener, set as that address, answers it.</summary>
-    Private Shared ReadOnly Internet As Net.HttpListener = Escuchar()
+    Friend Shared ReadOnly Servicio As String = Escuchar().Prefixes.First().Replace("+", "127.0.0.1")
     Private Shared Function Escuchar() As Net.HttpListener
         Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         lsn.Start() : Dim intPuerto = CType(lsn.LocalEndpoint, Net.IPEndPoint).Port : lsn.Stop()

@@ -57,26 +57,6 @@ Public Class PagosTests
         Return lstTextos
     End Function
 
-    ''' <summary>A local HTTP server, set as the stamping service's address, that answers every request with 200, so that IsConnectionAvailable finds the service.</summary>
-    Private Shared Function Internet() As Net.Sockets.TcpListener
-        Dim lsn As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        lsn.Start()
-        Dim th As New Threading.Thread(Sub()
-                                           Try
-                                               While True
-                                                   Using cli = lsn.AcceptTcpClient(), st = cli.GetStream()
-                                                       st.Read(New Byte(8191) {}, 0, 8192)
-                                                       Dim bytRes = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 0" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-                                                       st.Write(bytRes, 0, bytRes.Length)
-                                                   End Using
-                                               End While
-                                           Catch ex As Net.Sockets.SocketException
-                                           End Try
-                                       End Sub) With {.IsBackground = True}
-        th.Start()
-        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = "http://127.0.0.1:" & CType(lsn.LocalEndpoint, Net.IPEndPoint).Port & "/"
-        Return lsn
-    End Function
 
     Private Shared Function Pagos(ByVal frm As frmFac_RecElePago) As DataView
         Return CType(frm.grdCdx.DataSource, DataView)
@@ -137,15 +117,11 @@ Public Class PagosTests
         mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
         mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1" : Mid(modVecFac, 64, 1) = "1"
         Environment.SetEnvironmentVariable("programfiles", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
-        Dim lsn = Internet()
-        Try
-            Using frm = Capturar("204", "300")
-                frm.txtPago.Text = "300" : Tecla(frm.txtPago)
-                Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
-            End Using
-        Finally
-            lsn.Stop()
-        End Try
+        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = FacturarTests.Servicio
+        Using frm = Capturar("204", "300")
+            frm.txtPago.Text = "300" : Tecla(frm.txtPago)
+            Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
+        End Using
         ' Stamped and kept under its folio (the working files are cleared for the next receipt).
         Dim xml = XDocument.Load(IO.Directory.GetFiles(mPathCfdRe, "P*.xml").Single())
         Assert.Single(xml.Descendants(XName.Get("TimbreFiscalDigital", "http://www.sat.gob.mx/TimbreFiscalDigital")))

@@ -144,7 +144,8 @@ Public Class frmFac_CompAnual
                 ' Progress is reported before the year is calculated, so the bar shows the year in
                 ' progress. The value 1 to 5 is a year count, not a percentage.
                 Bw1.ReportProgress(intK)
-                Calcular_Saldos()
+                ' Calcular_Saldos moves the grid, so it runs on the window's thread.
+                Me.Invoke(New MethodInvoker(AddressOf Calcular_Saldos))
                 cnnBDOpeTot.Close()
                 cnnBDOpeTot.Dispose()
                 cnnBDOpeCdx5.Close()
@@ -153,10 +154,12 @@ Public Class frmFac_CompAnual
                 cnnBDOpeSum2.Dispose()
             End If
         Next intAno
-        If grdCdx.CurrentRowIndex <> -1 Then
-            grdCdx.CurrentRowIndex = 0
-            grdCdx.Select(grdCdx.CurrentRowIndex)
-        End If
+        Me.Invoke(Sub()
+                      If grdCdx.CurrentRowIndex <> -1 Then
+                          grdCdx.CurrentRowIndex = 0
+                          grdCdx.Select(grdCdx.CurrentRowIndex)
+                      End If
+                  End Sub)
     End Sub
 
     Private Sub Bw1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles Bw1.ProgressChanged
@@ -948,7 +951,7 @@ Fin:
             Parametros_ProgressBar()
             btnCancelar.Visible = True
             ' The group's item list is loaded on the UI thread before the worker starts.
-            ' Calcular_Saldos reads davAgr and dasAgr from inside the worker.
+            ' Calcular_Saldos reads davAgr and dasAgr when the worker calls it.
             Cargar_Agr()
             ' Both flags must be set before RunWorkerAsync. Otherwise ReportProgress and
             ' CancelAsync throw InvalidOperationException.

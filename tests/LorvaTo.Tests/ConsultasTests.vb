@@ -187,7 +187,7 @@ Public Class ConsultasTests
         End Using
     End Sub
 
-    <Fact(Skip:="Bw1_DoWork moves grdCdx on the worker thread: under Mono its painting deadlocks in X11 about one run in two; no wait on the test side helps")>
+    <Fact>
     Public Sub ComparativoAnualDelGrupoDeClientesPorAno()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '779') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('779', 'CONSULTA')")
         For Each strCli In {"00783", "00784"}

@@ -518,6 +518,7 @@ Partial Public Class frmFac_Facturar
             End If
         End If
         mBolSoloGrabar = True
+        Renombrar_XmlTimbrado()
         mTipoDeComprobante = mTipoDeComprobante & "            " & "Exportación " & "01"
         Dim X As New frmFac_ImpReportes
         X.ShowDialog()
@@ -539,8 +540,19 @@ Partial Public Class frmFac_Facturar
                                 "Correo electrónico no enviado...", _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Information)
+                strMensaje = "No se envió correo.  Error en internet - Fac."
+            ElseIf chkPdf.Checked And chkXml.Checked Then
+                strMensaje = "Documento PDF y XML enviado - Fac."
+            ElseIf chkPdf.Checked Then
+                strMensaje = "Documento PDF enviado - Fac."
+            Else
+                strMensaje = "Documento XML enviado  - Fac."
             End If
             frmEnviando.Hide()
+        ElseIf Len(strEmail.Trim) > 0 Then
+            strMensaje = "No solicitó enviar correo."
+        Else
+            strMensaje = "Sin correo electrónico."
         End If
 
         modMensaje = strMsgAnt
@@ -558,6 +570,7 @@ Partial Public Class frmFac_Facturar
             End If
             frmEnviando.Hide()
         End If
+        Grabar_Mail()
 
 
         Finalizar_grabar()

@@ -493,23 +493,7 @@ Partial Public Class frmFac_Facturar
             mUuidRel = ""
         End If
 
-        If Mid(modVecFac, 96, 1) = "1" Then
-            ' The file name below uses mCli, so Asignar_mCli must run first.
-            Call Asignar_mCli()
-            strDocXmlAnt = mPathCfd & "CFDITimbrado.xml"
-            strDocXml = mPathCfd & mFeSer & mFac & " " & mFec & " " & mCli & ".xml"
-            Try
-                ' If the target name already exists or the stamped file is missing, the error is
-                ' ignored and the file keeps its generic name.
-                Rename(strDocXmlAnt, strDocXml)
-            Catch ex As Exception
-            End Try
-            Try
-                ' This removes any leftover unstamped file. A missing file is ignored.
-                Kill(mPathCfd & "CFDINoTimbrado.xml")
-            Catch ex As Exception
-            End Try
-        End If
+        Call Renombrar_XmlTimbrado()
 
         '-*-*Carta Porte
         If cmbTipoFac.SelectedIndex = 6 Then
@@ -1125,6 +1109,30 @@ Partial Public Class frmFac_Facturar
         txtCli.Focus()
         Cursor.Current = Cursors.Default
 
+    End Sub
+
+    ''' <summary>
+    ''' Gives the stamped XML its own name (strDocXml) and removes the unstamped one. Imprimir and
+    ''' Guardar call it before the report, so the mail attaches this invoice's XML.
+    ''' </summary>
+    Private Sub Renombrar_XmlTimbrado()
+        If Mid(modVecFac, 96, 1) = "1" Then
+            ' The file name below uses mCli, so Asignar_mCli must run first.
+            Call Asignar_mCli()
+            strDocXmlAnt = mPathCfd & "CFDITimbrado.xml"
+            strDocXml = mPathCfd & mFeSer & mFac & " " & mFec & " " & mCli & ".xml"
+            Try
+                ' If the target name already exists or the stamped file is missing, the error is
+                ' ignored and the file keeps its generic name.
+                Rename(strDocXmlAnt, strDocXml)
+            Catch ex As Exception
+            End Try
+            Try
+                ' This removes any leftover unstamped file. A missing file is ignored.
+                Kill(mPathCfd & "CFDINoTimbrado.xml")
+            Catch ex As Exception
+            End Try
+        End If
     End Sub
 
 End Class

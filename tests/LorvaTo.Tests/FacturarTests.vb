@@ -93,7 +93,7 @@ Public Class FacturarTests
         frm.Close()
         Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
         Dim xmlCfdi As New Xml.XmlDocument
-        xmlCfdi.Load(mPathCfd & "CFDITimbrado.xml")
+        xmlCfdi.Load(Directory.GetFiles(mPathCfd, "* CLIENTE PRUEBA.xml").Single())
         Dim cmp = xmlCfdi.DocumentElement
         Dim strUuid = CType(xmlCfdi.GetElementsByTagName("tfd:TimbreFiscalDigital")(0), Xml.XmlElement).GetAttribute("UUID")
         Assert.Equal(36, strUuid.Length)

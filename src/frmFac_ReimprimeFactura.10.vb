@@ -234,7 +234,7 @@ Partial Public Class frmFac_ReimprimeFactura
                     strTabIva = davCdxIns.Item(intJ).Item("aTiv")
                     Call Leer_PorcIva()
 
-                    'Es una pedaleada, está regresando el % de IVA del documento, por el momento se quedó simple
+                    '% de IVA de la tabla del renglón (strTabIva), no el del documento
                     davCdxIns.Item(intJ).Item("aTasaOCuota") = "Tasa/Cuota:  " & Strings.Format(decPorcIva / 100, "0.000000").ToString()
                     davCdxIns.Item(intJ).Item("aImporte") = "Importe:  " & Strings.Format(davCdxIns.Item(intJ).Item("aIva"), "##0.00").ToString()
 

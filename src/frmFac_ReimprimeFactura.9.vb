@@ -582,7 +582,7 @@ Partial Public Class frmFac_ReimprimeFactura
         End Try
     End Sub
     ''' <summary>
-    ''' The rate key comes from txtTabIva.Text. If no row is found, decPorcIva stays 0 and
+    ''' The rate key comes from strTabIva. If no row is found, decPorcIva stays 0 and
     ''' bolExisteIva stays False.
     ''' </summary>
     Private Sub Leer_PorcIva()
@@ -591,7 +591,7 @@ Partial Public Class frmFac_ReimprimeFactura
             bolExisteIva = False
             strIva = "SELECT * " & _
                             "FROM OpeIva " & _
-                            "WHERE OpeIva_Clave = " & PreparaStr(txtTabIva.Text)
+                            "WHERE OpeIva_Clave = " & PreparaStr(strTabIva)
             cmdIva = New SqlClient.SqlCommand(strIva, cnnBDOpeIva)
             dapIva.SelectCommand = New SqlClient.SqlCommand(strIva, cnnBDOpeIva)
             darIva = cmdIva.ExecuteReader()

@@ -517,6 +517,7 @@ Partial Public Class frmFac_ConsultarFacturas
     End Sub
 
     Private Sub mnuConSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConSel.Click
+        modAc = 0
         Dim frm As New frmFac_ConsultaSelecciones
         frm.ShowDialog()
         frm.Dispose()

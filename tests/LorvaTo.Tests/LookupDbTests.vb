@@ -45,6 +45,31 @@ Public Class LookupDbTests
         Assert.Equal(New Date(2026, 4, 2), modFechaPed)
     End Sub
 
+    <Fact>
+    Public Sub GroupLookupOfTheAccountingTableListsItsGroupsAndReturnsThePickedKey()
+        Conectar()
+        modStaRep = 0
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = '901') INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES ('901', 'SELECCION LOOKUP')")
+        For Each strGpo In {"902|GRUPO LOOKUP ALFA", "903|GRUPO LOOKUP BETA"}
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAcc WHERE OpeAcc_Clave = @p0) INSERT INTO OpeAcc (OpeAcc_Clave, OpeAcc_Desc) VALUES (@p0, @p1)", strGpo.Split("|"c))
+        Next
+        Dim strClaves As String = ""
+        Using frm As New frmFac_AltaTabRef
+            Responder(Sub() frm.Show())
+            ' Tabla para aplicación contable: right click on the group, Consultar grupos, Enter on the last row.
+            Atender(Sub() frm.mnuConSel.PerformClick(),
+                    Sub(f)
+                        If TypeOf f IsNot frmFac_ConsultaSelecciones Then Return
+                        Dim grdCat = CType(f, frmFac_ConsultaSelecciones).grdCat
+                        strClaves = String.Join(",", grdCat.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value).Trim))
+                        grdCat.CurrentCell = grdCat.Rows(grdCat.Rows.Count - 1).Cells(0)
+                        Tecla(grdCat, Keys.Return)
+                    End Sub)
+            Assert.Equal("903", frm.txtSel.Text)
+        End Using
+        Assert.Equal("902,903", strClaves)
+    End Sub
+
     ''' <summary>The viewer's page grid, which shows the data table of the report it holds.</summary>
     Private Shared Function Rejilla(ByVal ctl As Control) As DataGridView
         If TypeOf ctl Is DataGridView Then Return ctl

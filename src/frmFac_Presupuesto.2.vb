@@ -19,6 +19,9 @@ Partial Public Class frmFac_Presupuesto
             Next
         End If
         modMoneda = If(radP.Checked, "PESOS", "DOLARES")
+        Dim claImpTxt As New claseImporteAtexto With {.Clase_DblImporte = decTotTot, .Clase_StrMoneda = If(radP.Checked, "P", "D")}
+        claImpTxt.Clase_ConvierteImporteAtexto()
+        modImptxt = claImpTxt.Clase_StrImporte
         modDecIva = decTotIva
         modStaRei = "R"
         modRep = 24

@@ -757,7 +757,7 @@ CREATE TABLE OpePre (
     OpePre_Tca decimal(18,6) NULL,
     OpePre_Piv decimal(18,6) NULL,
     OpePre_Iva decimal(18,6) NULL,
-    OpePre_Mon char(3) NULL,
+    OpePre_Mon char(1) NULL,
     OpePre_Tiv char(2) NULL,
     OpePre_Sta char(1) NULL,
     OpePre_Hoj varchar(50) NULL,

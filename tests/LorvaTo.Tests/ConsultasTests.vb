@@ -92,6 +92,31 @@ Public Class ConsultasTests
     End Sub
 
     <Fact>
+    Public Sub PresupuestoEnPesosSeConsultaEnPesos()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00776') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES ('00776', 'CONSULTA 00776')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '76') INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por, OpeIva_Des) VALUES ('76', 16, 'IVA 16')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS776') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Pve) VALUES ('INS776', 'PRESUPUESTO', 50)")
+        Dim strPre As String
+        ' Altas > Presupuestar: client, VAT table, one item, Agregar, Grabar (pesos is the default).
+        Using frm As New frmFac_Presupuesto
+            frm.Show()
+            frm.txtCli.Text = "00776" : LookupDbTests.Tecla(frm.txtCli, Keys.Return)
+            frm.txtTabIva.Text = "76" : LookupDbTests.Tecla(frm.txtTabIva, Keys.Return)
+            frm.txtIns.Text = "INS776" : LookupDbTests.Tecla(frm.txtIns, Keys.Return)
+            frm.btnAgregar.PerformClick()
+            Assert.Empty(Responder(Sub() frm.btnGrabar.PerformClick()))
+            strPre = frm.lblPre.Text
+        End Using
+        mTipPre = 0 : modTip = 0 : modRep = 0 : modFac = 0 : modOpciones = StrDup(200, "1")
+        Using frm As New frmFac_ConsultarPresupuestos
+            Responder(Sub() frm.Show())
+            Responder(Sub() frm.txtFactura.Text = strPre)
+            Assert.Equal(1, CType(frm.grdDoc.DataSource, DataView).Count)
+            Assert.True(frm.radP.Checked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AuditoriaCxcListaLasFacturasACreditoSinDocumentoEnCxc()
         Documento("AUD-1", "F", "00775", "AUD00001", "20260508", 100, 32)
         Documento("AUD-2", "F", "00775", "AUD00002", "20260509", 40, 0)

@@ -63,7 +63,7 @@ Partial Class frmFac_AltaCiudades
         Me.txtCve.Location = New System.Drawing.Point(160, 40)
         Me.txtCve.Name = "txtCve"
         Me.txtCve.Size = New System.Drawing.Size(90, 20)
-        Me.txtCve.MaxLength = 5
+        Me.txtCve.MaxLength = 3
         Me.txtCve.TabIndex = 0
         Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 71)

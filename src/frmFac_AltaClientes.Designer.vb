@@ -215,7 +215,7 @@ Partial Class frmFac_AltaClientes
         Me.txtCiu.Location = New System.Drawing.Point(160, 264)
         Me.txtCiu.Name = "txtCiu"
         Me.txtCiu.Size = New System.Drawing.Size(60, 20)
-        Me.txtCiu.MaxLength = 5
+        Me.txtCiu.MaxLength = 3
         Me.txtCiu.TabIndex = 8
         Me.Label10.AutoSize = True
         Me.Label10.Location = New System.Drawing.Point(12, 295)

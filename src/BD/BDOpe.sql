@@ -100,7 +100,7 @@ GO
 --    90  OpePrm_Num                varchar(40)    OpePrm.Num
 --    91  OpePrm_Cp                 varchar(50)    OpePrm.Cod_Pos
 --    92  OpePrm_Mun                varchar(100)   OpePrm.mun
---    93  OpePrm_CveCiu             char(5)        OpePrm.CveCiu
+--    93  OpePrm_CveCiu             char(3)        OpePrm.CveCiu
 --    94  OpePrm_SvrSmtp            varchar(100)   OpePrm.mSvrSmtp (name guessed)
 --    95  OpePrm_CveSmtp            varchar(100)   OpePrm.mCveSmtp (name guessed)
 --    96  OpePrm_SegSmtp            char(1)        OpePrm.mSegSmtp (name guessed)
@@ -120,7 +120,7 @@ GO
 --   110  OpePrm_DomExe             varchar(150)   OpePrm.mDomExe
 --   111  OpePrm_NumExe             varchar(40)    OpePrm.mNumExe
 --   112  OpePrm_ColExe             varchar(100)   OpePrm.mColExe
---   113  OpePrm_ExpEn              char(5)        OpePrm.mExpEn
+--   113  OpePrm_ExpEn              char(3)        OpePrm.mExpEn
 --   114  OpePrm_CpExe              varchar(50)    OpePrm.mCpExe
 --   115  OpePrm_MunExe             varchar(100)   OpePrm.mMunExe
 --   116  OpePrm_RegFis             int            GetInt32 OpePrm.mintRegFis
@@ -262,7 +262,7 @@ CREATE TABLE OpePrm (
     OpePrm_Num varchar(40) NULL,
     OpePrm_Cp varchar(50) NULL,
     OpePrm_Mun varchar(100) NULL,
-    OpePrm_CveCiu char(5) NULL,
+    OpePrm_CveCiu char(3) NULL,
     OpePrm_SvrSmtp varchar(100) NULL,
     OpePrm_CveSmtp varchar(100) NULL,
     OpePrm_SegSmtp char(1) NULL,
@@ -282,7 +282,7 @@ CREATE TABLE OpePrm (
     OpePrm_DomExe varchar(150) NULL,
     OpePrm_NumExe varchar(40) NULL,
     OpePrm_ColExe varchar(100) NULL,
-    OpePrm_ExpEn char(5) NULL,
+    OpePrm_ExpEn char(3) NULL,
     OpePrm_CpExe varchar(50) NULL,
     OpePrm_MunExe varchar(100) NULL,
     OpePrm_RegFis int NULL,
@@ -365,7 +365,7 @@ CREATE TABLE OpeFeFol (
 GO
 -- Cities: GetString(1) city, (2) state, (3) country.
 CREATE TABLE OpeCiu (
-    OpeCiu_Cve char(5) NOT NULL,
+    OpeCiu_Cve char(3) NOT NULL,
     OpeCiu_Ciu varchar(100) NULL,
     OpeCiu_Edo varchar(100) NULL,
     OpeCiu_Pai varchar(100) NULL,
@@ -535,7 +535,7 @@ CREATE TABLE OpeCli (
     OpeCli_Nom char(150) NULL,
     OpeCli_Dom varchar(150) NULL,
     OpeCli_Col varchar(100) NULL,
-    OpeCli_Ciu char(5) NULL,
+    OpeCli_Ciu char(3) NULL,
     OpeCli_Cp varchar(50) NULL,
     OpeCli_Tel varchar(50) NULL,
     OpeCli_Fax varchar(50) NULL,
@@ -580,7 +580,7 @@ CREATE TABLE OpePrv (
     OpePrv_Nom char(150) NULL,
     OpePrv_Dom varchar(150) NULL,
     OpePrv_Col varchar(100) NULL,
-    OpePrv_Ciu char(5) NULL,
+    OpePrv_Ciu char(3) NULL,
     OpePrv_Cp varchar(50) NULL,
     OpePrv_Tel varchar(50) NULL,
     OpePrv_Fax varchar(50) NULL,

@@ -19,8 +19,8 @@ Public Class RetailTests
                             "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '99999') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('99999', 'XAXX010101000', 'PUBLICO EN GENERAL')",
                             "IF NOT EXISTS (SELECT * FROM OpeAge WHERE OpeAge_Cve = '0000') INSERT INTO OpeAge (OpeAge_Cve, OpeAge_Nom) VALUES ('0000', 'MOSTRADOR')",
                             "IF NOT EXISTS (SELECT * FROM OpeIva WHERE OpeIva_Clave = '1') INSERT INTO OpeIva (OpeIva_Clave, OpeIva_Por, OpeIva_Des) VALUES ('1', 16, 'IVA 16')",
-                            "IF NOT EXISTS (SELECT * FROM OpeCiu WHERE OpeCiu_Cve = '00001') INSERT INTO OpeCiu VALUES ('00001', 'MONTERREY', 'NUEVO LEON', 'MEXICO')",
-                            "UPDATE OpePrm SET OpePrm_Rfc = 'EKU9003173C9', OpePrm_Dom = 'JUAREZ', OpePrm_Num = '1', OpePrm_Col = 'CENTRO', OpePrm_Ciu = 'MONTERREY', OpePrm_Cp = '64000', OpePrm_Mun = 'MONTERREY', OpePrm_CveCiu = '00001' WHERE OpePrm_Cve = '0001'",
+                            "IF NOT EXISTS (SELECT * FROM OpeCiu WHERE OpeCiu_Cve = '001') INSERT INTO OpeCiu VALUES ('001', 'MONTERREY', 'NUEVO LEON', 'MEXICO')",
+                            "UPDATE OpePrm SET OpePrm_Rfc = 'EKU9003173C9', OpePrm_Dom = 'JUAREZ', OpePrm_Num = '1', OpePrm_Col = 'CENTRO', OpePrm_Ciu = 'MONTERREY', OpePrm_Cp = '64000', OpePrm_Mun = 'MONTERREY', OpePrm_CveCiu = '001' WHERE OpePrm_Cve = '0001'",
                             "IF OBJECT_ID('OpeMovDsc') IS NULL CREATE TABLE OpeMovDsc (OpeMovDsc_Cve char(18), OpeMovDsc_Ins char(6), OpeMovDsc_PorDsc decimal (18, 4))"}
             Ejecutar(modstrcnnBDOpe, strSql)
         Next

@@ -62,8 +62,8 @@ Partial Class frmFac_AltaClientes
     Friend WithEvents txtDsc As System.Windows.Forms.TextBox
     Friend WithEvents txtDia As System.Windows.Forms.TextBox
     Friend WithEvents txtLim As System.Windows.Forms.TextBox
-    Friend WithEvents txtForPag As System.Windows.Forms.TextBox
-    Friend WithEvents txtMetPag As System.Windows.Forms.TextBox
+    Friend WithEvents txtForPag As ControlTextBoxEntero.clase_TextBoxEntero
+    Friend WithEvents txtMetPag As ControlTextBoxEntero.clase_TextBoxEntero
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -118,9 +118,9 @@ Partial Class frmFac_AltaClientes
         Me.Label22 = New System.Windows.Forms.Label()
         Me.txtLim = New System.Windows.Forms.TextBox()
         Me.Label23 = New System.Windows.Forms.Label()
-        Me.txtForPag = New System.Windows.Forms.TextBox()
+        Me.txtForPag = New ControlTextBoxEntero.clase_TextBoxEntero()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.txtMetPag = New System.Windows.Forms.TextBox()
+        Me.txtMetPag = New ControlTextBoxEntero.clase_TextBoxEntero()
         CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()

@@ -4,7 +4,7 @@
 ' Handles: PRELOGIN (no encryption), LOGIN7 with the sa password, SQL batches, RPC sp_executesql with
 ' parameters, ATTENTION; the T-SQL the program sends (see Translate.vb); USE, CREATE/DROP DATABASE,
 ' sp_attach_db/sp_detach_db, sp_password, DBCC (no-op), master..sysprocesses (empty); SQL Server error
-' numbers (208, 207, 2627, 102 ...). Catalogs named Lic* and the licence tables are refused always.
+' numbers (208, 207, 2627, 102 ...). The licence catalogs (BDAut, Lic*) and tables are refused always.
 ' Stored procedures: CREATE/DROP PROCEDURE (kept in the catalog's table TSPROC: name, parameter list,
 ' body), run by EXEC[UTE] name arg, ... / @p = arg and by RPC name, the body with its parameters bound to
 ' their declared types, DECLARE/SET/SELECT @v = ..., IF/ELSE; its statements answer with DONEINPROC.
@@ -69,7 +69,7 @@ Public Module Server
 
     ' The catalog's file, created from its script (the prefix before the first "_") when missing.
     Public Function Asegurar(catalogo As String) As String
-        If catalogo.StartsWith("Lic", StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(4060, "Cannot open database """ & catalogo & """ requested by the login. The login failed.")
+        If catalogo.StartsWith("Lic", StringComparison.OrdinalIgnoreCase) OrElse catalogo.Equals("BDAut", StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(4060, "Cannot open database """ & catalogo & """ requested by the login. The login failed.")
         SyncLock Candado
             Dim archivo = Archivo_(catalogo)
             If File.Exists(archivo) Then Return archivo

@@ -167,7 +167,7 @@ Partial Public Class frmFac_ManCancFac
     Friend WithEvents lblDom As System.Windows.Forms.Label
     Friend WithEvents lblCiu As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents Insumo As ControlTextBoxEntero.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Nombre As ControlTextBoxEntero.DataGridTextBoxColumnNoActiveCell
@@ -195,7 +195,7 @@ Partial Public Class frmFac_ManCancFac
     Friend WithEvents dtpFei As System.Windows.Forms.Label
     Friend WithEvents txtIva As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents grdDoc As System.Windows.Forms.DataGrid
+    Friend WithEvents grdDoc As clase_DataGrid
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtNombre As System.Windows.Forms.TextBox

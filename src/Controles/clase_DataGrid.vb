@@ -27,6 +27,8 @@ Public Class clase_DataGrid
     ''' <summary>
     ''' Asignar de nuevo la misma fuente, despues de vaciar y llenar su tabla, vuelve a leer sus renglones
     ''' (en .NET la rejilla los sigue sola; la de Mono conserva los de antes de vaciarla).
+    ''' Una fuente nueva no conserva renglones seleccionados (Select): la de Mono los conserva y, con menos
+    ''' renglones, los busca fuera de su arreglo al limpiar la seleccion (IndexOutOfRangeException en InvalidateSelection).
     ''' </summary>
     Public Shadows Property DataSource() As Object
         Get
@@ -37,6 +39,7 @@ Public Class clase_DataGrid
                 If Not IsHandleCreated Then CreateHandle()
                 ListManager.Refresh()
             Else
+                ResetSelection()
                 MyBase.DataSource = value
             End If
         End Set

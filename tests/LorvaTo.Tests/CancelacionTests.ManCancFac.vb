@@ -19,7 +19,10 @@ Partial Public Class CancelacionTests
         Using frm As New frmFac_ManCancFac
             frm.Show()
             frm.txtFactura.Text = strFac
-            Return Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes")
+            ' The listed invoice is clicked (its row selected) before the cancel; searched again afterwards, it no longer lists.
+            frm.grdDoc.CurrentRowIndex = 0 : GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.grdDoc, {EventArgs.Empty})
+            Cancelar = Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes")
+            frm.txtFactura.Text = "" : frm.txtFactura.Text = strFac
         End Using
     End Function
 

@@ -26,21 +26,4 @@ Public Class DataGridTests
             Assert.Equal(-1, frm.grdDoc.CurrentRowIndex)
         End Using
     End Sub
-
-    <Fact>
-    Public Sub FuenteNuevaConMenosRenglonesOlvidaLosSeleccionados()
-        ' As in ManCancFac: the clicked row is selected; after a cancellation the list comes back as a new, shorter view.
-        Dim tbl As New DataTable("tabDoc")
-        tbl.Columns.Add("aFac")
-        tbl.Rows.Add("00000002") : tbl.Rows.Add("00000003")
-        Using frm As New Form, grd As New clase_DataGrid With {.ReadOnly = True}
-            frm.Controls.Add(grd) : frm.Show()
-            grd.DataSource = tbl.DefaultView
-            grd.Select(1)
-            Dim dav As New DataView(tbl.Clone())
-            grd.DataSource = dav
-            grd.DataSource = dav
-            Assert.Equal(-1, grd.CurrentRowIndex)
-        End Using
-    End Sub
 End Class

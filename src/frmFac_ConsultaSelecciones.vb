@@ -1,6 +1,6 @@
 ''' <summary>modAc 0: selecciones (OpeSel); 1: grupos de la póliza de ingresos (OpeAci); 2: grupos de la tabla de aplicación contable (OpeAcc).</summary>
 Public Class frmFac_ConsultaSelecciones
-    Private strTabla As String = "OpeSel"
+    Private strTabla As String
 
     Protected Overrides Sub Configura()
         strTabla = New String() {"OpeSel", "OpeAci", "OpeAcc"}(modAc)

@@ -62,8 +62,8 @@ Partial Class frmFac_AltaClientes
     Friend WithEvents txtDsc As System.Windows.Forms.TextBox
     Friend WithEvents txtDia As System.Windows.Forms.TextBox
     Friend WithEvents txtLim As System.Windows.Forms.TextBox
-    Friend WithEvents txtForPag As ControlTextBoxEntero.clase_TextBoxEntero
-    Friend WithEvents txtMetPag As ControlTextBoxEntero.clase_TextBoxEntero
+    Friend WithEvents cmbForPag As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMetPag As System.Windows.Forms.ComboBox
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
@@ -118,9 +118,9 @@ Partial Class frmFac_AltaClientes
         Me.Label22 = New System.Windows.Forms.Label()
         Me.txtLim = New System.Windows.Forms.TextBox()
         Me.Label23 = New System.Windows.Forms.Label()
-        Me.txtForPag = New ControlTextBoxEntero.clase_TextBoxEntero()
+        Me.cmbForPag = New System.Windows.Forms.ComboBox()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.txtMetPag = New ControlTextBoxEntero.clase_TextBoxEntero()
+        Me.cmbMetPag = New System.Windows.Forms.ComboBox()
         CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -338,20 +338,20 @@ Partial Class frmFac_AltaClientes
         Me.Label23.Location = New System.Drawing.Point(12, 659)
         Me.Label23.Name = "Label23"
         Me.Label23.Text = "Forma de pago (SAT)"
-        Me.txtForPag.Location = New System.Drawing.Point(160, 656)
-        Me.txtForPag.Name = "txtForPag"
-        Me.txtForPag.Size = New System.Drawing.Size(60, 20)
-        Me.txtForPag.MaxLength = 2
-        Me.txtForPag.TabIndex = 22
+        Me.cmbForPag.Location = New System.Drawing.Point(160, 656)
+        Me.cmbForPag.Name = "cmbForPag"
+        Me.cmbForPag.Size = New System.Drawing.Size(360, 21)
+        Me.cmbForPag.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbForPag.TabIndex = 22
         Me.Label24.AutoSize = True
         Me.Label24.Location = New System.Drawing.Point(12, 687)
         Me.Label24.Name = "Label24"
         Me.Label24.Text = "Método de pago (SAT)"
-        Me.txtMetPag.Location = New System.Drawing.Point(160, 684)
-        Me.txtMetPag.Name = "txtMetPag"
-        Me.txtMetPag.Size = New System.Drawing.Size(60, 20)
-        Me.txtMetPag.MaxLength = 3
-        Me.txtMetPag.TabIndex = 23
+        Me.cmbMetPag.Location = New System.Drawing.Point(160, 684)
+        Me.cmbMetPag.Name = "cmbMetPag"
+        Me.cmbMetPag.Size = New System.Drawing.Size(360, 21)
+        Me.cmbMetPag.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbMetPag.TabIndex = 23
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(540, 724)
@@ -400,9 +400,9 @@ Partial Class frmFac_AltaClientes
         Me.Controls.Add(Me.Label22)
         Me.Controls.Add(Me.txtLim)
         Me.Controls.Add(Me.Label23)
-        Me.Controls.Add(Me.txtForPag)
+        Me.Controls.Add(Me.cmbForPag)
         Me.Controls.Add(Me.Label24)
-        Me.Controls.Add(Me.txtMetPag)
+        Me.Controls.Add(Me.cmbMetPag)
         Me.Controls.Add(Me.ToolStrip1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False

@@ -4,7 +4,14 @@ Public Class frmFac_AltaClientes
     Private bolExisteReg As Boolean
 
     Private Sub frmFac_AltaClientes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ctlCampos = New Control() {txtRfc, txtNom, txtNomCom, txtDom, txtNum, txtCol, txtMun, txtCiu, txtCp, txtTel, txtEma, txtEma2, txtCur, txtZon, txtGpo, txtSel, txtCta, txtCtaNom, txtDsc, txtDia, txtLim, txtForPag, txtMetPag}
+        ctlCampos = New Control() {txtRfc, txtNom, txtNomCom, txtDom, txtNum, txtCol, txtMun, txtCiu, txtCp, txtTel, txtEma, txtEma2, txtCur, txtZon, txtGpo, txtSel, txtCta, txtCtaNom, txtDsc, txtDia, txtLim, cmbForPag, cmbMetPag}
+        ' Las listas de Facturar, en su orden: se graba la posición elegida
+        For Each datRow As DataRow In Cat_Tabla(modstrcnnBDOpe, "SELECT aDes FROM vwCmb WHERE aCve = @p0 ORDER BY aOrd", "02").Rows
+            cmbForPag.Items.Add(datRow("aDes").ToString.Trim)
+        Next
+        For Each datRow As DataRow In Cat_Tabla(modstrcnnBDOpe, "SELECT aDes FROM vwCmb WHERE aCve = @p0 ORDER BY aOrd", "03").Rows
+            cmbMetPag.Items.Add(datRow("aDes").ToString.Trim)
+        Next
         Proceso_cancelar()
     End Sub
 
@@ -53,6 +60,8 @@ Public Class frmFac_AltaClientes
         For Each ctl As Control In ctlCampos
             ctl.Text = ""
         Next
+        cmbForPag.SelectedIndex = -1
+        cmbMetPag.SelectedIndex = -1
         ErrorProv.Clear()
         ActivarInactivar_campos(False)
         txtCve.Enabled = True

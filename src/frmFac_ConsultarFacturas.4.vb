@@ -495,6 +495,7 @@ Partial Public Class frmFac_ConsultarFacturas
     End Sub
 
     Private Sub cmnuGpo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuGpo.Click
+        modStaRep = 0
         Dim frm As New frmFac_ConsultaGrupos
         frm.ShowDialog()
         frm.Dispose()
@@ -506,6 +507,7 @@ Partial Public Class frmFac_ConsultarFacturas
     End Sub
 
     Private Sub mnuConGpoCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConGpoCli.Click
+        modStaRep = 0
         Dim frm As New frmFac_ConsultaGrupos
         frm.ShowDialog()
         frm.Dispose()
@@ -517,6 +519,7 @@ Partial Public Class frmFac_ConsultarFacturas
     End Sub
 
     Private Sub mnuConSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConSel.Click
+        modStaRep = 0
         modAc = 0
         Dim frm As New frmFac_ConsultaSelecciones
         frm.ShowDialog()
@@ -529,6 +532,7 @@ Partial Public Class frmFac_ConsultarFacturas
     End Sub
 
     Private Sub mnuIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIns.Click
+        modStaRep = 0
         Dim frm As New frmFac_ConsultaInsumos
         frm.ShowDialog()
         frm.Dispose()

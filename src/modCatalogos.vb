@@ -52,7 +52,12 @@ Module modCatalogos
         End Try
         Dim bolExiste As Boolean = datTab IsNot Nothing AndAlso datTab.Rows.Count > 0
         For intI As Integer = 0 To ctlCampos.Length - 1
-            If bolExiste AndAlso Not IsDBNull(datTab.Rows(0)(intI)) Then
+            Dim cmbLista As ComboBox = TryCast(ctlCampos(intI), ComboBox)
+            If cmbLista IsNot Nothing Then
+                ' Una lista guarda la posición elegida
+                cmbLista.SelectedIndex = -1
+                If bolExiste AndAlso IsNumeric(datTab.Rows(0)(intI)) AndAlso Val(datTab.Rows(0)(intI)) < cmbLista.Items.Count Then cmbLista.SelectedIndex = CInt(datTab.Rows(0)(intI))
+            ElseIf bolExiste AndAlso Not IsDBNull(datTab.Rows(0)(intI)) Then
                 ctlCampos(intI).Text = datTab.Rows(0)(intI).ToString.Trim
             Else
                 ctlCampos(intI).Text = ""
@@ -61,13 +66,17 @@ Module modCatalogos
         Return bolExiste
     End Function
 
-    ''' <summary>UPDATE si el registro existe, INSERT si no; los valores son los textos de los controles.</summary>
+    ''' <summary>UPDATE si el registro existe, INSERT si no; los valores son los textos de los controles (de una lista, su posición).</summary>
     Function Cat_Grabar(ByVal strCnn As String, ByVal strTabla As String, ByVal strColCve As String, ByVal strCve As String,
                         ByVal strCols() As String, ByVal ctlCampos() As Control, ByVal bolExiste As Boolean) As Boolean
         Dim valores As New List(Of Object) From {strCve}
         Dim strSet As New List(Of String)
         For intI As Integer = 0 To strCols.Length - 1
-            valores.Add(ctlCampos(intI).Text)
+            If TypeOf ctlCampos(intI) Is ComboBox Then
+                valores.Add(If(CType(ctlCampos(intI), ComboBox).SelectedIndex < 0, Nothing, CObj(CType(ctlCampos(intI), ComboBox).SelectedIndex)))
+            Else
+                valores.Add(ctlCampos(intI).Text)
+            End If
             strSet.Add(strCols(intI) & " = @p" & (intI + 1))
         Next
         If bolExiste Then

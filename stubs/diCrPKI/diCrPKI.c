@@ -24,11 +24,17 @@ static EVP_PKEY *key_from_string(const char *s)
 }
 
 /* Reads an encrypted PKCS#8 key file (DER) with its password. Returns the length of the key string;
-   with nOutputLen 0 only the length, otherwise the string is written to sbOutput. */
+   with nOutputLen 0 only the length, otherwise the string is written to sbOutput. The file name is a
+   Windows one: '\\' is taken as a separator. */
 int RSA_ReadEncPrivateKey(char *sbOutput, int nOutputLen, const char *strPVKFile, const char *strPassword, int nOptions)
 {
-    BIO *in = BIO_new_file(strPVKFile, "rb");
+    BIO *in;
     EVP_PKEY *k; unsigned char *der = NULL; int n, len;
+    char *path = OPENSSL_strdup(strPVKFile), *c;
+    if (!path) return -1;
+    for (c = path; *c; c++) if (*c == '\\') *c = '/';
+    in = BIO_new_file(path, "rb");
+    OPENSSL_free(path);
     if (!in) return -1;
     k = d2i_PKCS8PrivateKey_bio(in, NULL, NULL, (void *)strPassword);
     BIO_free(in);

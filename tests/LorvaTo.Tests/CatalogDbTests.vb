@@ -8,12 +8,13 @@ Public Class CatalogDbTests
     End Sub
 
     ''' <summary>Altas > Clientes: key, Enter, the required fields, Guardar.</summary>
-    Private Shared Sub Alta_Cliente(ByVal strCve As String, ByVal strNom As String)
+    Friend Shared Sub Alta_Cliente(ByVal strCve As String, ByVal strNom As String, Optional ByVal strForPag As String = Nothing, Optional ByVal strMetPag As String = Nothing)
         Assert.Empty(Responder(Sub()
                                    Using frm As New frmFac_AltaClientes
                                        frm.Show()
                                        frm.txtCve.Text = strCve : LookupDbTests.Tecla(frm.txtCve, Keys.Return)
                                        frm.txtRfc.Text = "XAXX010101000" : frm.txtNom.Text = strNom : frm.txtCp.Text = "64000"
+                                       frm.cmbForPag.SelectedItem = strForPag : frm.cmbMetPag.SelectedItem = strMetPag
                                        frm.GuardarToolStripButton.PerformClick()
                                    End Using
                                End Sub))

@@ -213,6 +213,24 @@ Public Class ConsultasTests
     End Sub
 
     <Fact>
+    Public Sub AnualPorInsumoFiltraPorSeleccionYTipo()
+        Tipos()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = '002') INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES ('002', 'SELECCION DOS')")
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve LIKE 'SEL76%'")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip, OpeIns_Sel) VALUES ('SEL761', 'SEL 1', '3', '010'), ('SEL762', 'SEL 2', '3', '100'), ('SEL763', 'SEL 3', '1', '010')")
+        modTip = 5 : modRep = 29 : modStaRep = 1 : modVecFac = StrDup(120, "0")
+        Using frm As New frmFac_ConsultarAnualIns
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.txtNombre.Text = "SEL "
+            ' Selection 002 is the second character of the item's selections, the type the index of its list.
+            Assert.Empty(Responder(Sub() frm.txtSel.Text = "002"))
+            Assert.Equal("SEL761;SEL763", String.Join(";", CType(frm.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("aCve")).Trim)))
+            Assert.Empty(Responder(Sub() frm.cmbTip.SelectedIndex = 3))
+            Assert.Equal("1", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ComparativoAnualDelGrupoDeClientesPorAno()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '779') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('779', 'CONSULTA')")
         For Each strCli In {"00783", "00784"}

@@ -111,6 +111,22 @@ Public Class FacturarTests
         Assert.Single(Directory.GetFiles(mPathPdf, "* CLIENTE PRUEBA.pdf"))
     End Sub
 
+    ' Altas > Clientes: the form and method of payment picked from their lists are those Facturar puts on the client's invoice.
+    <Fact>
+    Public Sub ClientsPickedPaymentFormAndMethodComeToTheInvoice()
+        Responder(AddressOf Configurar)
+        CatalogDbTests.Alta_Cliente("CT903", "PAGO OMEGA SA", "28 Tarjeta de débito", "PPD Pago en parcialidades o diferido")
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpeCli SET OpeCli_Ciu = '001' WHERE OpeCli_Cve = 'CT903'")
+        Using frm As New frmFac_Facturar
+            Responder(Sub()
+                          frm.Show()
+                          frm.txtCli.Text = "CT903"
+                      End Sub, "Yes")
+            Assert.Equal("PAGO OMEGA SA", frm.lblCli.Text)
+            Assert.Equal({"28 Tarjeta de débito", "PPD Pago en parcialidades o diferido"}, {frm.cmbForPag.SelectedItem, frm.cmbMetPag.SelectedItem})
+        End Using
+    End Sub
+
     ' A save without a client stops at Validar_CamposFac: the client box is flagged and nothing is saved.
     <Fact>
     Public Sub SaveWithoutClientIsRefused()

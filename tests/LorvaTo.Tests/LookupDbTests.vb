@@ -70,6 +70,30 @@ Public Class LookupDbTests
         Assert.Equal("902,903", strClaves)
     End Sub
 
+    <Fact>
+    Public Sub SelectionPickerOfAnInvoiceReportReturnsThePickedKey()
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = '904') INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES ('904', 'SELECCION REPORTE')")
+        ' Reportes > Facturas > Por Insumo, as the menu opens it.
+        mRecEle = 0 : modTip = 0 : modRep = 13 : modStaRep = 1
+        Try
+            Using frm As New frmFac_ConsultarFacturas
+                frm.Show()
+                Atender(Sub() frm.mnuConSel.PerformClick(),
+                        Sub(f)
+                            If TypeOf f IsNot frmFac_ConsultaSelecciones Then Return
+                            Dim grdCat = CType(f, frmFac_ConsultaSelecciones).grdCat
+                            grdCat.CurrentCell = grdCat.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Trim = "904").Cells(0)
+                            Tecla(grdCat, Keys.Return)
+                            If f.Visible Then f.Close()
+                        End Sub)
+                Assert.Equal("904", frm.txtSel.Text)
+            End Using
+        Finally
+            modStaRep = 0
+        End Try
+    End Sub
+
     ''' <summary>The viewer's page grid, which shows the data table of the report it holds.</summary>
     Private Shared Function Rejilla(ByVal ctl As Control) As DataGridView
         If TypeOf ctl Is DataGridView Then Return ctl

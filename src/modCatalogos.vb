@@ -72,10 +72,13 @@ Module modCatalogos
         Dim valores As New List(Of Object) From {strCve}
         Dim strSet As New List(Of String)
         For intI As Integer = 0 To strCols.Length - 1
-            If TypeOf ctlCampos(intI) Is ComboBox Then
-                valores.Add(If(CType(ctlCampos(intI), ComboBox).SelectedIndex < 0, Nothing, CObj(CType(ctlCampos(intI), ComboBox).SelectedIndex)))
-            Else
+            Dim cmbLista As ComboBox = TryCast(ctlCampos(intI), ComboBox)
+            If cmbLista Is Nothing Then
                 valores.Add(ctlCampos(intI).Text)
+            ElseIf cmbLista.SelectedIndex >= 0 Then
+                valores.Add(cmbLista.SelectedIndex)
+            Else
+                valores.Add(Nothing)
             End If
             strSet.Add(strCols(intI) & " = @p" & (intI + 1))
         Next

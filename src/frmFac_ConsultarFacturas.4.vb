@@ -161,6 +161,7 @@ Partial Public Class frmFac_ConsultarFacturas
         Dim cnn As New SqlConnection(modstrcnnBDOpe)
         Dim dar As SqlDataReader = Nothing
         Leer_Clave = False
+        strDes = ""
         Try
             cnn.Open()
             cmdGpo = New SqlCommand("SELECT * FROM " & strTabla & " WHERE " & strCampo & " = @Cve", cnn)
@@ -533,6 +534,11 @@ Partial Public Class frmFac_ConsultarFacturas
 
     Private Sub mnuIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIns.Click
         modStaRep = 0
+        If Len(txtTip.Text) = 0 Then
+            modTip = 4
+        Else
+            modTip = Val(txtTip.Text)
+        End If
         Dim frm As New frmFac_ConsultaInsumos
         frm.ShowDialog()
         frm.Dispose()

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 
 Public Class ConsultasTests
@@ -215,9 +216,20 @@ Public Class ConsultasTests
     <Fact>
     Public Sub AnualPorInsumoFiltraPorSeleccionYTipo()
         Tipos()
-        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = '002') INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES ('002', 'SELECCION DOS')")
+        For Each strSel In {"001", "002"}
+            Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = @p0) INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES (@p0, @p1)", strSel, "SELECCION " & strSel)
+        Next
         Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve LIKE 'SEL76%'")
-        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip, OpeIns_Sel) VALUES ('SEL761', 'SEL 1', '3', '010'), ('SEL762', 'SEL 2', '3', '100'), ('SEL763', 'SEL 3', '1', '010')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip) VALUES ('SEL761', 'SEL 1', '3'), ('SEL762', 'SEL 2', '3'), ('SEL763', 'SEL 3', '1')")
+        ' Mantenimiento > Definir > Asignar > Selecciones a Insumos: 002, 001 and 002 to the three items in turn.
+        Using frm As New frmFac_ManAsiSel
+            frm.Show()
+            frm.grdIns.CurrentCell = frm.grdIns.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("aCve").Value).Trim = "SEL761").Cells(0)
+            For Each strSel In {"002", "001", "002"}
+                Dim intRen = frm.grdGpo.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("aCve").Value).Trim = strSel).Index
+                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdGpo, New Object() {New DataGridViewCellEventArgs(0, intRen)})
+            Next
+        End Using
         modTip = 5 : modRep = 29 : modStaRep = 1 : modVecFac = StrDup(120, "0")
         Using frm As New frmFac_ConsultarAnualIns
             Assert.Empty(Responder(Sub() frm.Show()))

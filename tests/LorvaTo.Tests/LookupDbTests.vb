@@ -70,24 +70,34 @@ Public Class LookupDbTests
         Assert.Equal("902,903", strClaves)
     End Sub
 
+    ''' <summary>Picks the row with key strCve in the lookup of type T that the menu item opens, as Enter on it does.</summary>
+    Private Shared Sub Elegir(Of T As frmFac_ConsultaCatalogo)(ByVal mnu As MenuItem, ByVal strCve As String)
+        Atender(Sub() mnu.PerformClick(),
+                Sub(f)
+                    If TypeOf f IsNot T Then Return
+                    Dim grdCat = CType(f, T).grdCat
+                    grdCat.CurrentCell = grdCat.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Trim = strCve).Cells(0)
+                    Tecla(grdCat, Keys.Return)
+                    If f.Visible Then f.Close()
+                End Sub)
+    End Sub
+
     <Fact>
-    Public Sub SelectionPickerOfAnInvoiceReportReturnsThePickedKey()
+    Public Sub PickersOfAnInvoiceReportReturnThePickedKey()
         Conectar()
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeSel WHERE OpeSel_Clave = '904') INSERT INTO OpeSel (OpeSel_Clave, OpeSel_Des) VALUES ('904', 'SELECCION REPORTE')")
-        ' Reportes > Facturas > Por Insumo, as the menu opens it.
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '190401') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Tip) VALUES ('190401', 'INSUMO TIPO UNO', '1')")
+        ' Reportes > Facturas > Por Insumo, as the menu opens it (items of type 0).
         mRecEle = 0 : modTip = 0 : modRep = 13 : modStaRep = 1
         Try
             Using frm As New frmFac_ConsultarFacturas
                 frm.Show()
-                Atender(Sub() frm.mnuConSel.PerformClick(),
-                        Sub(f)
-                            If TypeOf f IsNot frmFac_ConsultaSelecciones Then Return
-                            Dim grdCat = CType(f, frmFac_ConsultaSelecciones).grdCat
-                            grdCat.CurrentCell = grdCat.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Trim = "904").Cells(0)
-                            Tecla(grdCat, Keys.Return)
-                            If f.Visible Then f.Close()
-                        End Sub)
+                Elegir(Of frmFac_ConsultaSelecciones)(frm.mnuConSel, "904")
                 Assert.Equal("904", frm.txtSel.Text)
+                ' The item lookup lists the type in the type box.
+                frm.txtTip.Text = "1"
+                Elegir(Of frmFac_ConsultaInsumos)(frm.mnuIns, "190401")
+                Assert.Equal("1 90401", frm.txtTip.Text & " " & frm.txtIns.Text)
             End Using
         Finally
             modStaRep = 0

@@ -534,11 +534,8 @@ Partial Public Class frmFac_ConsultarFacturas
 
     Private Sub mnuIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIns.Click
         modStaRep = 0
-        If Len(txtTip.Text) = 0 Then
-            modTip = 4
-        Else
-            modTip = Val(txtTip.Text)
-        End If
+        ' An empty type box lists every type (4), as in Facturar's item picker
+        modTip = If(Len(txtTip.Text) = 0, 4, Val(txtTip.Text))
         Dim frm As New frmFac_ConsultaInsumos
         frm.ShowDialog()
         frm.Dispose()

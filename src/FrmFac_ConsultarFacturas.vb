@@ -431,6 +431,7 @@ Partial Public Class frmFac_ConsultarFacturas
         Try
 
             bolExisteIns = False
+            strDesX = ""
 
             strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = " & PreparaStr(strInsX)
             cmdIns = New SqlClient.SqlCommand(strIns, cnnBDOpeCli)

@@ -231,7 +231,11 @@ Public Class frmFac_AltPrecios
     Private Sub txtCto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCto.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtCto.Text) > 0 Then
-                txtCto.Text = Format(CDec(txtCto.Text), "#,##0.00")
+                Try
+                    txtCto.Text = Format(CDec(txtCto.Text), "#,##0.00")
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 txtPre.Focus()
             End If
         End If
@@ -250,7 +254,10 @@ Public Class frmFac_AltPrecios
     End Sub
 
     Private Sub txtCto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCto.LostFocus
-        txtCto.Text = Format(CDec(txtCto.Text), "#,##0.00")
+        Try
+            txtCto.Text = Format(CDec(txtCto.Text), "#,##0.00")
+        Catch ex As Exception
+        End Try
     End Sub
 
     ''' <summary>
@@ -260,7 +267,11 @@ Public Class frmFac_AltPrecios
     Private Sub txtPre_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPre.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtPre.Text) > 0 Then
-                txtPre.Text = Format(CDec(txtPre.Text), "#,##0.00")
+                Try
+                    txtPre.Text = Format(CDec(txtPre.Text), "#,##0.00")
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 Try
                     decCto = CDec(txtCto.Text)
                 Catch ex As Exception
@@ -520,7 +531,7 @@ Public Class frmFac_AltPrecios
 
             ' aDif and aPor are zero placeholders that Cargar_Grid fills; aCta is OpeIns_Pco and
             ' aCto is OpeIns_Pr4.
-            strCdx = "SELECT OpeIns_Cve AS aIns, OpeIns_Des AS aDes, OpeIns_Uco AS aUni, OpeIns_Pco AS aCta, OpeIns_Pr4 AS aCto, OpeIns_Pr5 AS aVta, 0.00 AS aDif, 0.00 AS aPor, OpeIns_Tca AS aTca, OpeIns_Gpo AS aGpo, OpeIns_Fam AS aFam FROM OpeIns"
+            strCdx = "SELECT OpeIns_Cve AS aIns, OpeIns_Des AS aDes, OpeIns_Uco AS aUni, OpeIns_Pco AS aCta, OpeIns_Pr4 AS aCto, OpeIns_Pr5 AS aVta, 0.00 AS aDif, 0.00 AS aPor, OpeIns_Tca AS aTca, OpeIns_Gpo AS aGpo, OpeIns_Fam AS aFam, OpeIns_Pve AS aPve FROM OpeIns"
             dapCdx.SelectCommand = New SqlClient.SqlCommand(strCdx, cnnBDOpeCdx)
             dapCdx.Fill(dasCdx, "tabCdx")
             davCdx = New DataView
@@ -799,9 +810,9 @@ Public Class frmFac_AltPrecios
                 PBar1.PerformStep()
 
                 Try
-                    dr1 = dasCdx.Tables("tabCdx").Rows(intI)
+                    dr1 = davCdx.Item(intI).Row
                     strClave = dr1.Item("aIns")
-                    strDes = dr1.Item("aDes")
+                    strDes = dr1.Item("aDes").ToString
                     Try
                         ' Clearing first keeps the previous item's movements out of Rows(0). If
                         ' the fill then fails, the count stays zero and the item is skipped.
@@ -930,7 +941,7 @@ Public Class frmFac_AltPrecios
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
@@ -1003,6 +1014,7 @@ Public Class frmFac_AltPrecios
         cmbSigno.SelectedIndex = 0
         cmbPorCto.SelectedIndex = 0
         txtGpo.Text = ""
+        Call Procesa_grid()
         Call Inicializar_Registro()
         Call ActivarInactivar_Insumo(False)
     End Sub
@@ -1043,6 +1055,10 @@ Public Class frmFac_AltPrecios
         If Respuesta = MsgBoxResult.Yes Then
             Cursor.Current = Cursors.WaitCursor
             Call Asignar_Costo()
+            davCdx.RowFilter = ""
+            Call Exhibe_grid()
+            Call Cargar_Grid()
+            Call Procesa_grid()
             If intK > 0 Then
                 Beep()
                 MessageBox.Show("Se actualizó el costo de " & intK.ToString & " insumos de " & davCdx.Count.ToString)

@@ -114,7 +114,7 @@ Partial Public Class frmFac_AltaCartaPorte
                 End Try
             Case False
                 Try
-                    ' Errors in edit mode are discarded silently, while add mode shows a message.
+                    ' Errors in edit mode show a message, as in add mode.
                     davCdx4.Item(grdCdx4.CurrentRowIndex).Item("aNumGui_me") = txtNumGui_Me.Text.Trim
                     davCdx4.Item(grdCdx4.CurrentRowIndex).Item("aDesGui_me") = txtDesGui_Me.Text.Trim
                     Try
@@ -123,7 +123,7 @@ Partial Public Class frmFac_AltaCartaPorte
                         davCdx4.Item(grdCdx4.CurrentRowIndex).Item("aPesGui_me") = 0
                     End Try
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message.ToString)
                 End Try
         End Select
         Inicializa_MeGi()
@@ -266,8 +266,7 @@ Partial Public Class frmFac_AltaCartaPorte
     End Sub
 
     ''' <summary>
-    ''' The delete does not recalculate txtCanMer_Me. The total changes only on the next
-    ''' Grabar_Cantidad_Tr.
+    ''' The delete recalculates txtCanMer_Me from the rows that remain.
     ''' </summary>
     Private Sub btnBct_me_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBct_me.Click
         Try
@@ -282,6 +281,7 @@ Partial Public Class frmFac_AltaCartaPorte
         btnGct_me.Enabled = True
         btnBct_me.Enabled = False
         lblReg_me_ct.Text = davCdx5.Count.ToString
+        Calcular_Cantidad()
         Inicializa_MeCt()
     End Sub
 

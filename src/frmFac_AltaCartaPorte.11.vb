@@ -83,6 +83,7 @@ Partial Public Class frmFac_AltaCartaPorte
         modTip = 4
         Dim frm As New frmFac_ConsultaInsumos
         frm.ShowDialog()
+        frm.Dispose()
         modTip = 1
         If modClaveIns = "" Then
             txtIns.Focus()
@@ -482,7 +483,7 @@ Partial Public Class frmFac_AltaCartaPorte
         If mCve <> "" Then
             txtCol_ft.Text = mCve
             txtColDes_ft.Text = mDes
-            txtColDes_Ub.Visible = True
+            txtColDes_ft.Visible = True
         End If
         Cursor.Current = Cursors.Default
     End Sub

@@ -503,25 +503,25 @@ Partial Public Class frmFac_AltaCartaPorte
             End Using
 
             Dim ress As String = String.Empty
+            Dim vals As String() = Nothing
             ' These members are reset first so a missing row leaves them empty instead of holding
             ' values from an earlier call.
             numpersct = String.Empty
             permsct = String.Empty
             permsctdes = String.Empty
             For Each r As DataRow In Rst.Rows
-                ' Every column of the row goes through repldate and is joined with commas, so the
-                ' three values can only be recovered by position afterwards. If several rows came
-                ' back, only the last row's text would be kept.
-                ress = String.Join(",", Array.ConvertAll(r.ItemArray, New Converter(Of Object, String)(AddressOf repldate)))
+                ' Every column of the row goes through repldate and is kept by position in vals;
+                ' ress only records that a row was read. If several rows came back, only the last
+                ' row's values would be kept.
+                vals = Array.ConvertAll(r.ItemArray, New Converter(Of Object, String)(AddressOf repldate))
+                ress = String.Join(",", vals)
             Next
 
             If Not String.IsNullOrEmpty(ress) Then
-                ' Positions 0, 1 and 2 follow the SELECT column order. A comma inside any of the
-                ' three values would shift the later ones, so this split relies on the stored
-                ' values having none.
-                numpersct = ress.Split(","c)(0)
-                permsct = ress.Split(","c)(1)
-                permsctdes = ress.Split(","c)(2)
+                ' Positions 0, 1 and 2 follow the SELECT column order.
+                numpersct = vals(0)
+                permsct = vals(1)
+                permsctdes = vals(2)
             End If
 
             ' The text boxes are always overwritten, with empty text when no row was read.

@@ -21,12 +21,13 @@ Partial Public Class frmFac_AltaCartaPorte
         If RevisarBDOpe() = False Then
             MsgBox("Error al crear las tablas adicionales para carta porte.")
             Close()
+            Exit Sub
         End If
-        For Each pagina As TabPage In TabControl2.TabPages
+        For Each pagina As TabPage In New System.Collections.ArrayList(TabControl2.TabPages)
             ' Tabs are matched by their caption text, so renaming a tab stops it from being hidden
             ' here.
             If pagina.Text = "Marítimo" Or pagina.Text = "Aéreo" Or pagina.Text = "Ferroviario" Then
-                pagina.Visible = False
+                TabControl2.TabPages.Remove(pagina)
             End If
         Next
         Label80.ForeColor = SystemColors.ControlText
@@ -208,6 +209,7 @@ Partial Public Class frmFac_AltaCartaPorte
             ' 6 is the value of DialogResult.Yes.
             If intRespuesta = 6 Then
                 Me.Close()
+                Exit Sub
             Else
                 TabControl1.SelectedTab = TabUbicaciones
                 Exit Sub
@@ -217,6 +219,7 @@ Partial Public Class frmFac_AltaCartaPorte
             intRespuesta = MessageBox.Show("No se capturaron  Mercancias" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "Mercancias", MessageBoxButtons.YesNo)
             If intRespuesta = 6 Then
                 Me.Close()
+                Exit Sub
             Else
                 TabControl1.SelectedTab = TabMercancias
                 Exit Sub
@@ -227,6 +230,7 @@ Partial Public Class frmFac_AltaCartaPorte
             intRespuesta = MessageBox.Show("No se capturo informacion de la Figura Transporte" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "FiguraTransporte", MessageBoxButtons.YesNo)
             If intRespuesta = 6 Then
                 Me.Close()
+                Exit Sub
             Else
                 TabControl1.SelectedTab = TabFiguraTransporte
                 Exit Sub
@@ -237,6 +241,7 @@ Partial Public Class frmFac_AltaCartaPorte
             intRespuesta = MessageBox.Show("No se capturo informacion de Autotransporte" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "AutoTransporte", MessageBoxButtons.YesNo)
             If intRespuesta = 6 Then
                 Me.Close()
+                Exit Sub
             Else
                 TabControl1.SelectedTab = TabTransporte
                 Exit Sub
@@ -250,6 +255,7 @@ Partial Public Class frmFac_AltaCartaPorte
             intRespuesta = MessageBox.Show("La informacion capturada de Identificacion Vehicular esta incompleta" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "IdentificacionVehicular", MessageBoxButtons.YesNo)
             If intRespuesta = 6 Then
                 Me.Close()
+                Exit Sub
             Else
                 TabControl1.SelectedTab = TabTransporte
                 Exit Sub

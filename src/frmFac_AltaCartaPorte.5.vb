@@ -829,7 +829,8 @@ Partial Public Class frmFac_AltaCartaPorte
         End Try
 
         bolNvoCdx2 = True
-        ' Only the record count is refreshed here; Calcular_TotalesMer is not called on this path.
+        ' The goods totals and the record count are refreshed from the remaining rows in davCdx2.
+        Calcular_TotalesMer()
         lblReg_Me.Text = davCdx2.Count.ToString
         btnGra_Me.Enabled = False
         btnBor_Me.Enabled = False

@@ -337,6 +337,8 @@ Partial Public Class frmFac_AltaCartaPorte
                 davCdx1(grdCdx1.CurrentRowIndex).Item("aCodPos_ub") = txtCodPos_Ub.Text.Trim
             Catch ex As Exception
 
+                MessageBox.Show(ex.Message.ToString)
+                Exit Sub
             End Try
         ElseIf bolNvoCdx1 = bolGrdAlta Then
             Try

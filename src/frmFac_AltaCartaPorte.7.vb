@@ -196,7 +196,11 @@ Partial Public Class frmFac_AltaCartaPorte
                     Catch ex As Exception
                         davCdx2(grdCdx2.CurrentRowIndex)("aPesKgm_me") = 0
                     End Try
-                    davCdx2(grdCdx2.CurrentRowIndex)("aValMer_me") = CDec(txtValMer_Me.Text)
+                    Try
+                        davCdx2(grdCdx2.CurrentRowIndex)("aValMer_me") = CDec(txtValMer_Me.Text)
+                    Catch ex As Exception
+                        davCdx2(grdCdx2.CurrentRowIndex)("aValMer_me") = 0
+                    End Try
                     davCdx2(grdCdx2.CurrentRowIndex)("aMonMer_me") = txtMonMer_Me.Text.Trim
                     davCdx2(grdCdx2.CurrentRowIndex)("aFraAra_me") = txtFraAra_Me.Text.Trim
                     davCdx2(grdCdx2.CurrentRowIndex)("aUuid_me") = txtUuiCom_Me.Text.Trim

@@ -22,19 +22,19 @@ Partial Public Class frmFac_AltaCartaPorte
                 ' The stored location type is used directly as the combo index, so the combo's
                 ' item order must match the stored codes.
                 cmbTipUbi_Ub.SelectedIndex = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aTipUbi_ub")
-                txtIdeUbi_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aIdeUbi_ub")
-                txtRfcDes_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aRfcDes_ub")
-                txtNomdes_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNomDes_ub")
-                txtNumRegIdTrib_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aIdTrib_ub")
-                txtCveResFis_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aResFis_ub")
-                txtNumEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumEst_ub")
-                txtNomEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNomEst_ub")
+                txtIdeUbi_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aIdeUbi_ub") & ""
+                txtRfcDes_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aRfcDes_ub") & ""
+                txtNomdes_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNomDes_ub") & ""
+                txtNumRegIdTrib_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aIdTrib_ub") & ""
+                txtCveResFis_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aResFis_ub") & ""
+                txtNumEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumEst_ub") & ""
+                txtNomEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNomEst_ub") & ""
                 cmbNavTra_Ub.SelectedIndex = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNavTra_ub")
                 ' The same date-time column feeds both the date picker and the time picker.
                 dtpFecSalLle_Ub.Value = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aFecEs_ub")
                 dtpHorSalLle_Ub.Value = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aFecEs_ub")
 
-                txtTipEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aTipEst_ub")
+                txtTipEst_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aTipEst_ub") & ""
                 ' A distance that cannot be read falls back to 0 here instead of reaching the
                 ' outer handler, which would skip the address fields below.
                 Try
@@ -42,16 +42,16 @@ Partial Public Class frmFac_AltaCartaPorte
                 Catch ex As Exception
                     txtDisRec_Ub.Text = 0
                 End Try
-                txtCalle_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCalle_ub")
-                txtNumExt_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumExt_ub")
-                txtNumInt_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumInt_ub")
-                txtCol_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCol_ub")
-                txtLoc_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aLoc_ub")
-                txtRef_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aRef_ub")
-                txtMun_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aMun_ub")
-                txtEdo_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aEdo_ub")
-                txtPaiCve_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aPai_ub")
-                txtCodPos_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCodPos_ub")
+                txtCalle_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCalle_ub") & ""
+                txtNumExt_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumExt_ub") & ""
+                txtNumInt_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aNumInt_ub") & ""
+                txtCol_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCol_ub") & ""
+                txtLoc_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aLoc_ub") & ""
+                txtRef_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aRef_ub") & ""
+                txtMun_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aMun_ub") & ""
+                txtEdo_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aEdo_ub") & ""
+                txtPaiCve_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aPai_ub") & ""
+                txtCodPos_Ub.Text = davCdx1.Item(grdCdx1.CurrentRowIndex).Item("aCodPos_ub") & ""
                 btnBor_Ub.Enabled = True
                 ' The selected row is now being edited, not added.
                 bolNvoCdx1 = False

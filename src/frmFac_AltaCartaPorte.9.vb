@@ -15,25 +15,25 @@ Partial Public Class frmFac_AltaCartaPorte
             ' If any column fails to convert, the remaining fields keep their old text and
             ' btnBor_ft stays as it was. The fields filled before the failure keep the new values.
             Try
-                txtTipFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aTipFig_ft")
-                txtRfcFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRfcFig_ft")
-                txtNumLic_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumLic_ft")
-                txtNomFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNomFig_ft")
-                txtRegId_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRegId_ft")
+                txtTipFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aTipFig_ft").ToString()
+                txtRfcFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRfcFig_ft").ToString()
+                txtNumLic_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumLic_ft").ToString()
+                txtNomFig_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNomFig_ft").ToString()
+                txtRegId_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRegId_ft").ToString()
                 ' This reads column aResId_ft, the same column Asigna_ft writes the residence
                 ' value to.
-                txtResFis_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aResId_ft")
-                txtParTra_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aParTra_ft")
-                txtCalle_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCalle_ft")
-                txtNumExt_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumExt_ft")
-                txtNumInt_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumInt_ft")
-                txtCol_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCol_ft")
-                txtCveLoc_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aLoc_ft")
-                txtRef_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRef_ft")
-                txtCveMun_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aMun_ft")
-                txtEdo_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aEdo_ft")
-                txtPai_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aPai_ft")
-                txtCp_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCp_ft")
+                txtResFis_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aResId_ft").ToString()
+                txtParTra_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aParTra_ft").ToString()
+                txtCalle_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCalle_ft").ToString()
+                txtNumExt_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumExt_ft").ToString()
+                txtNumInt_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aNumInt_ft").ToString()
+                txtCol_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCol_ft").ToString()
+                txtCveLoc_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aLoc_ft").ToString()
+                txtRef_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aRef_ft").ToString()
+                txtCveMun_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aMun_ft").ToString()
+                txtEdo_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aEdo_ft").ToString()
+                txtPai_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aPai_ft").ToString()
+                txtCp_ft.Text = davCdx3.Item(grdCdx3.CurrentRowIndex).Item("aCp_ft").ToString()
 
                 btnBor_ft.Enabled = True
 
@@ -302,6 +302,7 @@ Partial Public Class frmFac_AltaCartaPorte
             ' The year combo is indexed from 1960 with one entry per year, so a saved 2021 selects
             ' index 61; the fallback 60 selects 2020.
             intI = Val(mAnoVeh_tr) - 1960
+            If intI < 0 OrElse intI >= cmbAno_Tr.Items.Count Then intI = 60
         Catch ex As Exception
             intI = 60
         End Try

@@ -90,6 +90,7 @@ Public Class frmFac_AltaPedimentos
         ' After loading, the key box is locked so the key being edited cannot change before
         ' saving. Only Proceso_cancelar enables it again.
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
+            If txtCve.Text.Trim = "" Then Exit Sub
             Call Proceso_clavePed()
             txtCve.Enabled = False
             txtAdu.Focus()
@@ -184,7 +185,7 @@ Public Class frmFac_AltaPedimentos
         Finally
             cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If darPed IsNot Nothing Then darPed.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -212,6 +213,7 @@ Public Class frmFac_AltaPedimentos
                 ' Registro de seguridad
                 strDatos = strPed
                 Actualiza_datos()
+                If bolError Then Exit Sub
                 strTipo = "M"
                 strActividad = "Modificación: Pedimento, " & txtCve.Text & ", " & dtpFecha.Value.ToShortDateString & ", " & txtAdu.Text.Trim
                 Call Registra_seguridad()
@@ -229,6 +231,10 @@ Public Class frmFac_AltaPedimentos
                 ' Registro de seguridad
                 strDatos = strPed
                 Actualiza_datos()
+                If bolError Then
+                    bolExistePed = False
+                    Exit Sub
+                End If
                 strTipo = "A"
                 strActividad = "Alta: Pedimento, " & txtCve.Text & ", " & dtpFecha.Value.ToShortDateString & ", " & txtAdu.Text.Trim
                 Call Registra_seguridad()
@@ -252,6 +258,11 @@ Public Class frmFac_AltaPedimentos
     End Sub
 
     Private Sub Proceso_borrar()
+        If bolExistePed = False Then
+            Call Proceso_cancelar()
+            Exit Sub
+        End If
+
         ' Exhibe_mensaje sets Respuesta only for message 1.
         intMensaje = 1
         Call Exhibe_mensaje()
@@ -266,6 +277,7 @@ Public Class frmFac_AltaPedimentos
                 ' Registro de seguridad
                 strDatos = strPed
                 Actualiza_datos()
+                If bolError Then Exit Try
                 strTipo = "B"
                 strActividad = "Baja: Pedimento, " & txtCve.Text & ", " & dtpFecha.Value.ToShortDateString & ", " & txtAdu.Text.Trim
                 Call Registra_seguridad()
@@ -313,12 +325,13 @@ Public Class frmFac_AltaPedimentos
 
     ''' <summary>
     ''' Runs strDatos with the parameters still queued in lstValores, so callers set both and call
-    ''' this before clearing the list again. Errors are shown here and not passed back to the
+    ''' this before clearing the list again. Errors are shown here and flagged in bolError for the
     ''' caller.
     ''' </summary>
     Private Sub Actualiza_datos()
         ' registro de seguridad
 
+        bolError = False
         Try
             ' The shared connection is closed and disposed after each use, so every use assigns
             ' the connection string again before opening.
@@ -331,6 +344,7 @@ Public Class frmFac_AltaPedimentos
             cmdDatos.ExecuteNonQuery()
 
         Catch ex As Exception
+            bolError = True
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()

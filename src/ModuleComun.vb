@@ -17,6 +17,15 @@ Module ModuleComun
         Return "'" & strValor.Trim & "'"
     End Function
 
+    ''' <summary>Encierra en corchetes los comodines de LIKE ([ ] * %) para que un filtro los tome como texto.</summary>
+    Public Function EscapaLike(ByVal strValor As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In strValor
+            If "[]*%".IndexOf(c) >= 0 Then sb.Append("[").Append(c).Append("]") Else sb.Append(c)
+        Next
+        Return sb.ToString
+    End Function
+
     ''' <summary>Convierte un valor de un renglon a texto; las fechas como yyyyMMdd.</summary>
     Public Function repldate(ByVal objValor As Object) As String
         If TypeOf objValor Is Date Then

@@ -273,7 +273,11 @@ Public Class frmFac_AltaPrecios2
 
         ' Key codes 13 and 40 are Enter and Down arrow. Either one saves the price.
         If (e.KeyCode = 13 Or e.KeyCode = 40) AndAlso Len(txtPre.Text) > 0 Then
-            txtPre.Text = Format(CDec(txtPre.Text), "#,##0.00")
+            Try
+                txtPre.Text = Format(CDec(txtPre.Text), "#,##0.00")
+            Catch ex As Exception
+                Exit Sub
+            End Try
             Try
                 decCto = CDec(txtCto.Text)
             Catch ex As Exception
@@ -694,7 +698,7 @@ Public Class frmFac_AltaPrecios2
         strFilGpo = "(aGpo = " + PreparaStr(txtGpo.Text) + ")"
         ' Prefix match. "TORN" gives "(aDes LIKE 'TORN*')". PreparaStr doubles any apostrophe so a
         ' quote in the text cannot break the filter expression.
-        strFilNom = "(aDes LIKE " + PreparaStr(txtNom.Text + "*") + ")"
+        strFilNom = "(aDes LIKE " + PreparaStr(EscapaLike(txtNom.Text) + "*") + ")"
         strFiltro = ""
         If cmbSigno.SelectedIndex > 0 Then
             strFiltro = strFilSig
@@ -768,7 +772,10 @@ Public Class frmFac_AltaPrecios2
     Private Sub txtPorc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPorc.KeyDown
 
         If (e.KeyCode = 13 Or e.KeyCode = 40) AndAlso Len(txtPorc.Text) > 0 Then
-            txtPorc.Text = Format(CDec(txtPorc.Text), "##0.00").ToString
+            Try
+                txtPorc.Text = Format(CDec(txtPorc.Text), "##0.00").ToString
+            Catch ex As Exception
+            End Try
             txtPorc.Focus()
         End If
 
@@ -837,7 +844,9 @@ Public Class frmFac_AltaPrecios2
     Private Sub Asignar_Precio()
 
         Dim bolCalcCto As Boolean = True
+        Dim strFilAnt As String = davCdx.RowFilter
 
+        davCdx.RowFilter = ""
         If davCdx.Count > 0 Then
             intMax = davCdx.Count
             Parametros_ProgressBar()
@@ -907,6 +916,8 @@ Public Class frmFac_AltaPrecios2
                 grdCdx.Select(grdCdx.CurrentRowIndex)
             End If
         End If
+        davCdx.RowFilter = strFilAnt
+        lblReg.Text = davCdx.Count.ToString
 
     End Sub
 
@@ -975,10 +986,11 @@ Public Class frmFac_AltaPrecios2
                         cmdDatos.Parameters.AddWithValue("@Cve", ValorStr(strClave))
                         cmdDatos.ExecuteNonQuery()
                         ' intK counts only rows whose UPDATE ran without an exception. Failures
-                        ' are silently ignored, so the final message can report fewer than the
+                        ' are shown to the user, and the final message can report fewer than the
                         ' listed total.
                         intK = intK + 1
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message.ToString)
                     Finally
                         cmdDatos.Dispose()
                     End Try
@@ -1013,10 +1025,10 @@ Public Class frmFac_AltaPrecios2
             cmdDatos.Parameters.AddWithValue("@Vta", decVta)
             cmdDatos.Parameters.AddWithValue("@Tca", decTca)
             cmdDatos.Parameters.AddWithValue("@Cve", ValorStr(strClave))
-            ' Any database error is swallowed, so the grid row keeps the new price even if the
-            ' save failed.
+            ' Any database error is shown to the user; the grid row still keeps the new price.
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdDatos.Dispose()
         End Try
@@ -1157,7 +1169,7 @@ Public Class frmFac_AltaPrecios2
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -1170,9 +1182,11 @@ Public Class frmFac_AltaPrecios2
         cmbPorCto.SelectedIndex = 0
         txtGpo.Text = ""
         Inicializar_Registro()
-        ' bLoad is False here, so each filter reset fires its handler and rebuilds the grid
-        ' filter. Changing cmbPre back to Lista also reprices the view.
+        ' bLoad is False here, so each filter reset that changes a value fires its handler. The
+        ' group reset does not, so the grid filter is rebuilt below. Changing cmbPre back to
+        ' Lista also reprices the view.
         Inicializar_Filtros()
+        Procesa_grid()
         ActivarInactivar_Insumo(False)
 
     End Sub
@@ -1219,11 +1233,12 @@ Public Class frmFac_AltaPrecios2
             ofrm.Dispose()
 
             ' The security log entry is written after the report dialog closes. Any exception in
-            ' this block is ignored.
+            ' this block is shown to the user.
             strTipo = "R"
             strActividad = "Reporte: Análisis de Precios."
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
 
         End Try
 
@@ -1244,8 +1259,9 @@ Public Class frmFac_AltaPrecios2
         Respuesta = MessageBox.Show("Solicitó actualizar el precio de " + cmbPre.SelectedItem.ToString + vbCr + "de " + davCdx.Count.ToString + " Insumos" + vbCr + vbCr + "Confirmar...", "Actualizar precios...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If Respuesta = MsgBoxResult.Yes Then
             ' A percentage of zero or below, including unparseable text, is refused before any row
-            ' is touched. That keeps the %Cto division from dividing by zero.
-            If decPor > 0 Then
+            ' is touched, as is 100 or more in %Vta mode. That keeps both divisions from dividing
+            ' by zero.
+            If decPor > 0 AndAlso (chkPorVta.Checked = False OrElse decPor < 100) Then
                 Cursor.Current = Cursors.WaitCursor
                 ErrorProv.SetError(txtPorc, "")
                 Actualizar_Precios()

@@ -662,7 +662,7 @@ Public Class frmFac_AltaSeries
         Finally
             cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDOpeSerie.Close()
             cnnBDOpeSerie.Dispose()
         End Try
@@ -703,7 +703,7 @@ Public Class frmFac_AltaSeries
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -740,7 +740,7 @@ Public Class frmFac_AltaSeries
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpeIns.Close()
             cnnBDOpeIns.Dispose()
         End Try
@@ -776,7 +776,7 @@ Public Class frmFac_AltaSeries
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -820,9 +820,10 @@ Public Class frmFac_AltaSeries
                 'Ejecuta la actualizacion de la tabla OpeSerie
                 dapSerie.UpdateCommand = New SqlClient.SqlCommand(strSerie, cnnBDOpe)
                 strDatos = strSerie
-                ' Actualiza_datos shows its own error and does not rethrow. The audit entry and
-                ' beep below therefore follow even when the statement fails.
+                ' Actualiza_datos shows its own error and does not rethrow. A failed statement
+                ' is reported through bolError and leaves the form as entered.
                 Actualiza_datos()
+                If bolError Then Exit Sub
                 strTipo = "M"
                 strActividad = "Modificación: Serie, " & strClave & ", " & txtIns.Text.Trim & " " & lblIns.Text.Trim
                 ' The activity text is cut to 200 characters, e.g. a 230-character text keeps its
@@ -841,6 +842,10 @@ Public Class frmFac_AltaSeries
                 dapSerie.InsertCommand = New SqlClient.SqlCommand(strSerie, cnnBDOpe)
                 strDatos = strSerie
                 Actualiza_datos()
+                If bolError Then
+                    bolExisteSerie = False
+                    Exit Sub
+                End If
                 strTipo = "A"
                 strActividad = "Alta: Serie, " & strClave & ", " & txtIns.Text.Trim & " " & lblIns.Text.Trim
                 If Len(strActividad) > 200 Then strActividad = Mid(strActividad, 1, 200)
@@ -853,7 +858,7 @@ Public Class frmFac_AltaSeries
         Finally
             dapSerie.Dispose()
         End Try
-        ' Runs after both branches and after an error, so the form is always reset and the serie
+        ' Runs after both branches unless the statement failed, so the form is reset and the serie
         ' box reopened.
         Proceso_cancelar()
     End Sub
@@ -879,6 +884,7 @@ Public Class frmFac_AltaSeries
                 dapSerie.DeleteCommand = New SqlClient.SqlCommand(strSerie, cnnBDOpe)
                 strDatos = strSerie
                 Actualiza_datos()
+                If bolError Then Exit Try
                 strTipo = "B"
                 strActividad = "Baja: Serie, " & strClave & ", " & txtIns.Text.Trim & " " & lblIns.Text.Trim
                 If Len(strActividad) > 200 Then strActividad = Mid(strActividad, 1, 200)
@@ -900,11 +906,13 @@ Public Class frmFac_AltaSeries
     ''' </summary>
     Private Sub Actualiza_datos()
         Try
+            bolError = False
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             cmdDatos = New SqlClient.SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            bolError = True
             MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()

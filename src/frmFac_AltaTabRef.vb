@@ -400,7 +400,7 @@ Public Class frmFac_AltaTabRef
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
 
             cnnBDOpeZon.Close()
             cnnBDOpeZon.Dispose()
@@ -458,8 +458,8 @@ Public Class frmFac_AltaTabRef
             strDescContab = strDesc
 
         Else
-            ' Without the accounting connection the account is not checked. Both values become
-            ' NULL through PreparaStr and replace whatever account the row had.
+            ' Without the accounting connection the account is not checked. Leer_Reg below puts
+            ' back the account a stored row had; a new row gets NULL through PreparaStr.
             strCtaContab = ""
             strDescContab = ""
         End If
@@ -488,8 +488,10 @@ Public Class frmFac_AltaTabRef
 
         Call Leer_Reg()
 
-        strCtaContab = strCtaContabA
-        strDescContab = strDescXA
+        If staCnx = "1" Then
+            strCtaContab = strCtaContabA
+            strDescContab = strDescXA
+        End If
 
 
         Try
@@ -503,11 +505,11 @@ Public Class frmFac_AltaTabRef
                 dapReg.UpdateCommand = New SqlCommand(strReg, cnnBDOpe)
 
                 strDatos = strReg
-                ' Actualiza_datos reports its own errors and does not rethrow. Execution always
-                ' reaches the audit entry below, whether or not the statement succeeded.
+                ' Actualiza_datos reports its own errors and does not rethrow. It sets bolError,
+                ' and the audit entry below is written only when the statement succeeded.
                 Call Actualiza_datos()
                 strTipo = "M" : strActividad = "Modificación: Tabla de Referencia Compras, " & Me.txtZon.Text & " " & Me.lblZon.Text.Trim & ",  " & Me.txtSel.Text & " " & Me.lblSel.Text.Trim
-                Call Registra_seguridad()
+                If Not bolError Then Call Registra_seguridad()
 
                 Beep()
 
@@ -523,7 +525,7 @@ Public Class frmFac_AltaTabRef
                 strDatos = strReg
                 Call Actualiza_datos()
                 strTipo = "A" : strActividad = "Alta: Tabla de referencia Compras, " & Me.txtZon.Text & " " & Me.lblZon.Text.Trim & ",  " & Me.txtSel.Text & ", " & Me.lblSel.Text.Trim
-                Call Registra_seguridad()
+                If Not bolError Then Call Registra_seguridad()
 
                 Beep()
 
@@ -560,7 +562,7 @@ Public Class frmFac_AltaTabRef
                 strDatos = strZon
                 Call Actualiza_datos()
                 strTipo = "B" : strActividad = "Baja: Tabla de referencia Compras, " & Me.txtZon.Text & " " & Me.lblZon.Text.Trim & ",  " & Me.txtSel.Text & ", " & Me.lblSel.Text.Trim
-                Call Registra_seguridad()
+                If Not bolError Then Call Registra_seguridad()
 
                 Beep()
 
@@ -630,7 +632,7 @@ Public Class frmFac_AltaTabRef
                         strCtaContab = ""
                     End Try
 
-                    Call Exhibe_CtaContab()
+                    If staCnx = "1" Then Call Exhibe_CtaContab()
 
                     Try
                         strDescContab = darReg.GetString(6).Trim
@@ -669,6 +671,7 @@ Public Class frmFac_AltaTabRef
     End Sub
     Private Sub Actualiza_datos()
         Try
+            bolError = False
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
@@ -676,6 +679,7 @@ Public Class frmFac_AltaTabRef
             cmdDatos.ExecuteNonQuery()
 
         Catch ex As Exception
+            bolError = True
             MessageBox.Show(ex.Message.ToString, "Error", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
@@ -745,6 +749,11 @@ Public Class frmFac_AltaTabRef
             MessageBox.Show("Sólo se permiten cuentas contables de último nivel." & Chr(13) & "La cuenta " & Chr(13) & strCtaContab & " " & strDesc & Chr(13) & _
             "tiene subcuentas. ", "Cuenta contable no autorizada", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+            Return False
+        End If
+
+        If bolExisteCnt = False Then
+            MessageBox.Show("No existe la cuenta contable " & strCtaContab, "Cuenta contable no autorizada", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
 
@@ -1212,7 +1221,7 @@ Public Class frmFac_AltaTabRef
     ''' <summary>
     ''' strNomCta must hold the full EXEC text before this call. When no row comes back,
     ''' ExecuteScalar gives Nothing, which callers treat as not found. On an error the message is
-    ''' shown and strCtaM123 keeps its previous value.
+    ''' shown and strCtaM123 is set to Nothing.
     ''' </summary>
     Private Sub Leer_NomCta()
         Try
@@ -1226,6 +1235,7 @@ Public Class frmFac_AltaTabRef
             strCtaM123 = cmdNomCta.ExecuteScalar
 
         Catch ex As Exception
+            strCtaM123 = Nothing
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdNomCta.Dispose()
@@ -1263,7 +1273,7 @@ Public Class frmFac_AltaTabRef
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
 
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
@@ -1406,7 +1416,7 @@ Public Class frmFac_AltaTabRef
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
 
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()

@@ -561,7 +561,7 @@ Public Class frmFac_AltaTabXml
     Private Sub Ejecuta_Proceso()
         ' The pattern matches the typed text anywhere in the description, and single quotes are
         ' doubled for the filter syntax. For example, "tornillo" becomes (aDes LIKE '*tornillo*').
-        strFilNombre = "(aDes LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aDes LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         strFiltro = ""
         ' An empty search box clears the filter, so every supply is shown again.
         If txtNombre.Text <> "" Then

@@ -22,6 +22,7 @@ Public Class frmFac_AsignarCtoVta
     Dim strScv As String
     Dim strCve As String
     Dim intI As Integer
+    Dim blnErrDatos As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -79,8 +80,10 @@ Public Class frmFac_AsignarCtoVta
     Private Sub grdGpo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdGpo.DoubleClick
         If grdGpo.CurrentRowIndex <> -1 Then
             Actualizar_Gpo()
-            Beep()
-            MessageBox.Show("Registro actualizado...", "Grupo...", MessageBoxButtons.OK)
+            If Not blnErrDatos Then
+                Beep()
+                MessageBox.Show("Registro actualizado...", "Grupo...", MessageBoxButtons.OK)
+            End If
         End If
     End Sub
 
@@ -93,6 +96,7 @@ Public Class frmFac_AsignarCtoVta
     Private Sub grdAlm_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdAlm.DoubleClick
         If grdAlm.CurrentRowIndex <> -1 Then
             Actualizar_Alm()
+            If blnErrDatos Then Exit Sub
             Beep()
             MessageBox.Show("Registro actualizado...", "Almacen...", MessageBoxButtons.OK)
         End If
@@ -165,6 +169,7 @@ Public Class frmFac_AsignarCtoVta
     ''' cnnBDOpe is closed. The loop buttons use Actualiza_datos2 instead.
     ''' </summary>
     Private Sub Actualiza_datos()
+        blnErrDatos = False
         Try
             ' The connection string is set before every Open because each routine disposes
             ' cnnBDOpe when it finishes.
@@ -179,6 +184,7 @@ Public Class frmFac_AsignarCtoVta
 
 
         Catch ex As Exception
+            blnErrDatos = True
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()

@@ -228,8 +228,8 @@ Public Class frmFac_CartaPorteData
         strFiltro = ""
         If txtDes.Text <> "" Then
             ' Doubling single quotes keeps the typed text inside the RowFilter literal, and the
-            ' asterisks make it a contains match. Typing O'Neil gives (aDes1 LIKE '*O''Neil*').
-            strFilDes = "(aDes1 LIKE '*" & Replace(txtDes.Text, "'", "''") & "*')"
+            ' asterisks make it a contains match. Typing O'Neil gives ([Nombre] LIKE '*O''Neil*').
+            strFilDes = "([" & If(mTip = 2, "Descripcion", If(mTip = 3, "DescRem", "Nombre")) & "] LIKE '*" & Replace(EscapaLike(txtDes.Text), "'", "''") & "*')"
             strFiltro = strFilDes
         End If
         ' An empty filter shows every row again.

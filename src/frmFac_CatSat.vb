@@ -50,7 +50,7 @@ Public Class frmFac_CatSat
                 strCdx = "SELECT OpeCatFraAra_c_Cve AS aCve, OpeCatFraAra_c_Des1 AS aDes1 " & _
                         "FROM   OpeCatFraAra_c"
                 Exhibe_grid()
-                grdCdx.CaptionText = "CATALOGO  DE  MUNICIPIOS"
+                grdCdx.CaptionText = "CATALOGO  DE  FRACCIONES  ARANCELARIAS"
             Case 16
                 strCdx = "SELECT OpeCatMun_c_Cve AS aCve, OpeCatMun_c_Des2 AS aDes1 " & _
                         "FROM   OpeCatMun_c"
@@ -379,11 +379,11 @@ Siquiente:
         If txtDes.Text <> "" Then
             ' Quotes are doubled for the filter syntax. Wildcards on both ends make this a
             ' contains match, e.g. O'Hara gives (aDes1 LIKE '*O''Hara*').
-            strFilDes = "(aDes1 LIKE '*" & Replace(txtDes.Text, "'", "''") & "*')"
+            strFilDes = "(aDes1 LIKE '*" & Replace(EscapaLike(txtDes.Text), "'", "''") & "*')"
             If mTip = 22 Then
                 ' Catalog 22 uses a prefix match on aDes2, e.g. san gives (aDes2 LIKE 'san*'). The
                 ' value always ends in *, so PreparaStr never returns NULL here.
-                strFilDes = "(aDes2 LIKE " & PreparaStr(txtDes.Text & "*") & ")"
+                strFilDes = "(aDes2 LIKE " & PreparaStr(EscapaLike(txtDes.Text) & "*") & ")"
             End If
 
             strFiltro = strFilDes

@@ -112,7 +112,7 @@ Public Class frmFac_ConPag
         Try
             ' The exact payment is read back from the balance label, so it carries the two-decimal
             ' rounding shown there.
-            Me.decImpFp = CDec(Me.lblFpSal.Text)
+            Me.decImpFp = CDec(Me.lblFpSal.Text) + CDec(Me.davCdxFp.Item(Me.grdCdxFp.CurrentRowIndex).Item("aImp"))
         Catch ex As Exception
             decImpFp = 0
         End Try
@@ -168,17 +168,20 @@ Public Class frmFac_ConPag
         cnnBDOpeFp.ConnectionString = modstrcnnBDOpe
         cnnBDOpeFp.Open()
 
+        Dim intRow As Integer = Me.grdCdxFp.CurrentRowIndex
+        Dim strCve As String = Me.strCveFp
         For intI = 0 To davCdxFp.Count - 1
             Me.grdCdxFp.CurrentRowIndex = intI
-            ' This loop leaves the grid's current row and strCveFp on the last row, so the next
-            ' Enter applies its amount and the "201" check to that row unless the cashier clicks
-            ' another one.
+            ' This loop moves the grid's current row and strCveFp through every row, and both
+            ' are restored after it, so the next Enter still applies to the row the cashier chose.
             Me.strCveFp = Me.davCdxFp.Item(Me.grdCdxFp.CurrentRowIndex).Item("aCve")
             Me.strDesFp = Me.davCdxFp.Item(Me.grdCdxFp.CurrentRowIndex).Item("aDes")
 
             Me.decImpFp = CDec(Me.davCdxFp.Item(Me.grdCdxFp.CurrentRowIndex).Item("aImp"))
             mdecFpPag += decImpFp
         Next
+        If intRow >= 0 Then Me.grdCdxFp.CurrentRowIndex = intRow
+        Me.strCveFp = strCve
 
         ' Balance is the sale total less all payments, so a 1,000.00 sale with 600.00 paid leaves
         ' 400.00.

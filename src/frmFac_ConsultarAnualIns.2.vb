@@ -37,6 +37,14 @@ Partial Public Class frmFac_ConsultarAnualIns
       strTip = "F"
       txtAlo.Text = "001"
 
+      ' This defaults to the previous month. In March, Month is 3, so the index is 1, which is
+      ' February. January has no earlier month in the year, so it selects itself (index 0).
+      If Today.Month = 1 Then
+         cmbMes.SelectedIndex = Today.Month - 1
+      Else
+         cmbMes.SelectedIndex = Today.Month - 2
+      End If
+
       Select Case modRep
          Case 26    'Imprimir facturación anual por clasificación
             strCdx = "SELECT * FROM vwComTip  ORDER BY aCve"
@@ -185,14 +193,6 @@ Partial Public Class frmFac_ConsultarAnualIns
       Else
          SierraToolStripButton.Visible = False
          fraMes.Visible = False
-      End If
-
-      ' This defaults to the previous month. In March, Month is 3, so the index is 1, which is
-      ' February. January has no earlier month in the year, so it selects itself (index 0).
-      If Today.Month = 1 Then
-         cmbMes.SelectedIndex = Today.Month - 1
-      Else
-         cmbMes.SelectedIndex = Today.Month - 2
       End If
 
       If modRep = 30 Then

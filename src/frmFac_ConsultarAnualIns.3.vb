@@ -466,7 +466,7 @@ Partial Public Class frmFac_ConsultarAnualIns
     Private Sub Ejecuta_Filtro()
         strTip = "F"
         ' The name filter here matches aDes, not aNom as in the movement filters.
-        strFilNombre = "(aDes LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        strFilNombre = "(aDes LIKE " & PreparaStr(EscapaLike(txtNombre.Text) & "*") & ")"
         ' The type is matched against the combo index as text, for example index 2 gives aTip =
         ' "2". Index 5 skips the type filter altogether.
         strFilTip = "(aTip = " & PreparaStr(cmbTip.SelectedIndex.ToString) & ")"
@@ -518,7 +518,7 @@ Partial Public Class frmFac_ConsultarAnualIns
         End If
 
         'Filtra por importe
-        If cmbSigno.Text <> "" Then
+        If cmbSigno.Text <> "" AndAlso IsNumeric(txtImp.Text) Then
             If strFiltro = "" Then
                 strFiltro = strFilImp
             Else

@@ -500,11 +500,11 @@ Partial Public Class frmFac_ConsultarAnualIns
     Private Sub InsertarToolStripButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InsertarToolStripButton.Click
         Try
             ' The current row is copied through Asigna_campos before closing. If that throws, the
-            ' error is swallowed and the form stays open.
+            ' error is shown and the form stays open.
             Asigna_campos()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -698,6 +698,9 @@ Partial Public Class frmFac_ConsultarAnualIns
         End If
 
         'Preservar lo que dice el filter del grid----------------------------
+        If grdCdx.CurrentRowIndex = -1 Then
+            Exit Sub
+        End If
         intS = grdCdx.CurrentRowIndex
         'Trasladar todos los datos del DataView con la  tabla
         davCdx2 = New DataView
@@ -716,8 +719,9 @@ Partial Public Class frmFac_ConsultarAnualIns
         '-------------------------------------------------------------------------
         Try
 
-            ' Report 35 is set only while the chart dialog is open. Afterwards modRep is left at
-            ' 29, whatever report was active before.
+            ' Report 35 is set only while the chart dialog is open. Afterwards modRep is set back
+            ' to the report that was active before.
+            Dim intRepAnt As Integer = modRep
             modRep = 35
 
             modDataView = davCdx2
@@ -726,7 +730,7 @@ Partial Public Class frmFac_ConsultarAnualIns
             frmReportes2.ShowDialog()
             frmReportes2.Dispose()
 
-            modRep = 29
+            modRep = intRepAnt
 
             strTipo = "R"
             strActividad = "Reporte: Gráfica de Barras de Compras Anual. " & modTit

@@ -135,9 +135,9 @@ Partial Public Class frmFac_ConsultarAnualIns
                 Case 11 : strMes = "Diciembre"
                 End Select
                 modFiltros = "Facturación a " & strMes & " del " & modAno
-                ' Len returns a nonzero length for any text, which counts as True. The text is not
-                ' trimmed here, unlike the filter check above.
-                If Len(txtGpoCli.Text) Then
+                ' Len returns a nonzero length for any text, which counts as True. The text is
+                ' trimmed here, like the filter check above.
+                If Len(txtGpoCli.Text.Trim) Then
                     Try
                         ' If strNomGpoCli is Nothing, Trim throws before the assignment, so the
                         ' title is left without the group part.

@@ -409,9 +409,9 @@ Public Class frmFac_ConsultarAudFacCnt
         End Select
 
         strTip = "F"
-        ' The asterisks on both sides make the name match anywhere in aNom. Quotes are doubled for
-        ' the RowFilter expression.
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        ' The asterisks on both sides make the name match anywhere in aNom. Quotes are doubled and
+        ' wildcards and brackets enclosed for the RowFilter expression.
+        strFilNombre = "(aNom LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         strFilTip = "(aTip = " & PreparaStr("F") & ")"
         strFilCc = "(aCc = " & PreparaStr(strCc) & ")"
         strFilAudCxc = "(aCnt = " & PreparaStr(strAudCxc) & ")"
@@ -646,8 +646,8 @@ Public Class frmFac_ConsultarAudFacCnt
                 Try
                     strClave = dr1("aCve")
                     ' A null aNum or aFac throws here and the inner Catch skips the rest of the
-                    ' row. That row keeps the query's placeholders: aSub 0.00, aTot 0.00 and aCnt
-                    ' "-".
+                    ' row. That row keeps the query's placeholders aSub 0.00 and aTot 0.00, and is
+                    ' marked aCnt "0".
                     strCveCli = dr1("aNum").Trim
                     strFac = dr1("aFac").Trim
                     ' A null aPol becomes an empty key. PreparaStr turns it into NULL, and "=
@@ -688,6 +688,7 @@ Public Class frmFac_ConsultarAudFacCnt
                         dr1("aCnt") = "0"
                     End If
                 Catch ex2 As Exception
+                    dr1("aCnt") = "0"
                 End Try
             Catch ex1 As Exception
                 MessageBox.Show(ex1.Message.ToString)
@@ -925,6 +926,10 @@ Public Class frmFac_ConsultarAudFacCnt
         Respuesta = MessageBox.Show("Este proceso:" & Chr(13) & "Audita que todas las facturas y notas de crédito tengan póliza contable" & Chr(13) & Chr(13) & _
                                      "Confirmar...", "Auditar documentos...", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
         If Respuesta = MsgBoxResult.Yes Then
+            If dtpFechaIni.Value.Date > dtpFechaFin.Value.Date Then
+                MessageBox.Show("La fecha inicial es mayor que la fecha final.", "Fechas", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             Cursor.Current = Cursors.WaitCursor
             ' The pickers are clamped to the range just audited. Later date changes can then only
             ' narrow within the rows that Exhibe_grid loaded.

@@ -511,7 +511,7 @@ Public Class frmFac_ConsultarAudFacCxc
 
         strTip = "F"
 
-        strFilNombre = "(aNom LIKE '*" & txtNombre.Text & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         strFilTip = "(aTip = " & PreparaStr("F") & ")"
         strFilCc = "(aCc = " & PreparaStr(strCc) & ")"
         strFilAudCxc = "(aCxc = " & PreparaStr(strAudCxc) & ")"
@@ -813,9 +813,9 @@ Public Class frmFac_ConsultarAudFacCxc
                     dr1 = dasCdx.Tables("tabCdx").Rows(intI)
                     Try
                         strClave = dr1.Item("aCve")
-                        ' A null aNum or aFac throws on Trim and the row is skipped by the empty
-                        ' catch. It then keeps the query's placeholders: aSub and aTot 0.00, and
-                        ' aCxc "-".
+                        ' A null aNum or aFac throws on Trim and the row is skipped by the
+                        ' catch. It then keeps the query's placeholders aSub and aTot 0.00, and is
+                        ' marked aCxc "0".
                         strCveCli = dr1.Item("aNum").Trim
                         strFac = dr1.Item("aFac").Trim
                         ' A null aIva fails the conversion and counts as 0.
@@ -851,7 +851,7 @@ Public Class frmFac_ConsultarAudFacCxc
                         End If
 
                     Catch ex As Exception
-
+                        dr1.Item("aCxc") = "0"
                     End Try
 
                 Catch ex As Exception
@@ -1118,6 +1118,11 @@ Public Class frmFac_ConsultarAudFacCxc
     End Sub
 
     Private Sub CalcularToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalcularToolStripButton.Click
+
+        If dtpFechaFin.Value.Date < dtpFechaIni.Value.Date Then
+            MessageBox.Show("La fecha final es anterior a la fecha inicial.", "Fechas", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
 
         Cursor.Current = Cursors.WaitCursor
 

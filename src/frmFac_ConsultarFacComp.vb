@@ -321,6 +321,24 @@ Public Class frmFac_ConsultarFacComp
             Calcula_total()
 
         Catch exc As Exception
+            txtAlm.Text = ""
+            lblAlm.Text = ""
+            txtTabIva.Text = ""
+            lblIva.Text = ""
+            txtTca.Text = ""
+            txtPed.Text = ""
+            txtAdu.Text = ""
+            txtFac.Text = ""
+            txtPrv.Text = ""
+            lblPrv.Text = ""
+            lblDom.Text = ""
+            lblCiu.Text = ""
+            lblPol.Text = ""
+            lblSub.Text = ""
+            txtIva.Text = ""
+            lblTot.Text = ""
+            lblReg.Text = ""
+            lblImporteTexto.Text = ""
 
         End Try
 
@@ -504,14 +522,14 @@ Public Class frmFac_ConsultarFacComp
 
         Try
 
-            cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
-            cnnBDOpePorIva.Open()
+            cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCdx.Open()
 
 
             strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = " & PreparaStr(strClaveIns)
 
-            cmdIns = New SqlClient.SqlCommand(strIns, cnnBDOpePorIva)
-            dapIns.SelectCommand = New SqlClient.SqlCommand(strIns, cnnBDOpePorIva)
+            cmdIns = New SqlClient.SqlCommand(strIns, cnnBDOpeCdx)
+            dapIns.SelectCommand = New SqlClient.SqlCommand(strIns, cnnBDOpeCdx)
 
             darIns = cmdIns.ExecuteReader()
 
@@ -543,8 +561,8 @@ Public Class frmFac_ConsultarFacComp
             dapIns.Dispose()
             darIns.Close()
 
-            cnnBDOpePorIva.Close()
-            cnnBDOpePorIva.Dispose()
+            cnnBDOpeCdx.Close()
+            cnnBDOpeCdx.Dispose()
 
         End Try
 
@@ -1129,8 +1147,8 @@ Public Class frmFac_ConsultarFacComp
                 strTip = "C"
         End Select
 
-        strFilNombre = "(aNom LIKE '*" & txtNombre.Text.Replace("'", "''") & "*')"
-        strFilFac = "(aFac LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
+        strFilNombre = "(aNom LIKE '*" & EscapaLike(txtNombre.Text).Replace("'", "''") & "*')"
+        strFilFac = "(aFac LIKE " & PreparaStr(EscapaLike(txtFactura.Text) & "*") & ")"
         strFilTipo = "(aTip = " & PreparaStr(strTip) & ")"
 
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")

@@ -143,9 +143,9 @@ Partial Public Class frmFac_ConsultarFacturas
                                 & " ORDER BY aIns, aFec, aFac"
                             End If
                         Else
-                            strCdx = "SELECT * FROM vwMov WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND aTip = " & PreparaStr("F") _
+                            strCdx = "SELECT * FROM vwMov WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND (aTip = " & PreparaStr("F") _
                             & " OR aTip = " & PreparaStr("N") _
-                            & " OR aTip = " & PreparaStr("K") _
+                            & " OR aTip = " & PreparaStr("K") & ")" _
                             & " ORDER BY aIns, aFec, aFac"
                         End If
                     Else 'Fecha de captura
@@ -169,9 +169,9 @@ Partial Public Class frmFac_ConsultarFacturas
                                 & " ORDER BY aDes, aFec, aFac"
                             End If
                         Else
-                            strCdx = "SELECT * FROM vwMov WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND aTip = " & PreparaStr("F") _
+                            strCdx = "SELECT * FROM vwMov WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND (aTip = " & PreparaStr("F") _
                             & " OR aTip = " & PreparaStr("N") _
-                            & " OR aTip = " & PreparaStr("K") _
+                            & " OR aTip = " & PreparaStr("K") & ")" _
                             & " ORDER BY aDes, aFec, aFac"
                         End If
                     End If
@@ -373,9 +373,9 @@ Partial Public Class frmFac_ConsultarFacturas
                             & " OR aTip = " & PreparaStr("K") _
                             & " ORDER BY aAge, aFec, aFac"
                         Else
-                            strCdx = "SELECT * FROM vwDocCli WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND aTip = " & PreparaStr("F") _
+                            strCdx = "SELECT * FROM vwDocCli WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND (aTip = " & PreparaStr("F") _
                             & " OR aTip = " & PreparaStr("N") _
-                            & " OR aTip = " & PreparaStr("K") _
+                            & " OR aTip = " & PreparaStr("K") & ")" _
                             & " ORDER BY aAge, aFec, aFac"
                         End If
 
@@ -386,9 +386,9 @@ Partial Public Class frmFac_ConsultarFacturas
                             & " OR aTip = " & PreparaStr("K") _
                             & " ORDER BY aNag, aFec, aFac"
                         Else
-                            strCdx = "SELECT * FROM vwDocCli WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND aTip = " & PreparaStr("F") _
+                            strCdx = "SELECT * FROM vwDocCli WHERE aGpo = " & PreparaStr(txtGpo.Text) & " AND (aTip = " & PreparaStr("F") _
                             & " OR aTip = " & PreparaStr("N") _
-                            & " OR aTip = " & PreparaStr("K") _
+                            & " OR aTip = " & PreparaStr("K") & ")" _
                             & " ORDER BY aNag, aFec, aFac"
                         End If
                     End If

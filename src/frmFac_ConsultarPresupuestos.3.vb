@@ -525,10 +525,11 @@ Partial Public Class frmFac_ConsultarPresupuestos
                 Catch ex As Exception
                     strCiu = ""
                 End Try
+                lblCiu.Text = ""
+                strEdo = ""
                 Leer_Ciudad()
                 ' Leer_Ciudad must run first because it fills lblCiu and strEdo. If the city key
-                ' is not found, both keep whatever they held before, so the previous record's city
-                ' can carry over.
+                ' is not found, both stay blank.
                 lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo.Trim
                 modCiu = lblCiu.Text.Trim
                 Try

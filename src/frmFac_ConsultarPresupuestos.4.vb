@@ -249,7 +249,7 @@ Partial Public Class frmFac_ConsultarPresupuestos
         ' The name filter is added only when text is typed. The number and date filters always
         ' apply, and an empty number box gives LIKE '*', which matches every non-null aFac. aSfa =
         ' "1" is added only when chkFac is checked.
-        strFilNombre = "(aNom LIKE '*" & txtNombre.Text & "*')"
+        strFilNombre = "(aNom LIKE '*" & EscapaLike(txtNombre.Text).Replace("'", "''") & "*')"
         strFilFac = "(aFac LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")
         strFecha2 = Format(dtpFechaFin.Value.Date, "yyyyMMdd")
@@ -482,9 +482,9 @@ Partial Public Class frmFac_ConsultarPresupuestos
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpeIva.Close()
             cnnBDOpeIva.Dispose()
         End Try

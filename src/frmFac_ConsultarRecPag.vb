@@ -197,10 +197,10 @@ Public Class frmFac_ConsultarRecPag
         ' dtpFecFin2 is hidden and only carries the end date plus one day for the filter.
         dtpFecFin2.Value = dtpFecFin.Value.AddDays(1)
 
-        ' The upper bound is the day after the chosen end date, compared with <=, so rows stamped
-        ' later on the final day still pass. Example: end 15/03 gives aFec <= '16/03'. Both dates
+        ' The upper bound is the day after the chosen end date, compared with <, so rows stamped
+        ' later on the final day still pass. Example: end 15/03 gives aFec < '16/03'. Both dates
         ' are culture-formatted short dates.
-        strFilFecha = "(aFec >= " & PreparaStr(dtpFecIni.Value.ToShortDateString) & " AND aFec <= " & PreparaStr(dtpFecFin2.Value.ToShortDateString) & ")"
+        strFilFecha = "(aFec >= " & PreparaStr(dtpFecIni.Value.ToShortDateString) & " AND aFec < " & PreparaStr(dtpFecFin2.Value.ToShortDateString) & ")"
 
         ' These cases follow the order of cmbRep's items: 0 keeps rows with a positive amount, 1
         ' keeps rows with a zero amount, 2 adds no condition.
@@ -352,7 +352,7 @@ Public Class frmFac_ConsultarRecPag
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

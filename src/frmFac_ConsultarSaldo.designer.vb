@@ -153,7 +153,7 @@ Partial Class frmFac_ConsultarSaldo
         Me.Fec.FormatInfo = Nothing
         Me.Fec.HeaderText = "Fecha"
         Me.Fec.MappingName = "aFec"
-        Me.Fec.NullText = "50"
+        Me.Fec.NullText = ""
         Me.Fec.ReadOnly = True
         Me.Fec.Width = 68
         '

@@ -356,7 +356,7 @@ Public Class frmFac_ConsultarSeries
         ' Contains match on the item name: "bomba" gives (aNomIns LIKE '*bomba*'). Single quotes
         ' are doubled so a name like a'b does not break the filter. Unlike the other three, this
         ' text is not trimmed.
-        strFilNombre = "(aNomIns LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNomIns LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         ' Prefix match on the serial: "AB1" gives (aCve LIKE 'AB1*').
         strFilSerie = "(aCve LIKE " & PreparaStr(txtSerie.Text & "*") & ")"
         ' Rows match only when aCli equals the text exactly, so a partly typed key is not matched
@@ -765,6 +765,7 @@ Public Class frmFac_ConsultarSeries
 
             ' The report receives the filtered view as shown, not the full table.
             modDataView = davSerie
+            frmImp = New frmFac_ImpReportes
             frmImp.ShowDialog()
             frmImp.Dispose()
 
@@ -774,6 +775,7 @@ Public Class frmFac_ConsultarSeries
             strActividad = "Reporte: Series.  Por " & cmbRep.SelectedItem
             Registra_seguridad()
         Catch Excp As Exception
+            MessageBox.Show(Excp.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
         Cursor.Current = Cursors.Default
     End Sub

@@ -14,6 +14,7 @@ Public Class frmFac_ConsultarServicios
 
     Private Sub frmCnt_ConsultaZon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         modClaveDep = ""
+        modClaveSer = ""
         Inicializar_filtros()
         Exhibe_grid()
         Tool_tips()
@@ -183,6 +184,7 @@ Public Class frmFac_ConsultarServicios
             ' Logged only after the report dialog closes without an exception.
             Registra_seguridad()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

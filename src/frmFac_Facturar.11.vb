@@ -298,10 +298,12 @@ Partial Public Class frmFac_Facturar
                         decPiv = darIva.GetDecimal(1)
                         decPivPg = decPiv
                         lblIva.Text = Format(decPiv, "###0.0000")
+                        bolExisteIva = True
                     Catch ex As Exception
-
+                        decPiv = 0
+                        decPivPg = 0
+                        lblIva.Text = ""
                     End Try
-                    bolExisteIva = True
                 End If
             End If
         Catch ex As Exception

@@ -46,7 +46,7 @@ Partial Public Class frmFac_Facturar
                 Try
                     lblCli.Text = darProveedores.GetString(2).Trim
                 Catch ex As Exception
-                    txtCli.Text = ""
+                    lblCli.Text = ""
                 End Try
                 mCliNom = lblCli.Text.Trim
                 strNomCli = mCliNom
@@ -116,8 +116,7 @@ Partial Public Class frmFac_Facturar
                     strCiu = ""
                 End Try
                 ' Leer_Ciudad looks up strCiu, so it must follow the read of column 5. It fills
-                ' mCliCiu and strEdo for the next line. If no city is found, both keep their
-                ' earlier values.
+                ' mCliCiu and strEdo for the next line. If no city is found, both are empty.
                 Leer_Ciudad()
 
                 lblCiu.Text = mCliCiu.Trim & ", " & strEdo.Trim
@@ -169,7 +168,7 @@ Partial Public Class frmFac_Facturar
                     Else
                         chkIva.Checked = False
                     End If
-                End If
+                Else
 
                 'Aquí revisamos la configuración del check de Calculo IVA segun
                 'el tipo de comprobante.
@@ -178,6 +177,7 @@ Partial Public Class frmFac_Facturar
                     chkIva.Checked = False
                 Else
                     chkIva.Checked = True
+                End If
                 End If
                 '**************************************************************************
 
@@ -457,12 +457,17 @@ Partial Public Class frmFac_Facturar
 
     ''' <summary>
     ''' Looks up strCiu and sets the city, state and country fields. When no row matches, those
-    ''' fields keep their previous values and bolExisteCiu stays False.
+    ''' fields are empty and bolExisteCiu stays False.
     ''' </summary>
     Private Sub Leer_Ciudad()
         Try
 
             bolExisteCiu = False
+            mCliCiu = ""
+            strEdo = ""
+            mCliEdo = ""
+            strPai = ""
+            mCliPai = ""
 
             '*** Conecta a BD operativa ***
             cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
@@ -537,10 +542,12 @@ Partial Public Class frmFac_Facturar
         decTotRetIsr = 0
         decTotRetIva = 0
         decTotDsc = 0
+        decTotTot = 0
 
 
         cnnBDOpeIns.ConnectionString = modstrcnnBDOpe
         cnnBDOpeIns.Open()
+        Try
 
 
         For intI = 1 To intReg
@@ -607,8 +614,10 @@ Partial Public Class frmFac_Facturar
         decTotRetIsr = 0
         decTotRetIva = 0
 
+        Finally
         cnnBDOpeIns.Close()
         cnnBDOpeIns.Dispose()
+        End Try
 
         Calcular_decLinFac()
 
@@ -617,7 +626,6 @@ Partial Public Class frmFac_Facturar
         lblReg.Text = StrDup(3 - Len(davCdx.Count.ToString), "0") & davCdx.Count.ToString & "/" & StrDup(3 - Len(decLinFac.ToString), "0") & decLinFac.ToString
 
 
-        ' With no rows, the subtotal, tax and total labels keep their previous text.
         If davCdx.Count > 0 Then
 
             decTotSub = Math.Round(decTotSub, 4)
@@ -663,7 +671,12 @@ Partial Public Class frmFac_Facturar
                 fraDls.Visible = False
             End If
 
-
+        Else
+            lblRetIsr.Text = "0.00"
+            lblRetIva.Text = "0.00"
+            lblSub.Text = "0.00"
+            txtIva.Text = "0.00"
+            lblTot.Text = "0.00"
         End If
 
         ' Val returns 0 for an empty or non-numeric limit, so no limit is enforced. The check runs

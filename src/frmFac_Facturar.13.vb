@@ -34,7 +34,7 @@ Partial Public Class frmFac_Facturar
                 ' Flete
                 decTotRetIsr = 0
                 Calcular_SubTotRecRes()
-                decTotRetIva = decTotSub * mdecPorFle / 100
+                decTotRetIva = decSubTotRecRes * mdecPorFle / 100
         End Select
     End Sub
     ''' <summary>
@@ -500,12 +500,12 @@ Partial Public Class frmFac_Facturar
 
         ' Usocfdi
         Try
-            ' The stored Uso CFDI applies only to index 6; other types get index 21.
+            ' Index 6 gets index 22; other types get the stored Uso CFDI.
             If cmbTipoFac.SelectedIndex = 6 Then
-                cmbUsoCfdi.SelectedIndex = mintUsoCfdi
-            Else
                 'Sin efectos fiscales
-                cmbUsoCfdi.SelectedIndex = 21
+                cmbUsoCfdi.SelectedIndex = 22
+            Else
+                cmbUsoCfdi.SelectedIndex = mintUsoCfdi
             End If
 
         Catch ex As Exception

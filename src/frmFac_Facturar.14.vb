@@ -81,9 +81,13 @@ Partial Public Class frmFac_Facturar
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -127,11 +131,11 @@ Partial Public Class frmFac_Facturar
         decIvaPol = decHab
 
         If radD.Checked = False Then
-            ' When radD is not checked and the sides differ, VAT becomes customer minus sales.
-            ' Example: total 1160.01 and sales 1000 give VAT 160.01. Withholdings are not part of
-            ' this figure.
+            ' When radD is not checked and the sides differ, VAT becomes customer plus
+            ' withholdings minus sales. Example: total 1160.01, no withholdings and sales 1000 give
+            ' VAT 160.01.
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -228,9 +232,13 @@ Partial Public Class frmFac_Facturar
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -293,7 +301,7 @@ Partial Public Class frmFac_Facturar
 
         If radD.Checked = False Then
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -386,9 +394,13 @@ Partial Public Class frmFac_Facturar
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -447,7 +459,7 @@ Partial Public Class frmFac_Facturar
 
         If radD.Checked = False Then
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -498,13 +510,13 @@ Partial Public Class frmFac_Facturar
                         decCan = davCdx(grdCdx.CurrentRowIndex)("aCan")
                         decUni = davCdx(grdCdx.CurrentRowIndex)("aUni")
                         decSel(intKont) = decSel(intKont) + (decCan * decUni)
-                        ' The cursor moves to the next row only when a flag is found. A row with
-                        ' no "1" in strVecSel is read again on the next pass.
-                        grdCdx.CurrentRowIndex = intSel + 1
                         Exit Do
                     End If
                     intKont = intKont + 1
                 Loop
+                ' The cursor moves to the next row after every pass, whether or not a flag is
+                ' found in strVecSel.
+                grdCdx.CurrentRowIndex = intSel + 1
             Next
             grdCdx.CurrentRowIndex = 0
             cnnBDOpe.Close()
@@ -596,7 +608,7 @@ Partial Public Class frmFac_Facturar
         Finally
             cmdReg.Dispose()
             dapReg.Dispose()
-            darReg.Close()
+            If darReg IsNot Nothing Then darReg.Close()
         End Try
     End Sub
     Private Sub Registra_EnGrid2()

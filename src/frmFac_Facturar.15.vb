@@ -95,9 +95,9 @@ Partial Public Class frmFac_Facturar
             MessageBox.Show(ex.Message.ToString)
 
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
@@ -122,6 +122,10 @@ Partial Public Class frmFac_Facturar
             Selecciona_strIncFolioCnt()
 
             Genera_folioCnt()
+            If bolErrorPol = True Then
+                strClavePol = ""
+                Exit Sub
+            End If
 
             ' Pads the folio to six digits. For example, folio 42 becomes "000042".
             strFolioCnt = StrDup(6 - Len(intFolioCnt.ToString.Trim), "0") + intFolioCnt.ToString.Trim
@@ -206,6 +210,7 @@ Partial Public Class frmFac_Facturar
             intFolioCnt = CInt(cmdFolio.ExecuteScalar())
 
         Catch ex As Exception
+            bolErrorPol = True
             MessageBox.Show(ex.Message.ToString)
 
         Finally
@@ -281,6 +286,7 @@ Partial Public Class frmFac_Facturar
 
 
         Catch ex As Exception
+            bolErrorPol = True
             MessageBox.Show(ex.Message.ToString)
 
         Finally
@@ -391,9 +397,9 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
 
@@ -420,7 +426,7 @@ Partial Public Class frmFac_Facturar
             Calcula_total()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
@@ -569,9 +575,9 @@ Partial Public Class frmFac_Facturar
             MessageBox.Show(ex.Message.ToString)
 
         Finally
-            cmdDoc2.Dispose()
+            If cmdDoc2 IsNot Nothing Then cmdDoc2.Dispose()
             dapDoc2.Dispose()
-            darDoc2.Close()
+            If darDoc2 IsNot Nothing Then darDoc2.Close()
             cnnBDOpe2.Close()
             cnnBDOpe2.Dispose()
 
@@ -667,7 +673,7 @@ Partial Public Class frmFac_Facturar
             Calcula_total()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
 

@@ -15,6 +15,8 @@ Imports System.Management
 Partial Public Class frmFac_Facturar
     Inherits System.Windows.Forms.Form
 
+    Private bolErrorSur As Boolean = False
+
     Private Sub Registra_CdxNotaVta()
         For intJ = 0 To davCdxIns.Count - 1
             '//////////////////////////Extraer los datos del registro
@@ -64,7 +66,7 @@ Partial Public Class frmFac_Facturar
         If davCdxIns.Count > 0 Then
             For intI = 0 To davCdxIns.Count - 1
                 Try
-                    dr1 = dasCdxIns.Tables("tabCdxIns").Rows(intI)
+                    dr1 = dasCdxIns.Tables(0).Rows(intI)
                     Try
                         strClaveIns = dr1.Item("aIns")
                     Catch ex As Exception
@@ -112,6 +114,7 @@ Partial Public Class frmFac_Facturar
                 decCan = 0
             End Try
             Leer_decSur()
+            If bolErrorSur Then Continue For
             ' OpeMpr_Sur is a running total. The quantity already recorded by Leer_decSur is added
             ' to this line's quantity, so 4 already recorded plus 3 now gives 7. Leer_decSur must
             ' run first because it resets decSur to 0.
@@ -195,6 +198,7 @@ Partial Public Class frmFac_Facturar
 
     Private Sub Leer_decSur()
         decSur = 0
+        bolErrorSur = False
         Try
             cnnBDOpeDoc.ConnectionString = modstrcnnBDOpe
             cnnBDOpeDoc.Open()
@@ -216,6 +220,7 @@ Partial Public Class frmFac_Facturar
                 End If
             End If
         Catch ex As Exception
+            bolErrorSur = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdDoc.Dispose()
@@ -267,9 +272,9 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If Not cmdFol Is Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If Not darFol Is Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -299,9 +304,9 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If Not cmdFol Is Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If Not darFol Is Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -427,6 +432,10 @@ Partial Public Class frmFac_Facturar
         ' Leer_Mov must fill datMov before Calcular_EntradasSalidas computes on it. strClave must
         ' be set before the opening count is read.
         Leer_Mov()
+        If datMov Is Nothing Then
+            lblExi.Text = ""
+            Exit Sub
+        End If
         strClave = strClaveIns
         Calcular_InvFisicoInicial()
         Calcular_EntradasSalidas()
@@ -450,6 +459,7 @@ Partial Public Class frmFac_Facturar
                 davMov = dasMov.Tables("tblMov").DefaultView
             End If
         Catch ex As Exception
+            datMov = Nothing
             MessageBox.Show(ex.Message.ToString, "Error", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

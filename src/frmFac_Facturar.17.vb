@@ -9,6 +9,8 @@ Imports System.Net.Mail
 Partial Public Class frmFac_Facturar
     Inherits System.Windows.Forms.Form
 
+    Private bolGraboDocCxc As Boolean
+
     Private Sub Autoriza_Opciones()
         For intJ = 1 To intMaxOpc
             Select Case intJ
@@ -281,6 +283,9 @@ Partial Public Class frmFac_Facturar
                     .Item(grdCdx.CurrentRowIndex)("aTiv") = strTiv
                     .Item(grdCdx.CurrentRowIndex)("aIva") = decExt * decIvaIns / 100
                     .Item(grdCdx.CurrentRowIndex)("aPes") = 0
+                    .Item(grdCdx.CurrentRowIndex)("aCveSat") = strCveSat
+                    .Item(grdCdx.CurrentRowIndex)("aUniSat") = strUniSat
+                    .Item(grdCdx.CurrentRowIndex)("aCtaPred") = strCtaPred
                 End With
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString())
@@ -340,6 +345,7 @@ Partial Public Class frmFac_Facturar
             decTotTot = Math.Round(decTotTot, 2)
         End If
 
+        bolGraboDocCxc = False
         Try
             ' Grabar Encabezado de Cxc.
             Asignar_NomTemp()
@@ -366,6 +372,9 @@ Partial Public Class frmFac_Facturar
         Finally
             dapDoc.Dispose()
         End Try
+        If Not bolGraboDocCxc Then
+            Exit Sub
+        End If
         ' Grabar Detalle de Documento de Cx c.
         Grabar_CdxCxc()
     End Sub
@@ -431,6 +440,7 @@ Partial Public Class frmFac_Facturar
             cnnBDCxc.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCxc)
             cmdDatos.ExecuteNonQuery()
+            bolGraboDocCxc = True
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" + Err.Number.ToString + " " + Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -41,9 +41,9 @@ Partial Public Class frmFac_Facturar
         Finally
             ' Reader and connection are closed on every path, because each call opens the
             ' connection again.
-            cmdSerie.Dispose()
+            If cmdSerie IsNot Nothing Then cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDPolSerie.Close()
             cnnBDPolSerie.Dispose()
         End Try
@@ -390,7 +390,7 @@ Partial Public Class frmFac_Facturar
             If bolExisteAge = False Then
                 Beep()
                 ErrorProv.SetError(txtAge, "No existe el agente")
-                txtFac.Focus()
+                txtAge.Focus()
                 Validar_CamposFac = False
                 Exit Function
             Else
@@ -592,14 +592,14 @@ Partial Public Class frmFac_Facturar
         End Try
     End Function
     ''' <summary>
-    ''' Shared cleanup for Valida_Nota. It expects cmdCdx, dapCdx and darCdx to have been assigned
-    ''' before it runs.
+    ''' Shared cleanup for Valida_Nota. It skips cmdCdx and darCdx when they have not been
+    ''' assigned yet.
     ''' </summary>
     Private Sub Finalizar_OpeNot()
 
-        cmdCdx.Dispose()
+        If cmdCdx IsNot Nothing Then cmdCdx.Dispose()
         dapCdx.Dispose()
-        darCdx.Close()
+        If darCdx IsNot Nothing Then darCdx.Close()
         cnnBDOpeNot.Close()
         cnnBDOpeNot.Dispose()
     End Sub

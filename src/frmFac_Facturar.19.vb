@@ -93,9 +93,9 @@ Partial Public Class frmFac_Facturar
                 Return False
             End If
         Catch ex As Exception
-            cmdFolFe.Dispose()
+            If cmdFolFe IsNot Nothing Then cmdFolFe.Dispose()
             dapFolFe.Dispose()
-            darFolFe.Close()
+            If darFolFe IsNot Nothing Then darFolFe.Close()
             cnnBDOpeFeFol.Close()
             cnnBDOpeFeFol.Dispose()
             Return False

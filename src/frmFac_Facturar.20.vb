@@ -182,7 +182,7 @@ Partial Public Class frmFac_Facturar
             dapCli.SelectCommand = New SqlClient.SqlCommand(strCli, cnnBDOpeCli)
             dasCli = New DataSet
             dapCli.Fill(dasCli, "tblCli")
-            datCli = dasCli.Tables("blCli")
+            datCli = dasCli.Tables("tblCli")
             If Not dasCli Is Nothing Then
                 davCli = New DataView
                 ' DefaultView is left with no sort or filter, so callers can index Rows with the
@@ -192,6 +192,7 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            davCli = New DataView(New DataTable)
         Finally
             dapCli.Dispose()
             dasCli.Dispose()
@@ -444,6 +445,7 @@ Partial Public Class frmFac_Facturar
         'Leer la tabla de Instrucciones
         Try
             strNomIns = ""
+            strCtaCntCom = "" : strCtaCntVta = ""
             bolExisteIns = False
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()

@@ -72,7 +72,7 @@ Partial Public Class frmFac_Facturar
             If darUpc.HasRows Then
                 If darUpc.Read Then
                     Try
-                        strNomIns = darIns.GetString(1).Trim
+                        strNomIns = darUpc.GetString(1).Trim
                     Catch ex As Exception
                         strNomIns = ""
                     End Try
@@ -87,9 +87,9 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdUpc.Dispose()
+            If cmdUpc IsNot Nothing Then cmdUpc.Dispose()
             dapUpc.Dispose()
-            darUpc.Close()
+            If darUpc IsNot Nothing Then darUpc.Close()
             cnnBDOpeUpc.Close()
             cnnBDOpeUpc.Dispose()
         End Try
@@ -158,7 +158,7 @@ Partial Public Class frmFac_Facturar
                 , "Información...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show("No hay conexión a Cuentas por Cobrar", "Información no disponible...",
-                MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Warning)
+                MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
     End Sub
     Private Sub Cargar_Imagen()
@@ -185,8 +185,8 @@ Partial Public Class frmFac_Facturar
                 dr1.Item("aJpg") = im
             Catch ex As Exception
             Finally
-                br.Close()
-                fs.Close()
+                If br IsNot Nothing Then br.Close()
+                If fs IsNot Nothing Then fs.Close()
             End Try
         Next
         cnnBDOpeImg.Close()
@@ -306,7 +306,7 @@ Partial Public Class frmFac_Facturar
         strLinea &= mUuid & "|"
         strLinea &= mFecCert & "|"
         strLinea &= strSelloCfd & "|"
-        strLinea &= mFeCer & "||"
+        strLinea &= mCertSat & "||"
 
         mCadOriCerSat = strLinea
     End Sub

@@ -151,7 +151,7 @@ Partial Public Class frmFac_Facturar
 
         If nc = atributos.GetNamedItem("noCertificado").Value Then
         Else
-            strMsgTim = "NO coincide el numero de certificado {0} {1} " + nc + atributos.GetNamedItem("noCertificado").Value.ToString
+            strMsgTim = String.Format("NO coincide el numero de certificado {0} {1} ", nc, atributos.GetNamedItem("noCertificado").Value.ToString)
             validacion = False
         End If
 
@@ -249,6 +249,7 @@ Partial Public Class frmFac_Facturar
         Dim cb As iTextSharp.text.pdf.PdfContentByte = Nothing
         Dim pagerectsize As iTextSharp.text.Rectangle = Nothing
         Dim numberOfPages As Integer = 0
+        Dim fs As FileStream = Nothing
         Try
             'Se crea una instancia de la clase PdfReader con el archivo de origen
             reader = New iTextSharp.text.pdf.PdfReader(sourceFile)
@@ -257,7 +258,8 @@ Partial Public Class frmFac_Facturar
             pagerectsize = reader.GetPageSizeWithRotation(1)
 
             'Se crea una instancia de la clase PdfStamper con el archivo de destino
-            stamper = New iTextSharp.text.pdf.PdfStamper(reader, New FileStream(outputFile, FileMode.Create))
+            fs = New FileStream(outputFile, FileMode.Create)
+            stamper = New iTextSharp.text.pdf.PdfStamper(reader, fs)
 
             'Se crea una imagen del tipo iTextSharp.text.Image con la imagen JPG o PNG
             image = iTextSharp.text.Image.GetInstance(watermarkImage)
@@ -294,6 +296,14 @@ Partial Public Class frmFac_Facturar
             reader.Close()
 
         Catch ex As Exception
+            If stamper IsNot Nothing Then
+                Try
+                    stamper.Close()
+                Catch
+                End Try
+            End If
+            If fs IsNot Nothing Then fs.Dispose()
+            If reader IsNot Nothing Then reader.Close()
             Throw ex
         End Try
     End Sub
@@ -541,7 +551,7 @@ Partial Public Class frmFac_Facturar
         End Try
         decCliPol = decHab
         Registra_EnGrid2()
-        decTot = decDeb
+        decTot = decHab
 
         'Carga a Ventas
         decVtaPol = 0

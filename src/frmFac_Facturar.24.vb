@@ -423,6 +423,7 @@ Partial Public Class frmFac_Facturar
                 Cursor.Current = Cursors.WaitCursor
                 txtAlm.Enabled = False
                 If Not bolStaErr Then
+                    Try
                     Do While Not EOF(2)
                         intK = intK + 1
                         strLinea = LineInput(2)
@@ -486,8 +487,12 @@ Partial Public Class frmFac_Facturar
                                 End If
                         End Select
                     Loop
-                    Cursor.Current = Cursors.Default
-                    FileClose(2)
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message.ToString)
+                    Finally
+                        Cursor.Current = Cursors.Default
+                        FileClose(2)
+                    End Try
                 End If
             End If
         End If

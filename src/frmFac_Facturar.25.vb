@@ -199,6 +199,7 @@ Partial Public Class frmFac_Facturar
             Leer_Cdx3()
             cnnBDInsExp.ConnectionString = modstrcnnBDOpe
             cnnBDInsExp.Open()
+            Try
             For intJ = 0 To davCdx3.Count - 1
                 dr3 = dasCdx3.Tables("tabCdx3").Rows(intJ)
                 Try
@@ -227,7 +228,7 @@ Partial Public Class frmFac_Facturar
                 Catch ex As Exception
                     decUni = 0
                 End Try
-                txtUni.Text = Format(decUni, "#,##0.00").ToString
+                txtUni.Text = Format(decUni, "#,##0.0000").ToString
                 Try
                     decExt = dr3("aExt")
                 Catch ex As Exception
@@ -242,8 +243,10 @@ Partial Public Class frmFac_Facturar
                 Leer_InsumoExp()
                 Proceso_Registrar()
             Next
+            Finally
             cnnBDInsExp.Close()
             cnnBDInsExp.Dispose()
+            End Try
             txtTipIns.Focus()
         End If
     End Sub
@@ -264,6 +267,7 @@ Partial Public Class frmFac_Facturar
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
+            davCdx3 = New DataView
         Finally
             dapCdx3.Dispose()
             dasCdx3.Dispose()
@@ -312,6 +316,7 @@ Partial Public Class frmFac_Facturar
     Private Sub Calcular_Cms()
         cnnBDOpe.ConnectionString = modstrcnnBDOpe
         cnnBDOpe.Open()
+        Try
         'Toma cmbPre, identifica el precio para el insumo en el catálogo de insumos
         'Obtiene los valores de comisiones para ese precio
         'Si no hay información en el campo de Comisión, o en el insumo, deja el valor de comisión incial en 0
@@ -347,8 +352,10 @@ Partial Public Class frmFac_Facturar
 
         Next
 
+        Finally
         cnnBDOpe.Close()
         cnnBDOpe.Dispose()
+        End Try
 
     End Sub
 
@@ -392,7 +399,7 @@ Partial Public Class frmFac_Facturar
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
         End Try
 
     End Sub

@@ -270,7 +270,8 @@ Partial Public Class frmFac_Facturar
         Try
 
 
-            ' Signs the rebuilt string with the configured key and verifies that signature. Any
+            ' Signs the rebuilt string with the configured key, then verifies the document's Sello
+            ' with the document's certificate. Any
             ' exception here is ignored and leaves the result as set so far.
             Dim X509Cert As X509Certificate2
             X509Cert = New X509Certificate2(certificadoSello, claveCertSello, X509KeyStorageFlags.Exportable)
@@ -288,7 +289,9 @@ Partial Public Class frmFac_Facturar
 
             SelloCad = Convert.ToBase64String(ByteSignature)
             'LINEA PARA VERIFICAR SI ES CORRECTO EL SELLO AL MOMENTO DE VALIDAR EL ESQUEMA
-            Dim bolish As Boolean = csp2.VerifyData(cadOrig, "SHA256", ByteSignature)
+            Dim SelloDoc As Byte() = Convert.FromBase64String(nodos("Sello").Value)
+            Dim cspDoc As RSACryptoServiceProvider = certVigente.PublicKey.Key
+            Dim bolish As Boolean = cspDoc.VerifyData(cadOrig, "SHA256", SelloDoc)
             If (bolish) Then
 
             Else
@@ -367,6 +370,8 @@ Partial Public Class frmFac_Facturar
                             ' The image is written as JPEG whatever extension the name in
                             ' modQrCodeBmp has. A failure is logged and stamping goes on.
                             oImgSF.Save(bmpImg, System.Drawing.Imaging.ImageFormat.Jpeg)
+                            oImgSF.Dispose()
+                            msi.Dispose()
                         Catch ex As Exception
                             strMsgTim = "Convierte Base64 a QRCode.bmp - " & ex.Message.ToString
                             Call Grabar_ErrLog()
@@ -393,6 +398,8 @@ Partial Public Class frmFac_Facturar
                             ' If decoding fails, oBarCodeResult stays Nothing and mQrcode keeps
                             ' its previous value.
                             oBarCodeResult = _BarcodeReader.Decode(oBmp1)
+                            oBmp1.Dispose()
+                            msi.Dispose()
                             '>
 
                         Catch ex As Exception
@@ -691,7 +698,7 @@ Partial Public Class frmFac_Facturar
         Finally
             cmdCveS.Dispose()
             dapCveS.Dispose()
-            darCveS.Close()
+            If darCveS IsNot Nothing Then darCveS.Close()
         End Try
 
     End Sub
@@ -733,7 +740,7 @@ Partial Public Class frmFac_Facturar
         Finally
             cmdUniS.Dispose()
             dapUniS.Dispose()
-            darUniS.Close()
+            If darUniS IsNot Nothing Then darUniS.Close()
         End Try
 
     End Sub

@@ -337,6 +337,7 @@ Partial Public Class frmFac_Facturar
             MessageBox.Show(SysExc.Message.ToString)
             Exit Sub
         End Try
+        Try
         cnnBDInsExp.ConnectionString = modstrcnnBDOpe    'DATOS DE CONEXION
         cnnBDInsExp.Open()
 
@@ -382,6 +383,7 @@ Partial Public Class frmFac_Facturar
                 Registra_EnGridExp()
             End If
         Loop
+        Finally
         'Dejar de usar el archivo
         cnnBDInsExp.Close()
         cnnBDInsExp.Dispose()
@@ -390,6 +392,7 @@ Partial Public Class frmFac_Facturar
         Dim newNumeroArchivo(0) As Integer
         newNumeroArchivo(0) = NumeroArchivo
         FileClose(newNumeroArchivo)
+        End Try
 
     End Sub
 
@@ -479,7 +482,7 @@ Partial Public Class frmFac_Facturar
         ' The list is read from the drive of the current directory, for example "C:" plus the
         ' path. When the file is missing, the name is only trimmed.
         If File.Exists(Mid(CurDir, 1, 2) + "\SierraDocs\SocMerc.txt") = False Then
-            strNomEmpXml = strNombreEmpresa.Trim
+            strNomEmpXml = strNomEmpXml.Trim
             Exit Sub
         End If
 
@@ -509,7 +512,7 @@ Partial Public Class frmFac_Facturar
             ' CV " at 4 and leaves "ACME".
             intF = strNomEmpXml.LastIndexOf(strLinea)
             If intF <> -1 Then
-                strNomEmpXml = strNomEmpXml.Remove(intF, strLinea.Length).Insert(intF, "")
+                strNomEmpXml = strNomEmpXml.Remove(intF, strLinea.Length).Insert(intF, " ").TrimEnd
             End If
 
             ' The loop stops after the first change. If no entry matches, the name keeps the

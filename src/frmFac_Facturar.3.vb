@@ -66,7 +66,9 @@ Partial Public Class frmFac_Facturar
         cmbTip.Enabled = False
 
         'Lee Folio
+        If modintDigFac < 6 Or modintDigFac > 12 Then modintDigFac = 8
         Proceso_LeerFolio()
+        If bolExisteDoc Then Exit Sub
 
         '***************************************************************************************************
         '***************************************************** CFD *****************************************
@@ -384,6 +386,7 @@ Partial Public Class frmFac_Facturar
                                 "Movimiento no autorizado", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 Me.Close()
+                Exit Sub
             End If
         End If
 
@@ -393,9 +396,10 @@ Partial Public Class frmFac_Facturar
             Respuesta = MessageBox.Show("Está activada la oción de Facturar en DEMO." & vbCr & vbCr _
                     & "Confirmar si desea facturar en DEMO. " & vbCr, "Confirmar...", MessageBoxButtons.YesNo, _
                     MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
-            ' Answering No only leaves Load early, skipping the exchange rate, the invoice-type
-            ' flag, resizing and the logo; the form itself stays open.
+            ' Answering No closes the form and leaves Load early, skipping the exchange rate, the
+            ' invoice-type flag, resizing and the logo.
             If Respuesta = vbNo Then
+                Me.Close()
                 Exit Sub
             End If
         End If

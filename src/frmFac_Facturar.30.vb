@@ -51,6 +51,7 @@ Partial Public Class frmFac_Facturar
         ' the same connection.
         cnnBDInsExp.ConnectionString = modstrcnnBDOpe
         cnnBDInsExp.Open()
+        Try
         'Toma dato de fecha para segregar busqueda
         mdatFec2 = mdatFec1
         'Hace el recorrido
@@ -90,9 +91,14 @@ Partial Public Class frmFac_Facturar
             'Autoriza unitario
             '--------------------------------------------------------------------------
             Leer_InsPre()
-            ' This shows decUni as Leer_InsPre left it, not the row's aUni, and at two decimals
-            ' instead of the four used there.
-            txtUni.Text = Format(CDec(decUni), "#,##0.00").ToString
+            ' The row's aUni is read again after Leer_InsPre, so the earlier invoice's unit price
+            ' is shown at the four decimals used there.
+            Try
+                decUni = dr3("aUni")
+            Catch ex As Exception
+                decUni = 0
+            End Try
+            txtUni.Text = Format(CDec(decUni), "#,##0.0000").ToString
             '-------------------------------------------------------------------
             Try
                 decExt = dr3("aExt")
@@ -110,8 +116,10 @@ Partial Public Class frmFac_Facturar
             Leer_InsumoExp()
             Proceso_Registrar()
         Next
-        cnnBDInsExp.Close()
-        cnnBDInsExp.Dispose()
+        Finally
+            cnnBDInsExp.Close()
+            cnnBDInsExp.Dispose()
+        End Try
         txtTipIns.Focus()
         Exit Sub
     End Sub
@@ -296,6 +304,7 @@ Salir:
             Parametros_ProgressBar()
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
+            Try
             'Hace el recorrido de los movimientos
             For intI = 0 To davCdx.Count - 1
                 PBar1.PerformStep()
@@ -377,10 +386,12 @@ Salir:
                 End If
             Next
             PBar1.Visible = False
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
-            cnnBDSum.Close()
-            cnnBDSum.Dispose()
+            Finally
+                cnnBDOpe.Close()
+                cnnBDOpe.Dispose()
+                cnnBDSum.Close()
+                cnnBDSum.Dispose()
+            End Try
             Beep()
             MessageBox.Show("Fueron corregidos " & intK.ToString & " de " & davDoc.Count.ToString, "Fin de proceso", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -477,7 +488,7 @@ Salir:
         '---------------------------------------------------------------------------------------------------------------
         Try
             ' Any existing file is deleted first, and a missing file is ignored. If generation
-            ' then fails, the error is swallowed and no image is left at filename.
+            ' then fails, the error is shown and no image is left at filename.
             Kill(filename)
         Catch ex As Exception
         End Try
@@ -490,6 +501,7 @@ Salir:
             Dim QRCodeImage = Writer.Write(str)
             QRCodeImage.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
@@ -506,7 +518,7 @@ Salir:
         strArcLog = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir, 1, 2) & "\NortecDocs\Bitacora_Fac.log", True)
         ' Each entry starts with the date and time, upper-cased so the month abbreviation is in
         ' capitals.
-        strArcLog.WriteLine(Format(dattmp, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog, False)
+        strArcLog.WriteLine(Format(dattmp, "dd-MMM-yyyy  HH:mm:ss  ").ToUpper & strMsgLog)
         ' The file is closed after every entry, so each call appends and releases it.
         strArcLog.Close()
     End Sub

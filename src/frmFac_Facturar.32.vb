@@ -883,7 +883,7 @@ Partial Public Class frmFac_Facturar
                     ' The captions follow aTipFig_ft. A read that fails falls back to the operator
                     ' captions "01".
                     Try
-                        strTipFig = mdavCdx3(intI)("aTipFig_ft")
+                        strTipFig = mdavCdx3(0)("aTipFig_ft")
                     Catch ex As Exception
                         strTipFig = "01"
                     End Try
@@ -981,19 +981,19 @@ Partial Public Class frmFac_Facturar
             Call leer_CliPub()
 
             ' The watermarked copy is saved with an "F" after the note number. The original PDF is
-            ' then deleted whether or not the watermark step succeeded.
+            ' then deleted only when the watermark step succeeded.
             strPdf1 = mPathNotVta & txtNotVta.Text & " " & mFec & " " & strNomPub + ".pdf"
             strPdf2 = mPathNotVta & txtNotVta.Text & "F " & mFec & " " & strNomPub + ".pdf"
             strMarcaAgua = strPF & strDirSie + "\Facturación\Logos\FacturadoNota.png"
             Try
                 AddWatermarkImage(strPdf1, strPdf2, strMarcaAgua)
-            Catch ex As Exception
+                Try
+                    Kill(strPdf1)
+                Catch ex As Exception
 
-            End Try
-            Try
-                Kill(strPdf1)
+                End Try
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message.ToString)
             End Try
         End If
 

@@ -157,19 +157,19 @@ Partial Public Class frmFac_Facturar
             End If
             Cursor.Current = Cursors.Default
         End If
-        If intErr = 0 Then
+        If Respuesta = MsgBoxResult.Yes AndAlso davCli.Count > 0 AndAlso intErr = 0 Then
             MessageBox.Show("Todos los registro son válidos", "Autorizado a facturar...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
 
 
     ''' <summary>
-    ''' intErr is form-level, so this reads whatever value it holds after Validar_Emails.
+    ''' intErr is form-level, so the message needs a confirmed run over loaded customers.
     ''' </summary>
     Private Sub ValidarcorreoElectrónicoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValidarcorreoElectrónicoToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Validar_Emails()
-        If intErr = 0 Then
+        If Respuesta = MsgBoxResult.Yes AndAlso davCli.Count > 0 AndAlso intErr = 0 Then
             MessageBox.Show("Todos los registros tienen correo electrónico.", "Autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         Cursor.Current = Cursors.Default
@@ -285,7 +285,12 @@ Partial Public Class frmFac_Facturar
                 ' The connection is set and opened once before the loop and closed and disposed
                 ' only after all rows are done.
                 cnnBDOpe.ConnectionString = modstrcnnBDOpe
-                cnnBDOpe.Open()
+                Try
+                    cnnBDOpe.Open()
+                Catch ex As Exception
+                    FileClose(1)
+                    Throw
+                End Try
                 For intDv = 0 To davCli.Count - 1
                     If bolResp = True Then
                         Exit For
@@ -348,7 +353,7 @@ Partial Public Class frmFac_Facturar
             End If
             Cursor.Current = Cursors.Default
         End If
-        If intErr = 0 Then
+        If Respuesta = MsgBoxResult.Yes AndAlso davCli.Count > 0 AndAlso intErr = 0 Then
             MessageBox.Show("No se modificó ningún Rfc", "Fin de Proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub

@@ -716,8 +716,10 @@ Partial Public Class frmFac_Facturar
             ' Padding to four digits raises TextChanged first, so the lookup has already run
             ' when strAgente is set here.
             txtAge.Text = StrDup(4 - Len(txtAge.Text), "0") & txtAge.Text
-            strAgente = txtAge.Text
-            txtHoj.Focus()
+            If bolExisteAge Or cmbTipoFac.SelectedIndex = 6 Then
+                strAgente = txtAge.Text
+                txtHoj.Focus()
+            End If
         End If
     End Sub
 

@@ -221,13 +221,13 @@ Partial Public Class frmFac_Facturar
                         ' only when modStaCnx is "1".
                         If Mid(modVecFac, 34, 1) = "1" Then
                             If Not Valida_Asignacion_Seleccion2() Then
-                                Limpiar_Insumo() : Focus_Insumo()
+                                Limpiar_Insumo() : Focus_Insumo() : Exit Sub
                             End If
                         End If
                         ' Validar la cuenta contable de insumo
                         If Mid(modVecFac, 67, 1) = "1" Then
                             If Not Valida_Asignacion_CtaInsumo() Then
-                                Limpiar_Insumo() : Focus_Insumo()
+                                Limpiar_Insumo() : Focus_Insumo() : Exit Sub
                             End If
                         End If
                     End If
@@ -241,7 +241,7 @@ Partial Public Class frmFac_Facturar
                     txtCan.Enabled = False : txtUni.Enabled = False : txtIns.Focus()
                 End If
 
-                txtCan.Focus()
+                If Not lblIns.Enabled Then txtCan.Focus()
             End If
         End If
     End Sub
@@ -289,6 +289,8 @@ Partial Public Class frmFac_Facturar
         End If
     End Sub
 
+    Private mStrPaqIns As String = ""
+
     Private Sub txtCan_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCan.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ' Validar cantidad
@@ -308,13 +310,15 @@ Partial Public Class frmFac_Facturar
                 ' left-padded to four digits; e.g. quantity 12.5 gives "0025" followed by nine
                 ' spaces.
                 Try
+                    If mStrPaqIns <> "" AndAlso lblIns.Text.StartsWith(mStrPaqIns) Then lblIns.Text = lblIns.Text.Substring(mStrPaqIns.Length)
                     decPaq = 2 * decCan
                     strPaq = Format(decPaq, "##0").ToString.Trim
                     If Len(strPaq) > 4 Then
-                        lblIns.Text = strPaq & "         " & lblIns.Text
+                        mStrPaqIns = strPaq & "         "
                     Else
-                        lblIns.Text = StrDup(4 - Len(strPaq), "0") & strPaq & "         " & lblIns.Text
+                        mStrPaqIns = StrDup(4 - Len(strPaq), "0") & strPaq & "         "
                     End If
+                    lblIns.Text = mStrPaqIns & lblIns.Text
                 Catch ex As Exception
 
                 End Try

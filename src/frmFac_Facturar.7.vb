@@ -29,7 +29,10 @@ Partial Public Class frmFac_Facturar
                     ' matches at position 1 whenever the list is non-empty, so it is not appended
                     ' then.
                     If intPed + Len(strNumPed.Trim()) - 1 > intMaxPed Then Exit For
-                    If strNumPed.Trim() = Mid(mFePedImp, intPed, Len(strNumPed.Trim())) Then
+                    If strNumPed.Trim() = Mid(mFePedImp, intPed, Len(strNumPed.Trim())) AndAlso _
+                       (Len(strNumPed.Trim()) = 0 OrElse _
+                        ((intPed = 1 OrElse Mid(mFePedImp, intPed - 1, 1) = ",") AndAlso _
+                         (intPed + Len(strNumPed.Trim()) - 1 = intMaxPed OrElse Mid(mFePedImp, intPed + Len(strNumPed.Trim()), 1) = ","))) Then
                         bolExistePed = True
                         Exit For
                     End If
@@ -145,9 +148,9 @@ Partial Public Class frmFac_Facturar
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdPed.Dispose()
+            If Not cmdPed Is Nothing Then cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If Not darPed Is Nothing Then darPed.Close()
             cnnBDOpePed.Close()
             cnnBDOpePed.Dispose()
         End Try

@@ -180,7 +180,7 @@ Partial Public Class frmFac_Facturar
         Calcular_Cms()
         Grabar_Doc()
         If staCnx = "1" Then
-            If Mid(modVecCom, 50, 1) <> "1" Then
+            If Mid(modVecFac, 50, 1) <> "1" Then
                 Actualizar_Poliza()
             End If
         End If

@@ -176,7 +176,7 @@ Partial Public Class frmFac_Facturar
                 " ,OpeDoc_FeNumCer = " & PreparaStr(mFeNumCer) & _
                 " ,OpeDoc_FeNumApr = " & PreparaStr(mFeNumApr) & _
                 " ,OpeDoc_FeAnoApr = " & PreparaStr(mFeAnoApr) & _
-                " ,OpeDoc_FeFec = " & PreparaStr(mFeAnoApr) & _
+                " ,OpeDoc_FeFec = " & PreparaStr(mFeFecDoc) & _
                 " ,OpeDoc_Cms = " & PreparaStr(decCmsTot) & " WHERE OpeDoc_Cve = " & PreparaStr(strClave)
                 dapCompras.UpdateCommand = New SqlClient.SqlCommand(strCompras, cnnBDOpe)
                 '*+ ----------------------------------------------
@@ -323,6 +323,7 @@ Partial Public Class frmFac_Facturar
             Call Grabar_ErrLogFac()
             bolErr = True
             MessageBox.Show(ex.Message.ToString)
+            Exit Sub
         Finally
             dapCompras.Dispose()
         End Try
@@ -394,7 +395,8 @@ Partial Public Class frmFac_Facturar
                         dr1.Item("aUni") = dr1.Item("aUni") * decTca
                         dr1.Item("aIva") = dr1.Item("aIva") * decTca
                     Catch ex As Exception
-
+                        bolErr = True
+                        MessageBox.Show(ex.Message.ToString)
                     End Try
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString)
@@ -409,6 +411,7 @@ Partial Public Class frmFac_Facturar
         cnnBDOpe.ConnectionString = modstrcnnBDOpe
         cnnBDOpe.Open()
 
+        Try
         For intI = 0 To davCdx.Count - 1
             strCveIns = davCdx.Item(intI).Item("aIns")
             decCan = davCdx.Item(intI).Item("aCan")
@@ -428,9 +431,10 @@ Partial Public Class frmFac_Facturar
             strTxt = davCdx.Item(intI).Item("aTxt")
             Call Grabar_Insumo()
         Next
-
-        cnnBDOpe.Close()
-        cnnBDOpe.Dispose()
+        Finally
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
     End Sub
 
     Private Sub Grabar_Insumo()

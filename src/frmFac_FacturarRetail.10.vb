@@ -258,9 +258,9 @@ Partial Public Class frmFac_FacturarRetail
             MessageBox.Show(ex.Message.ToString)
         Finally
             'cerramos el elemento DataReader y la conexión
-            cmdProveedores.Dispose()
+            If cmdProveedores IsNot Nothing Then cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -273,6 +273,11 @@ Partial Public Class frmFac_FacturarRetail
         Try
             'Inicio
             bolExisteCiu = False
+            mCliCiu = ""
+            strEdo = ""
+            mCliEdo = ""
+            strPai = ""
+            mCliPai = ""
             cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
             'Abrimos la conexión
             cnnBDOpeCiu.Open()
@@ -334,6 +339,7 @@ Partial Public Class frmFac_FacturarRetail
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0.0
         decTotIva = 0.0
+        decTotTot = 0.0
         cnnBDOpeIns.ConnectionString = modstrcnnBDOpe
 
         'Se abre la conexion

@@ -111,9 +111,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
@@ -127,6 +127,10 @@ Partial Public Class frmFac_FacturarRetail
             ' Genera_folio executes.
             Selecciona_strIncFolio()
             Genera_folio()
+            If bolErrorPol = True Then
+                strClavePol = ""
+                Exit Sub
+            End If
 
             ' Pads the folio to six digits, e.g. folio 42 becomes "000042".
             strFolio = StrDup(6 - Len(intFolio.ToString.Trim), "0") & intFolio.ToString.Trim
@@ -200,9 +204,11 @@ Partial Public Class frmFac_FacturarRetail
 
             cmdFolio = New SqlCommand(strIncFolio, cnnBDCntfolio)
 
-            ' On error the message is shown and intFolio keeps the value it already had.
+            ' On error the message is shown, intFolio keeps the value it already had and
+            ' bolErrorPol is set.
             intFolio = cmdFolio.ExecuteScalar
         Catch ex As Exception
+            bolErrorPol = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdFolio.Dispose()
@@ -264,6 +270,7 @@ Partial Public Class frmFac_FacturarRetail
             dapCdx2.Update(dasCdx2, "tblCdx2")
 
         Catch ex As Exception
+            bolErrorPol = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             dapCdx2.Dispose()
@@ -352,9 +359,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -375,7 +382,7 @@ Partial Public Class frmFac_FacturarRetail
             Calcula_total()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
     End Sub
@@ -486,9 +493,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdDoc2.Dispose()
+            If cmdDoc2 IsNot Nothing Then cmdDoc2.Dispose()
             dapDoc2.Dispose()
-            darDoc2.Close()
+            If darDoc2 IsNot Nothing Then darDoc2.Close()
             cnnBDOpe2.Close()
             cnnBDOpe2.Dispose()
         End Try
@@ -558,7 +565,7 @@ Partial Public Class frmFac_FacturarRetail
             Calcula_total()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
     End Sub
@@ -583,14 +590,14 @@ Partial Public Class frmFac_FacturarRetail
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
+            Exit Sub
         Finally
             dapCdxIns.Dispose()
             dasCdxIns.Dispose()
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()
         End Try
-        ' This runs even when the load failed, and then it works on the previous contents of
-        ' davCdxIns.
+        ' This runs only when the load succeeded.
         Registra_Cdx()
 
     End Sub

@@ -3,11 +3,13 @@ Imports System.Data.SqlClient
 Partial Public Class frmFac_FacturarRetail
     Inherits System.Windows.Forms.Form
 
+    Private bolErrorSur As Boolean = False
+
     Private Sub Convierte_a_Dolares()
         If davCdxIns.Count > 0 Then
             For intI = 0 To davCdxIns.Count - 1
                 Try
-                    dr1 = dasCdxIns.Tables("tabCdxIns").Rows(intI)
+                    dr1 = dasCdxIns.Tables(0).Rows(intI)
                     strClaveIns = dr1("aIns")                           'Clave del Producto.
                     decTca = dr1("aTca")                                'Tipo de Cambio del Producto.
                     If decTca < 1 Then
@@ -33,6 +35,7 @@ Partial Public Class frmFac_FacturarRetail
             End Try
 
             Leer_decSur()
+            If bolErrorSur Then Continue For
             decCan = decSur + decCan
             Actualiza_OC()
         Next
@@ -99,6 +102,7 @@ Partial Public Class frmFac_FacturarRetail
 
     Private Sub Leer_decSur()
         decSur = 0
+        bolErrorSur = False
         Try
             cnnBDOpeDoc.ConnectionString = modstrcnnBDOpe
             cnnBDOpeDoc.Open()
@@ -118,6 +122,7 @@ Partial Public Class frmFac_FacturarRetail
                 End If
             End If
         Catch ex As Exception
+            bolErrorSur = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdDoc.Dispose()
@@ -149,9 +154,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If cmdFol IsNot Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If darFol IsNot Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -178,9 +183,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If cmdFol IsNot Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If darFol IsNot Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -198,6 +203,12 @@ Partial Public Class frmFac_FacturarRetail
             ToolTip1.SetToolTip(lblMsgBD, "Interfase a Contabilidad Activada." & vbCr & "Con conexión a la Base de Datos.")
             staCnx = "1"
             Leer_ParametrosCnt()                                                '28Sep11
+            If Not bolExisteRegistro Then
+                lblMsgBD.ForeColor = Color.Red
+                lblMsgBD.Text = "Interfase a Contabilidad Inactivada.  " & modstrBDCnt & " sin parámetros."
+                ToolTip1.SetToolTip(lblMsgBD, "Interfase a Contabilidad Inactivada." & vbCr & "No se pudieron leer los parámetros contables.")
+                staCnx = "0"
+            End If
             'Si hay conexión, verifica que el mes contable no esté auditado.
             If Mid$(modVecAud, modMesOpe, 1) = "1" Then
                 lblMsgBD.ForeColor = Color.Red
@@ -278,6 +289,10 @@ Partial Public Class frmFac_FacturarRetail
         strFilIns = "(aIns = " & PreparaStr(strClaveIns) & ")"
         strMov = "SELECT * FROM vwMov WHERE " + strFilIns + "ORDER BY aFec, aNum, aFac"
         Leer_Mov()
+        If datMov Is Nothing Then
+            lblExi.Text = ""
+            Exit Sub
+        End If
         strClave = strClaveIns
         Calcular_InvFisicoInicial()
         Calcular_EntradasSalidas()
@@ -299,6 +314,7 @@ Partial Public Class frmFac_FacturarRetail
                 davMov = dasMov.Tables("tblMov").DefaultView
             End If
         Catch ex As Exception
+            datMov = Nothing
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapMov.Dispose()

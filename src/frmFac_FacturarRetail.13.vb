@@ -122,8 +122,12 @@ Partial Public Class frmFac_FacturarRetail
             dapDoc.InsertCommand = New SqlCommand(strDoc, cnnBDCxc)
             strDatos = strDoc
             Actualiza_datosCxc()
+            If bolErrorDatosCxc = True Then
+                Exit Sub
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         Finally
             dapDoc.Dispose()
         End Try
@@ -152,13 +156,16 @@ Partial Public Class frmFac_FacturarRetail
             dapCdx.Dispose()
         End Try
     End Sub
+    Private bolErrorDatosCxc As Boolean = False
     Private Sub Actualiza_datosCxc()
+        bolErrorDatosCxc = False
         Try
             cnnBDCxc.ConnectionString = modstrcnnBDCxc
             cnnBDCxc.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDCxc)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
+            bolErrorDatosCxc = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
@@ -242,6 +249,8 @@ Partial Public Class frmFac_FacturarRetail
             Leer_HojasDeServicio()
             If davHse.Count > 0 Then
                 lblHojPen.Text = Format(davHse.Count, "##0")
+                lblHojPen.Visible = True
+                lblHs.Visible = True
                 If davPre.Count = 0 Then
                     lblPrePen.Visible = False
                     lblPre.Visible = False
@@ -360,9 +369,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdSerie.Dispose()
+            If cmdSerie IsNot Nothing Then cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDPolSerie.Close()
             cnnBDPolSerie.Dispose()
         End Try
@@ -392,6 +401,7 @@ Partial Public Class frmFac_FacturarRetail
             txtPed.Text = mFePedImp
             txtFec.Text = mFeFecImp
             txtAdu.Text = mFeAduImp
+            fraFacEle.Visible = True
         Else
             fraFacEle.Visible = False
         End If

@@ -137,7 +137,7 @@ Partial Public Class frmFac_FacturarRetail
         If bolExisteAge = False Then
             Beep()
             ErrorProv.SetError(txtAge, "No existe el agente")
-            txtFac.Focus()
+            txtAge.Focus()
             Return False
         Else
             ErrorProv.SetError(txtAge, "")
@@ -427,9 +427,9 @@ Partial Public Class frmFac_FacturarRetail
                 Return False
             End If
         Catch ex As Exception
-            cmdFolFe.Dispose()
+            If cmdFolFe IsNot Nothing Then cmdFolFe.Dispose()
             dapFolFe.Dispose()
-            darFolFe.Close()
+            If darFolFe IsNot Nothing Then darFolFe.Close()
             cnnBDOpeFeFol.Close()
             cnnBDOpeFeFol.Dispose()
             Return False

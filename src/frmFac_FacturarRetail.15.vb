@@ -143,6 +143,7 @@ Partial Public Class frmFac_FacturarRetail
                     cmdRfc5.ExecuteNonQuery()
 
                 Catch ex As Exception
+                    strMsg = "No se actualizó el Rfc " & strRfc & ": " & ex.Message
                 Finally
                     cmdRfc5.Dispose()
                 End Try
@@ -459,11 +460,10 @@ Partial Public Class frmFac_FacturarRetail
         '-----
         Try
             ' The key is right-aligned in 5 characters, so "42" becomes "   42, ". A key longer
-            ' than 5 characters, or an RFC longer than 20, makes StrDup throw. The row is then
-            ' written with only the part built so far.
-            strLinea = StrDup(5 - Len(strClave.Trim), " ") & strClave.Trim & ", "
-            strLinea = strLinea & mCliRfc.Trim & StrDup(20 - Len(mCliRfc.Trim), " ") & ", "
-            strLinea = strLinea & mCliNom.Trim & StrDup(60 - Len(mCliNom.Trim), " ") & ", "
+            ' than 5 characters, or an RFC longer than 20, is written whole with no padding.
+            strLinea = StrDup(Math.Max(0, 5 - Len(strClave.Trim)), " ") & strClave.Trim & ", "
+            strLinea = strLinea & mCliRfc.Trim & StrDup(Math.Max(0, 20 - Len(mCliRfc.Trim)), " ") & ", "
+            strLinea = strLinea & mCliNom.Trim & StrDup(Math.Max(0, 60 - Len(mCliNom.Trim)), " ") & ", "
             strLinea = strLinea & strMsg
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
@@ -499,7 +499,7 @@ Partial Public Class frmFac_FacturarRetail
             ' The rows are copied into the DataSet, so davCli still holds them after the
             ' connection is closed below.
             dapCli.Fill(dasCli, "tblCli")
-            datCli = dasCli.Tables("blCli")
+            datCli = dasCli.Tables("tblCli")
             If dasCli Is Nothing Then
             Else
                 davCli = New DataView
@@ -507,6 +507,7 @@ Partial Public Class frmFac_FacturarRetail
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            davCli = New DataView(New DataTable)
             '---
         Finally
             dapCli.Dispose()

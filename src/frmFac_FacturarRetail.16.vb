@@ -255,6 +255,11 @@ Partial Public Class frmFac_FacturarRetail
     Private Sub Leer_InsCnt()
         Try
             bolExisteIns = False
+            strNomIns = ""
+            strCtaCntCom = ""
+            strNomCtaCntCom = ""
+            strCtaCntVta = ""
+            strNomCtaCntVta = ""
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = " & PreparaStr(strInsCnt)

@@ -108,7 +108,12 @@ Partial Public Class frmFac_FacturarRetail
                 bolResp = False
                 intErr = 0
                 cnnBDOpeRfc.ConnectionString = modstrcnnBDOpe
-                cnnBDOpeRfc.Open()
+                Try
+                    cnnBDOpeRfc.Open()
+                Catch ex As Exception
+                    FileClose(1)
+                    Throw
+                End Try
                 For intDv = 0 To davCli.Count - 1
                     ' bolResp is cleared before the loop; once it becomes True, the remaining
                     ' customers are skipped.
@@ -179,9 +184,9 @@ Partial Public Class frmFac_FacturarRetail
                         MessageBox.Show(ex.Message)
                     End Try
                 End If
+                If intErr = 0 Then MessageBox.Show("No se modificó ningún Rfc", "Fin de Proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             Cursor.Current = Cursors.Default
         End If
-        If intErr = 0 Then MessageBox.Show("No se modificó ningún Rfc", "Fin de Proceso...", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 End Class

@@ -53,7 +53,12 @@ Partial Public Class frmFac_FacturarRetail
 
         cmbTip.Enabled = False
 
+        If modintDigFac < 6 Or modintDigFac > 12 Then
+            modintDigFac = 8
+        End If
+
         Proceso_LeerFolio()
+        If bolExisteDoc Then Exit Sub
 
         Autoriza_botones()
 
@@ -125,7 +130,7 @@ Partial Public Class frmFac_FacturarRetail
         cnnBDOpeFec.Dispose()
 
         'Evitar que factures en meses anteriores
-        If CInt(modMesOpe) < CInt(datFecha.Month.ToString) Then
+        If datFecha.Year >= CInt(modAno) AndAlso CInt(modMesOpe) < CInt(datFecha.Month.ToString) Then
             MessageBox.Show("El mes " & modMesOpe & " a facturar, es menor que " & vbCr & "el mes " & datFecha.Month.ToString & " en que elaboró la última factura." & vbCr & "no se le permitirá facturar...", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
             txtCli.Focus()
         Else

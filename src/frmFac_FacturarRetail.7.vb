@@ -48,8 +48,12 @@ Partial Public Class frmFac_FacturarRetail
             lblIns.Focus()
         Else
             ' Leer_Pedimento leaves strNumPed, strFecPed and strAduPed untouched when no row
-            ' matches, so in that case the values from the previous selection are appended.
+            ' matches, so in that case nothing is appended.
             Leer_Pedimento()
+            If Not bolExistePed Then
+                lblIns.Focus()
+                Exit Sub
+            End If
             strLblInsAnt = lblIns.Text.Trim & ". Ped " & strNumPed & " - " & strFecPed & " - " & strAduPed
             Verifica_PedFe()
             If Len(strLblInsAnt) > 250 Then
@@ -110,10 +114,11 @@ Partial Public Class frmFac_FacturarRetail
                     If intPed + Len(strNumPed.Trim) - 1 > intMaxPed Then
                         Exit For
                     End If
-                    ' Any position where the number appears counts as a match, including inside a
-                    ' longer number already listed. For example, with "1234,5678" a new number
-                    ' "23" is found at position 2 and is not added.
-                    If strNumPed.Trim = Mid(mFePedImp, intPed, Len(strNumPed.Trim)) Then
+                    ' Only a whole comma-separated item counts as a match. For example, with
+                    ' "1234,5678" a new number "23" is not matched and is added.
+                    If strNumPed.Trim = Mid(mFePedImp, intPed, Len(strNumPed.Trim)) _
+                        AndAlso (intPed = 1 OrElse Mid(mFePedImp, intPed - 1, 1) = ",") _
+                        AndAlso (intPed + Len(strNumPed.Trim) - 1 = intMaxPed OrElse Mid(mFePedImp, intPed + Len(strNumPed.Trim), 1) = ",") Then
                         bolExistePed = True
                         Exit For
                     End If
@@ -205,9 +210,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdPed.Dispose()
+            If cmdPed IsNot Nothing Then cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If darPed IsNot Nothing Then darPed.Close()
             cnnBDOpePed.Close()
 
             cnnBDOpePed.Dispose()

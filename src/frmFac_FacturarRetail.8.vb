@@ -44,6 +44,7 @@ Partial Public Class frmFac_FacturarRetail
         End Try
         'Creacion del Archivo XML
         Dim xmlCdi As New System.Xml.XmlTextWriter(mPathCfd & mFeSer & mFac & " " & mFec & " " & mCli & ".xml", System.Text.Encoding.UTF8)
+        Try
         xmlCdi.WriteStartDocument() 'Escribir Documento
         xmlCdi.WriteStartElement("Comprobante") 'Crear Comprobante
         xmlCdi.WriteStartAttribute("xmlns:cfdi")
@@ -299,8 +300,10 @@ Partial Public Class frmFac_FacturarRetail
         xmlCdi.WriteEndDocument() 'Cerrar el Documento XML
         'Impacta el Archivo XML en el Disco Duro
         xmlCdi.Flush()
+        Finally
         ' Close releases the file handle. Until then the file stays open.
         xmlCdi.Close()
+        End Try
     End Sub
 
 #End Region

@@ -166,9 +166,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -194,9 +194,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -451,9 +451,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdAlm.Dispose()
+            If cmdAlm IsNot Nothing Then cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -477,9 +477,11 @@ Partial Public Class frmFac_FacturarRetail
                     Try
                         decPiv = darIva.GetDecimal(1)
                         lblIva.Text = Format(decPiv, "###0.0000")
+                        bolExisteIva = True
                     Catch ex As Exception
+                        decPiv = 0
+                        lblIva.Text = ""
                     End Try
-                    bolExisteIva = True
                 End If
             End If
         Catch ex As Exception

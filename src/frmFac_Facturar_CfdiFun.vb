@@ -110,9 +110,10 @@ Partial Public Class frmFac_Facturar
             strLinea = strLinea + "|"
 
         Catch ex As Exception
-            ' After the message, execution continues, and mFeCadOri receives whatever was built
-            ' before the error.
+            ' After the message, execution continues, and mFeCadOri is left empty rather than
+            ' holding a partial string.
             MessageBox.Show(ex.Message.ToString())
+            strLinea = ""
         End Try
         'Guardamos la cadena generada
         mFeCadOri = strLinea
@@ -239,6 +240,7 @@ Partial Public Class frmFac_Facturar
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
+            strLinea = ""
         End Try
         'Guardamos la cadena generada
         mFeCadOri = strLinea

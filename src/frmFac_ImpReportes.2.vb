@@ -1618,8 +1618,8 @@ Partial Public Class frmFac_ImpReportes
                     ' mFeFol must hold an integer. CInt throws on blank or non-numeric text, and
                     ' then the whole invoice, PDF included, ends in the catch at the bottom of
                     ' this case with only the message shown.
-                    Me.strFolio = CInt(mFeFol.Trim).ToString
                     strFolio = mFeFol
+                    Me.strFolio = CInt(mFeFol.Trim).ToString
                     If Mid(modVecFac, 64, 1) = "1" Then 'Activa Cfd3.3
                         ' With position 64 set, the folio is left-padded with zeros to eight
                         ' characters, e.g. "123" becomes "00000123". StrDup throws

@@ -107,6 +107,7 @@ Partial Public Class frmFac_ImpReportes
             End Select
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub Convierte_DataView_en_Tabla()

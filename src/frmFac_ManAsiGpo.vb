@@ -138,7 +138,9 @@ Public Class frmFac_ManAsiGpo
             ' Clear the old highlight before moving on, so only one supply appears selected.
             grdIns.UnSelect(grdIns.CurrentRowIndex)
             ' Advance so the next group click goes to the following supply.
-            grdIns.CurrentRowIndex = grdIns.CurrentRowIndex + 1
+            If grdIns.CurrentRowIndex < davIns.Count - 1 Then
+                grdIns.CurrentRowIndex = grdIns.CurrentRowIndex + 1
+            End If
             grdIns.Select(grdIns.CurrentRowIndex)
         End If
     End Sub
@@ -176,10 +178,12 @@ Public Class frmFac_ManAsiGpo
             ' Actualiza_datos runs whatever is in strDatos and prmDatos, so both must be set
             ' before this call.
             Actualiza_datos()
-            ' Actualiza_datos shows and absorbs its own errors, so this line still runs when the
-            ' UPDATE failed.
-            davIns.Item(grdIns.CurrentRowIndex).Item("aGpo") = strCveGpo
-            Beep()
+            ' Actualiza_datos shows and absorbs its own errors, so bolBan tells whether the
+            ' UPDATE ran.
+            If bolBan Then
+                davIns.Item(grdIns.CurrentRowIndex).Item("aGpo") = strCveGpo
+                Beep()
+            End If
 
         Catch err As Exception
             MessageBox.Show(err.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -245,6 +249,7 @@ Public Class frmFac_ManAsiGpo
     End Sub
 
     Private Sub Actualiza_datos()
+        bolBan = False
         Try
             ' cnnBDOpe is shared with Exhibe_Grupos and was disposed at the end of its last use,
             ' so it is set up and opened again here.
@@ -256,6 +261,7 @@ Public Class frmFac_ManAsiGpo
                 cmdDatos.Parameters.AddRange(prmDatos)
             End If
             cmdDatos.ExecuteNonQuery()
+            bolBan = True
         Catch err As Exception
             MessageBox.Show(err.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -76,9 +76,9 @@ Partial Public Class frmFac_ManCancFac
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdPag.Dispose()
+            If cmdPag IsNot Nothing Then cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxcPag.Close()
             cnnBDCxcPag.Dispose()
         End Try
@@ -482,11 +482,15 @@ Partial Public Class frmFac_ManCancFac
                     End Try
                     ' Leer_Ciudad uses its own connection because this reader is still open, and a
                     ' connection without MARS allows only one open reader. If the city is missing,
-                    ' lblCiu and strEdo keep their earlier values.
+                    ' strEdo keeps its earlier value and lblCiu is cleared below.
                     Call Leer_Ciudad()
                     ' Produces "City, State" from the city name and state that Leer_Ciudad just
                     ' read.
-                    lblCiu.Text = lblCiu.Text.Trim + ", " + strEdo
+                    If bolExisteCiu Then
+                        lblCiu.Text = lblCiu.Text.Trim + ", " + strEdo
+                    Else
+                        lblCiu.Text = ""
+                    End If
                     Try
                         strEmail = darProveedores.GetString(9).Trim
                     Catch ex As Exception

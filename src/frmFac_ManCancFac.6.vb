@@ -152,7 +152,7 @@ Partial Public Class frmFac_ManCancFac
                     Catch ex As Exception
                         dtpFei.Text = Today.ToShortDateString
                     End Try
-                    strFechaG2 = Format(CDate(dtpFec.Text), "yyyyMMdd").ToString
+                    strFechaG2 = Format(CDate(dtpFei.Text), "yyyyMMdd").ToString
 
                     Try
                         txtAdu.Text = darDoc.GetString(17).Trim()
@@ -400,7 +400,7 @@ Partial Public Class frmFac_ManCancFac
             ' The reader is closed before its connection.
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

@@ -26,7 +26,7 @@ Partial Public Class frmFac_ManCancFac
 
         ' In DataView.RowFilter, "*" is the LIKE wildcard, so the name may appear anywhere in
         ' aNom.
-        strFilNombre = "(" & "aNom" & " LIKE '*" & txtNombre.Text & "*')"
+        strFilNombre = "(" & "aNom" & " LIKE '*" & Replace(txtNombre.Text, Chr(39), Chr(39) & Chr(39)) & "*')"
         ' With "*" appended, the value never trims to empty, so this clause is never NULL. An
         ' empty box gives LIKE '*', which keeps every non-null aFac.
         strFilFac = "(" & "aFac" & " LIKE " & PreparaStr(txtFactura.Text & "*") & ")"
@@ -400,11 +400,13 @@ Partial Public Class frmFac_ManCancFac
         Dim xPos As Single
         Dim yPos As Single
         Dim numberOfPages As Integer = 0
+        Dim fsOut As FileStream = Nothing
 
         Try
             reader = New PdfReader(sourceFile)
             pageSize = reader.GetPageSizeWithRotation(1)
-            stamper = New PdfStamper(reader, New FileStream(outputFile, FileMode.Create))
+            fsOut = New FileStream(outputFile, FileMode.Create)
+            stamper = New PdfStamper(reader, fsOut)
             watermark = Image.GetInstance(watermarkImage)
             ' Page size comes from page 1 only, and the same position is used on every page.
             ' Images that are too large are scaled keeping their proportions, then centered.
@@ -428,6 +430,8 @@ Partial Public Class frmFac_ManCancFac
             stamper.Close()
             reader.Close()
         Catch ex As Exception
+            If fsOut IsNot Nothing Then fsOut.Close()
+            If reader IsNot Nothing Then reader.Close()
             Throw ex
         End Try
 
@@ -439,6 +443,10 @@ Partial Public Class frmFac_ManCancFac
         Try
             dr1 = dasCdxIns.Tables("tabCdxIns").Rows(0)
         Catch EX As Exception
+            MessageBox.Show(EX.Message.ToString)
+            cnnBDOpeImg.Close()
+            cnnBDOpeImg.Dispose()
+            Exit Sub
         End Try
 
         Try
@@ -454,6 +462,7 @@ Partial Public Class frmFac_ManCancFac
             dr1.Item("aJpg") = byt
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             If br IsNot Nothing Then br.Close()
             If fs IsNot Nothing Then fs.Close()
@@ -623,7 +632,7 @@ Partial Public Class frmFac_ManCancFac
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

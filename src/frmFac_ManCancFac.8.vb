@@ -576,9 +576,9 @@ Partial Public Class frmFac_ManCancFac
                         mEdoExe = modEdo
                         mPaiExe = modPai
                     Catch ex As Exception
-                        ' mCiuExe is not reset here, so on failure it keeps whatever it held
-                        ' before.
+                        ' mCiuExe, mEdoExe and mPaiExe are cleared together on failure.
                         strCveCiu = ""
+                        mCiuExe = ""
                         mEdoExe = ""
                         mPaiExe = ""
                     End Try
@@ -645,9 +645,9 @@ Partial Public Class frmFac_ManCancFac
         Finally
             ' Runs on every path, so the connection is closed even when a read fails. The
             ' connection is disposed, not just closed.
-            cmdOpe.Dispose()
+            If cmdOpe IsNot Nothing Then cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

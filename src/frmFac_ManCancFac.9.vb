@@ -4,6 +4,8 @@ Imports System.IO
 Partial Public Class frmFac_ManCancFac
     Inherits System.Windows.Forms.Form
 
+    Private bolFallaLeerDoc As Boolean
+
     Private Sub Cargar_Combos()
         intTipCmb = 1 : strTipCmb = "01"
         Cargar_Combo()
@@ -20,6 +22,7 @@ Partial Public Class frmFac_ManCancFac
     ''' </summary>
     Private Sub Cargar_Combo()
         Exhibir_Combo()
+        If davCdx Is Nothing Then Exit Sub
         For intC = 0 To davCdx.Count - 1
             dr1 = dasCdx.Tables("tabCdx").Rows(intC)
             strDes = dr1.Item("aDes").Trim
@@ -55,6 +58,7 @@ Partial Public Class frmFac_ManCancFac
             End If
 
         Catch ex As Exception
+            davCdx = Nothing
             MessageBox.Show("Error al exhibir grid: " & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapCdx.Dispose()
@@ -73,12 +77,13 @@ Partial Public Class frmFac_ManCancFac
 
     ''' <summary>
     ''' Runs whatever query is in strOpe, so the caller must set strOpe first. bolExisteRegistro
-    ''' becomes True when at least one row is read. If the query fails, the message is shown and
-    ''' bolExisteRegistro stays False.
+    ''' becomes True when at least one row is read. If the query fails, the message is shown,
+    ''' bolExisteRegistro stays False and bolFallaLeerDoc becomes True.
     ''' </summary>
     Private Sub Leer_Documento()
         Try
             bolExisteRegistro = False
+            bolFallaLeerDoc = False
 
             'Abre conexion con BD de operacion
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
@@ -95,6 +100,7 @@ Partial Public Class frmFac_ManCancFac
                 End If
             End If
         Catch ex As Exception
+            bolFallaLeerDoc = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdOpe.Dispose()
@@ -120,8 +126,8 @@ Partial Public Class frmFac_ManCancFac
 
             ' Searches the current database first, then the earlier one, then the one before it.
             ' Each step runs only if the previous search found nothing and that database's
-            ' connection flag is True. The error is set only after all three searches come back
-            ' empty.
+            ' connection flag is True. The error is set when none of the searches made finds the
+            ' document.
             If intFac > 0 Then
                 intFacBD = 0
                 Call Leer_FacRel()
@@ -135,15 +141,15 @@ Partial Public Class frmFac_ManCancFac
                             If bolCnxBDOpeAnt2 = True Then
                                 intFacBD = 2
                                 Call Leer_FacRel()
-
-                                If bolExisteFac = False Then
-                                    Beep()
-                                    ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
-                                    txtFacCxc.Focus()
-                                End If
                             End If
                         End If
                     End If
+                End If
+
+                If bolExisteFac = False Then
+                    Beep()
+                    ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
+                    txtFacCxc.Focus()
                 End If
             Else
                 ' A number of 0 clears any related-document value left from an earlier lookup.
@@ -301,13 +307,13 @@ Partial Public Class frmFac_ManCancFac
         ' "\SierraDocs\Bitacora_Fac.log". Lines are appended, never overwritten.
         strArch = Mid(CurDir(), 1, 2) + "\SierraDocs\Bitacora_Fac.log"
 
-        Dim writer As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strArch, True)
+        Using writer As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strArch, True)
 
-        ' The timestamp has an upper-cased month abbreviation followed by two spaces before the
-        ' message.
-        writer.WriteLine(Format(Now(), "dd-MMM-yyyy  HH:mm:ss  ").ToUpper() + strMsgLog, False)
+            ' The timestamp has an upper-cased month abbreviation followed by two spaces before the
+            ' message.
+            writer.WriteLine(Format(Now(), "dd-MMM-yyyy  HH:mm:ss  ").ToUpper() + strMsgLog)
 
-        writer.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -319,6 +325,7 @@ Partial Public Class frmFac_ManCancFac
     Private Sub BorrarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorrarToolStripButton.Click
         strOpe = "SELECT * FROM OpeCdxPag WHERE OpeCdxPag_Fac = " & PreparaStr(txtFac.Text)
         Call Leer_Documento()
+        If bolFallaLeerDoc = True Then Exit Sub
 
         If bolExisteRegistro = True Then
             Beep()
@@ -328,6 +335,7 @@ Partial Public Class frmFac_ManCancFac
 
         strOpe = "SELECT * FROM OpeDoc WHERE OpeDoc_Hoj = " & PreparaStr(txtFac.Text) & " AND OpeDoc_Tip = " & PreparaStr("N")
         Call Leer_Documento()
+        If bolFallaLeerDoc = True Then Exit Sub
 
         If bolExisteRegistro = True Then
             Beep()
@@ -382,16 +390,16 @@ Partial Public Class frmFac_ManCancFac
                         If bolCnxBDOpeAnt2 = True Then
                             intFacBD = 2
                             Call Leer_FacRel()
-
-                            If bolExisteFac = False Then
-                                Beep()
-                                ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
-                                txtFacCxc.Focus()
-                                Exit Sub
-                            End If
                         End If
                     End If
                 End If
+            End If
+
+            If bolExisteFac = False Then
+                Beep()
+                ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
+                txtFacCxc.Focus()
+                Exit Sub
             End If
         Else
             mUuidRel = ""

@@ -41,7 +41,7 @@ Partial Public Class frmFac_ManCancRecElePag
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If Not darPag Is Nothing Then darPag.Close()
             cnnBDCxcPag.Close()
             cnnBDCxcPag.Dispose()
         End Try
@@ -263,11 +263,10 @@ Partial Public Class frmFac_ManCancRecElePag
                         ' "16.0000".
                         decPiv = darIva.GetDecimal(1)
                         lblIva.Text = Format(decPiv, "###0.0000")
+                        ' Set only when the rate could be read.
+                        bolExisteIva = True
                     Catch ex As Exception
                     End Try
-                    ' Set even when the rate could not be read. In that case decPiv keeps its
-                    ' previous value.
-                    bolExisteIva = True
                 End If
             End If
         Catch ex As Exception
@@ -331,7 +330,7 @@ Partial Public Class frmFac_ManCancRecElePag
                     Try
                         lblPrv.Text = darProveedores.GetString(2).Trim
                     Catch ex As Exception
-                        txtPrv.Text = ""
+                        lblPrv.Text = ""
                     End Try
                     Try
                         lblDom.Text = darProveedores.GetString(3).Trim
@@ -346,9 +345,13 @@ Partial Public Class frmFac_ManCancRecElePag
                     End Try
                     Leer_Ciudad()
                     ' If OpeCiu has no matching row, neither lblCiu nor strEdo is reset by
-                    ' Leer_Ciudad. The line then joins whatever values a previous lookup left
-                    ' behind.
-                    lblCiu.Text = lblCiu.Text.Trim + ", " + strEdo
+                    ' Leer_Ciudad. The label is then cleared here instead of joining values a
+                    ' previous lookup left behind.
+                    If bolExisteCiu Then
+                        lblCiu.Text = lblCiu.Text.Trim + ", " + strEdo
+                    Else
+                        lblCiu.Text = ""
+                    End If
                     Try
                         strEmail = darProveedores.GetString(9).Trim
                     Catch ex As Exception

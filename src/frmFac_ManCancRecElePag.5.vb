@@ -220,9 +220,13 @@ Partial Public Class frmFac_ManCancRecElePag
 
         Finally
 
-            cmdDoc.Dispose()
+            If Not cmdDoc Is Nothing Then
+                cmdDoc.Dispose()
+            End If
             dapDoc.Dispose()
-            darDoc.Close()
+            If Not darDoc Is Nothing Then
+                darDoc.Close()
+            End If
 
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
@@ -488,10 +492,10 @@ Partial Public Class frmFac_ManCancRecElePag
                 datFecha2 = Today
             End Try
 
-            dtpFechaIni.MinDate = datFecha1
+            dtpFechaIni.MinDate = datFecha1.Date
             dtpFechaIni.MaxDate = datFecha2
 
-            dtpFechaFin.MinDate = datFecha1
+            dtpFechaFin.MinDate = datFecha1.Date
             dtpFechaFin.MaxDate = datFecha2
 
             ' The text is set after both limits so the starting values fall inside the allowed
@@ -500,6 +504,8 @@ Partial Public Class frmFac_ManCancRecElePag
             dtpFechaFin.Text = datFecha2.ToShortDateString
 
         Catch ex As Exception
+
+            MessageBox.Show(ex.Message.ToString)
 
         Finally
 

@@ -70,6 +70,7 @@ Partial Public Class frmFac_ManCancRecElePag
         Dim stamper As iTextSharp.text.pdf.PdfStamper = Nothing
         Dim image As iTextSharp.text.Image = Nothing
         Dim pcb As iTextSharp.text.pdf.PdfContentByte = Nothing
+        Dim outStream As FileStream = Nothing
         Try
             'open reader
             reader = New PdfReader(sourceFile)
@@ -77,8 +78,8 @@ Partial Public Class frmFac_ManCancRecElePag
             ' placed by page 1's measurements.
             pagerect = reader.GetPageSizeWithRotation(1)
             'get stamper
-            stamper = New PdfStamper(reader, _
-                New FileStream(outputFile, FileMode.Create))
+            outStream = New FileStream(outputFile, FileMode.Create)
+            stamper = New PdfStamper(reader, outStream)
             image = iTextSharp.text.Image.GetInstance(watermarkImage)
             'adjust if the image is bigger than the pages
             Dim x As Single
@@ -105,6 +106,9 @@ Partial Public Class frmFac_ManCancRecElePag
             reader.Close()
         Catch ex As Exception
             Throw ex
+        Finally
+            If outStream IsNot Nothing Then outStream.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
     End Sub
 
@@ -135,6 +139,7 @@ Partial Public Class frmFac_ManCancRecElePag
             'use image data
             dr1("aJpg") = imgData
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             If br IsNot Nothing Then br.Close()
             If fs IsNot Nothing Then fs.Close()
@@ -291,9 +296,9 @@ Partial Public Class frmFac_ManCancRecElePag
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

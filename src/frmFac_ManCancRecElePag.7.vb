@@ -426,8 +426,9 @@ Partial Public Class frmFac_ManCancRecElePag
                         mEdoExe = modEdo
                         mPaiExe = modPai
                     Catch ex As Exception
-                        ' mCiuExe is not cleared on failure, so it keeps its previous value.
+                        ' The Exe city, state and country are all cleared on failure.
                         strCveCiu = ""
+                        mCiuExe = ""
                         mEdoExe = ""
                         mPaiExe = ""
                     End Try
@@ -492,7 +493,7 @@ Partial Public Class frmFac_ManCancRecElePag
             ' connection that it reads from is closed.
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

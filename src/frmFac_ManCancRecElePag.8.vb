@@ -89,11 +89,18 @@ Partial Public Class frmFac_ManCancRecElePag
                         MessageBox.Show(ex.Message.ToString)
                     End Try
                 End If
+            Else
+                Exit Sub
             End If
 
             Respuesta = MessageBox.Show("Desea poner marca de agua cancelado a " & vbCr & strPdf & vbCr & vbCr & "Confirmar...", "Confirmar...", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If Respuesta = MsgBoxResult.Yes Then
-                Agregar_MarcaDeAgua()
+                Try
+                    Agregar_MarcaDeAgua()
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString)
+                    Exit Sub
+                End Try
                 strTipo = "M" : strActividad = "Modificación: Se agregó marca de agua cancelado a " & strPdfNom
                 Registra_seguridad()
                 Beep()
@@ -123,10 +130,11 @@ Partial Public Class frmFac_ManCancRecElePag
         Try
             AddWatermarkImage(strPdf1, strPdf2, strMarcaAgua)
         Catch ex As Exception
+            Throw
         End Try
         Try
-            ' The original is deleted after the watermark step. That step's exceptions are caught
-            ' separately, so this runs whatever that step's outcome.
+            ' The original is deleted only after the watermark step succeeds. A failure in that
+            ' step is passed to the caller and this is not reached.
             Kill(strPdf1)
         Catch ex As Exception
         End Try
@@ -152,8 +160,8 @@ Partial Public Class frmFac_ManCancRecElePag
             End Try
             ErrorProv.SetError(txtFacCxc, "")
             ' Searches the current database first, then strcnnBDOpeAnt only if bolCnxBDOpeAnt is
-            ' set, then strcnnBDOpeAnt2 only if bolCnxBDOpeAnt2 is set. The error is shown only
-            ' when all three lookups run and miss. If either flag is off, a miss shows nothing.
+            ' set, then strcnnBDOpeAnt2 only if bolCnxBDOpeAnt2 is set. The error is shown when
+            ' none of the lookups made finds the document.
             If intFacRel > 0 Then
                 intFacBD = 0
                 Leer_FacRel()
@@ -165,14 +173,14 @@ Partial Public Class frmFac_ManCancRecElePag
                             If bolCnxBDOpeAnt2 Then
                                 intFacBD = 2
                                 Leer_FacRel()
-                                If bolExisteFac = False Then
-                                    Beep()
-                                    ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
-                                    txtFacCxc.Focus()
-                                End If
                             End If
                         End If
                     End If
+                End If
+                If bolExisteFac = False Then
+                    Beep()
+                    ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
+                    txtFacCxc.Focus()
                 End If
             Else
                 mUuidRel = ""
@@ -343,15 +351,15 @@ Partial Public Class frmFac_ManCancRecElePag
                         If bolCnxBDOpeAnt2 Then
                             intFacBD = 2
                             Leer_FacRel()
-                            If bolExisteFac = False Then
-                                Beep()
-                                ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
-                                txtFacCxc.Focus()
-                                Exit Sub
-                            End If
                         End If
                     End If
                 End If
+            End If
+            If bolExisteFac = False Then
+                Beep()
+                ErrorProv.SetError(txtFacCxc, "No existe el documento relacionado para este cliente.")
+                txtFacCxc.Focus()
+                Exit Sub
             End If
         Else
             ' For the other related types, no related document is sent and the lookup flag is

@@ -76,6 +76,7 @@ Public Class frmFac_ManCierreAnual
     Dim strNuevoAno As String
     Dim strRepLoc As String
     Dim bolCierreAnual As Boolean
+    Dim bolErrorCierre As Boolean
     Dim strVec As String
 
     Dim strClave As String
@@ -135,6 +136,7 @@ Public Class frmFac_ManCierreAnual
     Private Sub Proceso_CierreAnual()
 
         strSistema = "Operación"
+        bolErrorCierre = False
         strBD = "BDOpe"     '*** Base de datos operacion ***
         strPath = modPathBD & "\Ope"
 
@@ -204,6 +206,9 @@ Public Class frmFac_ManCierreAnual
         ' copied files under the new year's name. The previous year stays detached until the
         ' inventory step.
         Adjuntar_BD()
+        If bolCierreAnual = False Then
+            Exit Sub
+        End If
 
         pbar1.PerformStep()
         '*** autorizar nuevo ejercicio en todos los procesos **************
@@ -282,6 +287,10 @@ Public Class frmFac_ManCierreAnual
         ' modstrcnnBDOpe, the new year's connection.
         strDatos = "DBCC SHRINKDATABASE (" & strBDNva & ", 0)"  ' *** libera recursos en disco ***
         Actualiza_Datos()
+        If bolErrorCierre Then
+            bolCierreAnual = False
+            Exit Sub
+        End If
         Beep()
         lblFinProceso.Text = "Fin de proceso..."
         MessageBox.Show("Listo para trabajar con el año " & modAno & Chr(13) & "Se cerrará la aplicación...", _
@@ -406,7 +415,7 @@ Public Class frmFac_ManCierreAnual
         Finally
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -441,6 +450,8 @@ Public Class frmFac_ManCierreAnual
             End If
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            davOpeAnt = New DataView
+            bolErrorCierre = True
         Finally
             dapOpeAnt.Dispose()
             dasOpeAnt.Dispose()
@@ -544,6 +555,7 @@ Public Class frmFac_ManCierreAnual
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos: " + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolErrorCierre = True
         Finally
             cmdDatos.Dispose()
         End Try
@@ -637,6 +649,7 @@ Public Class frmFac_ManCierreAnual
         Catch ex As Exception
             MessageBox.Show("Error al adjuntar la Base de Datos: " & Chr(13) & ex.Message.ToString(), _
                             strSistema, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolCierreAnual = False
         Finally
             cmdDatos.Dispose()
         End Try
@@ -984,6 +997,7 @@ Public Class frmFac_ManCierreAnual
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos: " + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolCierreAnual = False
+            bolErrorCierre = True
         Finally
             cmdDatos.Dispose()
         End Try
@@ -1025,6 +1039,7 @@ Public Class frmFac_ManCierreAnual
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolCierreAnual = False
+            bolErrorCierre = True
         Finally
             cmdDatos.Dispose()
         End Try

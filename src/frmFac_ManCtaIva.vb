@@ -323,7 +323,7 @@ Public Class frmFac_ManCtaIva
         Finally
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -452,6 +452,7 @@ Public Class frmFac_ManCtaIva
             Module1.mNomCtaIvaPorPag = ""
             Module1.mCtaIeps = ""
             Module1.mNomCtaIeps = ""
+            Exit Sub
         End If
 
         Try
@@ -781,10 +782,10 @@ Public Class frmFac_ManCtaIva
             cnnBDCntNomCta.Open()
             cmdNomCta = New SqlClient.SqlCommand(strNomCta, cnnBDCntNomCta)
             ' ExecuteScalar returns Nothing when the procedure yields no row. If the call throws,
-            ' strCtaM123 keeps the value from the previous lookup, because the Catch does not
-            ' reset it.
+            ' the Catch resets strCtaM123, so the lookup reads as not found.
             strCtaM123 = CStr(cmdNomCta.ExecuteScalar)
         Catch ex As Exception
+            strCtaM123 = Nothing
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdNomCta.Dispose()
@@ -817,7 +818,7 @@ Public Class frmFac_ManCtaIva
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -938,7 +939,7 @@ Public Class frmFac_ManCtaIva
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try

@@ -220,9 +220,9 @@ Partial Public Class frmFac_ManDatGrl
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdTip.Dispose()
+            If cmdTip IsNot Nothing Then cmdTip.Dispose()
             dapTip.Dispose()
-            darTip.Close()
+            If darTip IsNot Nothing Then darTip.Close()
             cnnBDCxcTip.Close()
             cnnBDCxcTip.Dispose()
         End Try
@@ -284,9 +284,9 @@ Partial Public Class frmFac_ManDatGrl
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdBan.Dispose()
+            If cmdBan IsNot Nothing Then cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If darBan IsNot Nothing Then darBan.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -327,7 +327,7 @@ Partial Public Class frmFac_ManDatGrl
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If darBan IsNot Nothing Then darBan.Close()
             cnnBDOpeBcoSat.Close()
             cnnBDOpeBcoSat.Dispose()
         End Try
@@ -372,6 +372,7 @@ Partial Public Class frmFac_ManDatGrl
                     Beep()
                     MessageBox.Show("La longitud es mayor de 100 caracteres.", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lblSel.Text = ""
+                    stmRuta.Close()
                     Exit Sub
                 Else
                     ' The stored path is what Validar_PasswordDeSelloDig signs with.
@@ -436,6 +437,7 @@ Partial Public Class frmFac_ManDatGrl
                     Beep()
                     MessageBox.Show("La longitud es mayor de 100 caracteres.", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     lblCer.Text = ""
+                    stmRuta.Close()
                 Else
                     stmRuta.Close()
                     If Not Validar_Caducidad() Then

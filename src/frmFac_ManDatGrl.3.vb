@@ -294,10 +294,10 @@ Partial Public Class frmFac_ManDatGrl
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdPrm.Dispose()
+            If Not cmdPrm Is Nothing Then cmdPrm.Dispose()
             dapPrm.Dispose()
             ' The reader is closed before its connection.
-            darPrm.Close()
+            If Not darPrm Is Nothing Then darPrm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

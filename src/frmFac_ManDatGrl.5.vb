@@ -31,6 +31,7 @@ Partial Public Class frmFac_ManDatGrl
                 Me.Close()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error al grabar...", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -998,7 +998,6 @@ Partial Class frmFac_ManParametros
         '
         'txtDig
         '
-        Me.txtDig.ContextMenu = Me.cmnuAlmVta
         Me.txtDig.Location = New System.Drawing.Point(123, 243)
         Me.txtDig.MaxLength = 2
         Me.txtDig.Name = "txtDig"

@@ -564,7 +564,7 @@ Partial Public Class frmFac_ManParametros
                     Try
                         lblCli.Text = (darCli.GetString(2).Trim)
                     Catch Ex As Exception
-                        txtCli.Text = ""
+                        lblCli.Text = ""
                     End Try
                     bolExisteCli = True
                 End If
@@ -574,7 +574,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -609,7 +609,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpeIns.Close()
             cnnBDOpeIns.Dispose()
         End Try
@@ -643,7 +643,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -673,7 +673,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If darTipPol IsNot Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try

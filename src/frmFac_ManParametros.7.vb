@@ -39,9 +39,9 @@ Partial Public Class frmFac_ManParametros
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdAlm.Dispose()
+            If cmdAlm IsNot Nothing Then cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpeAlm.Close()
             cnnBDOpeAlm.Dispose()
         End Try
@@ -78,9 +78,9 @@ Partial Public Class frmFac_ManParametros
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpeIva.Close()
             cnnBDOpeIva.Dispose()
         End Try
@@ -313,7 +313,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -515,6 +515,7 @@ Partial Public Class frmFac_ManParametros
                     Beep()
                     MessageBox.Show("La longitud es mayor de 100 caracteres.", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     txtUsuPac.Text = ""
+                    stmRuta.Close()
                     Exit Sub
                 End If
                 mFeRutSel = txtUsuPac.Text

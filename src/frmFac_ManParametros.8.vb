@@ -106,9 +106,9 @@ Partial Public Class frmFac_ManParametros
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdCli.Dispose()
+            If cmdCli IsNot Nothing Then cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -136,9 +136,9 @@ Partial Public Class frmFac_ManParametros
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdPrv.Dispose()
+            If cmdPrv IsNot Nothing Then cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -306,7 +306,7 @@ Partial Public Class frmFac_ManParametros
             Case 7
                 strArch = strArch & "\TxtSat\c_Colonia_1.csv"
         End Select
-        ' If a file is missing or unreadable, the error is swallowed. The newly created table then
+        ' If a file is missing or unreadable, the error message is shown. The newly created table then
         ' stays empty or partly filled.
         Try
             FileOpen(1, strArch, OpenMode.Input)
@@ -428,10 +428,12 @@ Partial Public Class frmFac_ManParametros
             ' FileOpen(1, ...).
             FileClose(1)
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         End Try
 
         ' The colonia catalogue spans three files. c_Colonia_1 is loaded above, and c_Colonia_2
-        ' and c_Colonia_3 are loaded here with the same header skip and 4-digit padding.
+        ' and c_Colonia_3 are loaded here with the same header skip and 4-digit padding. Either may
+        ' be missing (the colonias can come in c_Colonia_1 alone); it is then skipped silently.
         If intTip = 7 Then
             For intI = 1 To 2
                 Select Case intI

@@ -161,6 +161,7 @@ Partial Public Class frmFac_MenuPrincipal
         Cursor.Current = Cursors.WaitCursor
         Dim Fac As New frmFac_ManParametros
         Fac.ShowDialog()
+        Fac.Dispose()
         ' The connections and parameters are reloaded after the dialog closes, so the flag checks
         ' below see the values just saved.
         Conexion_a_Contabilidad()

@@ -109,8 +109,8 @@ Partial Public Class frmFac_MenuPrincipal
         Catch excError As Exception
             System.Windows.Forms.MessageBox.Show("Error al leer registro: " & Err.Number & " " & Err.Description, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
-            darTemp.Close()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try
@@ -263,8 +263,8 @@ Partial Public Class frmFac_MenuPrincipal
         Catch excError As Exception
             System.Windows.Forms.MessageBox.Show(excError.Message.ToString, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
-            darTemp.Close()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try

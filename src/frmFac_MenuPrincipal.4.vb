@@ -492,6 +492,7 @@ Partial Public Class frmFac_MenuPrincipal
                         mPaiExe = modPai
                     Catch ex As Exception
                         strCveCiu = ""
+                        mCiuExe = ""
                         mEdoExe = ""
                         mPaiExe = ""
                     End Try
@@ -730,7 +731,7 @@ Partial Public Class frmFac_MenuPrincipal
             ' again on every call.
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

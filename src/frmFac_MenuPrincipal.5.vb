@@ -39,7 +39,7 @@ Partial Public Class frmFac_MenuPrincipal
         Finally
             cmdBanSat.Dispose()
             dapBanSat.Dispose()
-            darBanSat.Close()
+            If darBanSat IsNot Nothing Then darBanSat.Close()
             Me.cnnBDOpeSat.Close()
             Me.cnnBDOpeSat.Dispose()
         End Try
@@ -79,7 +79,7 @@ Partial Public Class frmFac_MenuPrincipal
         Finally
             cmdBan.Dispose()
             dapBan.Dispose()
-            darBan.Close()
+            If darBan IsNot Nothing Then darBan.Close()
             Me.cnnBDBan.Close()
             Me.cnnBDBan.Dispose()
         End Try
@@ -168,7 +168,11 @@ Partial Public Class frmFac_MenuPrincipal
         ' Draw the result onto the output bitmap.
         ReDim Preserve corners(2)
         Apuntador.DrawImage(FImaLogo, corners)
+        Apuntador.Dispose()
+        FImaLogo.Dispose()
+        Dim ImagenAnterior As Image = Me.PicLogo.Image
         Me.PicLogo.Image = NewBitmap
+        If ImagenAnterior IsNot Nothing Then ImagenAnterior.Dispose()
         If intIr > 360 Then
             Me.Timer1.Enabled = False
             intIr = 1
@@ -306,12 +310,13 @@ Partial Public Class frmFac_MenuPrincipal
             Me.cnnBDOpe.Open()
             ' sp_password takes the old password, the new one and the login name, in that order.
             strParametros = "EXEC sp_password " & PreparaStr(modPswSql) & ", " & PreparaStr(modPswSqlNew) & ", " & PreparaStr(modSa)
-            cmdParametros = New SqlClient.SqlCommand(strParametros, Me.cnnBDSEG)
-            dapParametros.UpdateCommand = New SqlClient.SqlCommand(strParametros, Me.cnnBDSEG)
+            cmdParametros = New SqlClient.SqlCommand(strParametros, Me.cnnBDOpe)
+            dapParametros.UpdateCommand = New SqlClient.SqlCommand(strParametros, Me.cnnBDOpe)
             cmdParametros.ExecuteNonQuery()
 
         Catch ex As Exception
-
+            modPswSqlNew = modPswSql
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
             Me.dapParametros.Dispose()
             Me.cmdParametros.Dispose()
@@ -450,7 +455,7 @@ Partial Public Class frmFac_MenuPrincipal
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             Me.cnnBDCnt.Close()
             Me.cnnBDCnt.Dispose()
         End Try

@@ -236,24 +236,24 @@ Partial Public Class frmFac_RecElePago
             Dim sign1 As Boolean
             Dim bBufer() As Byte
             Dim buffer() As Byte
-            ' Signs the recomputed string with the local signing certificate and verifies that
-            ' fresh signature; the Sello attribute is not read. Any exception here leaves Validado
-            ' unchanged.
-            Dim cert As New X509Certificate2(certificadoSello, claveCertSello, X509KeyStorageFlags.Exportable)
+            ' Verifies the receipt's Sello attribute against the recomputed string with the public
+            ' key of the embedded certificate. Any exception here clears Validado.
+            Dim cert As X509Certificate2 = certFromB64
 
-            key = cert.PrivateKey
+            key = cert.PublicKey.Key
             Dim rsa As New RSACryptoServiceProvider
             Dim firma As String
-            rsa.ImportParameters(key.ExportParameters(True))
+            rsa.ImportParameters(key.ExportParameters(False))
             bBufer = Encoding.UTF8.GetBytes(cadenaOriginal)
-            buffer = rsa.SignData(bBufer, "SHA256")
-            firma = Convert.ToBase64String(buffer)
+            firma = xmlAttrCollection("Sello").Value
+            buffer = Convert.FromBase64String(firma)
             sign1 = rsa.VerifyData(bBufer, "SHA256", buffer)
 
             If sign1 = False Then
                 Validado = False
             End If
         Catch ex As Exception
+            Validado = False
         End Try
         Return Validado
     End Function
@@ -298,10 +298,10 @@ Partial Public Class frmFac_RecElePago
                     'GUARDAR IMAGEN QRCODE
                     Dim bBufer() As Byte = Convert.FromBase64String(CFDITimbrado.GetElementsByTagName("QRCode").Item(0).InnerText)
                     Dim msImagen As New MemoryStream(bBufer, 0, bBufer.Length)
-                    Dim imagen As Image
-                    imagen = Image.FromStream(msImagen)
                     Dim qrPathSave As String = mPathCfdRe & "QRcfdi.jpg"
-                    imagen.Save(qrPathSave, ImageFormat.Jpeg)
+                    Using imagen As Image = Image.FromStream(msImagen)
+                        imagen.Save(qrPathSave, ImageFormat.Jpeg)
+                    End Using
                     Try
                         File.WriteAllBytes(mPathCfdRe & "QRcfdiBytes.png", bBufer)
                     Catch ex As Exception
@@ -312,10 +312,12 @@ Partial Public Class frmFac_RecElePago
                     Dim msImagen2 As New MemoryStream(bBufer2, 0, bBufer2.Length)
                     Dim result(1) As String
                     Dim reader As New BarcodeReader()
-                    Dim TB As Bitmap = New Bitmap(msImagen2)
+                    Dim resultado As Result
                     ' Decode returns Nothing when no QR is found; resultado.Text then throws and
                     ' the catch clears bolTimbrar, although the image files were already written.
-                    Dim resultado = reader.Decode(TB)
+                    Using TB As Bitmap = New Bitmap(msImagen2)
+                        resultado = reader.Decode(TB)
+                    End Using
                     result(0) = resultado.Text
                     mQrcode = resultado.ToString
                     mUuid = CFDITimbrado.GetElementsByTagName("UUID").Item(0).InnerText

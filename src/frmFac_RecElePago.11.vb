@@ -157,6 +157,7 @@ Partial Public Class frmFac_RecElePago
                 txtSelPag.Enabled = True
                 Dim frmSpei As New frmFac_ConsultarSpei
                 frmSpei.ShowDialog()
+                frmSpei.Dispose()
                 ' mBolSalir False means the lookup returned a transfer. The form is then
                 ' overwritten with its date, operation number, banks, chain data and amount.
                 If mBolSalir = False Then
@@ -236,6 +237,7 @@ Partial Public Class frmFac_RecElePago
         Cursor.Current = Cursors.WaitCursor
         Dim frmClientes As New frmFac_ConsultaClientes
         frmClientes.ShowDialog()
+        frmClientes.Dispose()
         ' An empty modClaveCli means no client was chosen, so focus returns to the client field.
         If modClaveCli = "" Then
             txtCli.Focus()
@@ -255,6 +257,7 @@ Partial Public Class frmFac_RecElePago
         mRecEle = 1
         Dim frmFac As New frmFac_ConsultarFacturas
         frmFac.ShowDialog()
+        frmFac.Dispose()
         ' An empty modStrFactura means no invoice was chosen. Otherwise Proceso_Factura runs
         ' before focus moves to the payment field.
         If modStrFactura = "" Then

@@ -363,11 +363,9 @@ Partial Public Class frmFac_ManCancFac
                             strMarcaAgua = strPF & strDirSie & "\Facturación\Logos\Cancelado.png"
                             Try
                                 ' Errors from the watermark and from the delete are ignored, so a
-                                ' missing file does not stop the log entry.
+                                ' missing file does not stop the log entry. The original is
+                                ' deleted only after the watermarked copy is written.
                                 AddWatermarkImage(strPdf1, strPdf2, strMarcaAgua)
-                            Catch ex As Exception
-                            End Try
-                            Try
                                 Kill(strPdf1)
                             Catch ex As Exception
                             End Try
@@ -395,9 +393,6 @@ Partial Public Class frmFac_ManCancFac
                         strMarcaAgua = strPF & strDirSie & "\Facturación\Logos\CanceladoNota.png"
                         Try
                             AddWatermarkImage(strPdf1, strPdf2, strMarcaAgua)
-                        Catch ex As Exception
-                        End Try
-                        Try
                             Kill(strPdf1)
                         Catch ex As Exception
                         End Try

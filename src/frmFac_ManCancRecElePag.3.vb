@@ -469,16 +469,13 @@ Partial Public Class frmFac_ManCancRecElePag
                 If Mid$(modVecFac, 56, 1) = "1" Then
                     ' The name is path, series, folio, a space, the date as dd-MM-yyyy, a space,
                     ' then the client. The cancelled copy adds "C" after the folio. The original
-                    ' is then deleted, so only the watermarked copy remains, and failures in
-                    ' either step are ignored.
+                    ' is deleted only after the watermarked copy is written, so only that copy
+                    ' remains, and failures in either step are ignored.
                     strPdf1 = strPathPdf & mFeSer & mFac & " " & mFec & " " & mCli & ".pdf"
                     strPdf2 = strPathPdf & mFeSer & mFac & "C " & mFec & " " & mCli & ".pdf"
                     strMarcaAgua = strPF & strDirSie & "\Facturación\Logos\Cancelado.png"
                     Try
                         AddWatermarkImage(strPdf1, strPdf2, strMarcaAgua)
-                    Catch ex As Exception
-                    End Try
-                    Try
                         Kill(strPdf1)
                     Catch ex As Exception
                     End Try

@@ -236,9 +236,9 @@ Public Class frmFac_ConsultarSaldo
         strFecha2 = Format(dtpFecFin.Value.Date, "yyyyMMdd").ToString
         ' The filter's upper bound is the day after the chosen end date, so documents dated on the
         ' end date with a time of day are still included. For example, an end date of 15/03 gives
-        ' a bound of 16/03 00:00.
+        ' a bound of aFec < 16/03 00:00.
         dtpFecFin2.Value = dtpFecFin.Value.AddDays(1)
-        strFilFecha = "(aFec >= " & PreparaStr(dtpFecIni.Value.ToShortDateString) & " AND aFec <= " & PreparaStr(dtpFecFin2.Value.ToShortDateString) & ")"
+        strFilFecha = "(aFec >= " & PreparaStr(dtpFecIni.Value.ToShortDateString) & " AND aFec < " & PreparaStr(dtpFecFin2.Value.ToShortDateString) & ")"
         davCdx.RowFilter = strFilFecha
         lblReg.Text = davCdx.Count.ToString
         modStrFiltro = strFiltro

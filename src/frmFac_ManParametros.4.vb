@@ -317,7 +317,7 @@ Partial Public Class frmFac_ManParametros
             ' The reader is closed before its connection is closed and disposed.
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -359,7 +359,7 @@ Partial Public Class frmFac_ManParametros
         Finally
             cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If darFol IsNot Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try

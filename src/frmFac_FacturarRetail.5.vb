@@ -205,7 +205,7 @@ Partial Public Class frmFac_FacturarRetail
             ' For example "7" becomes "0007". The change raises txtAge_TextChanged, which performs
             ' the lookup.
             txtAge.Text = StrDup(4 - Len(txtAge.Text), "0") & txtAge.Text
-            txtHoj.Focus()
+            If bolExisteAge Then txtHoj.Focus()
         End If
     End Sub
     Private Sub txtAge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAge.KeyPress

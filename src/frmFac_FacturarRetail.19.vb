@@ -607,7 +607,8 @@ Partial Public Class frmFac_FacturarRetail
                         dr1.Item("aUni") = dr1.Item("aUni") * decTca
                         dr1.Item("aIva") = dr1.Item("aIva") * decTca
                     Catch ex As Exception
-
+                        bolErr = True
+                        MessageBox.Show(ex.Message.ToString)
                     End Try
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString)
@@ -760,7 +761,7 @@ Partial Public Class frmFac_FacturarRetail
                 " ,OpeDoc_FeNumCer = " & PreparaStr(mFeNumCer) & _
                 " ,OpeDoc_FeNumApr = " & PreparaStr(mFeNumApr) & _
                 " ,OpeDoc_FeAnoApr = " & PreparaStr(mFeAnoApr) & _
-                " ,OpeDoc_FeFec = " & PreparaStr(mFeAnoApr) & _
+                " ,OpeDoc_FeFec = " & PreparaStr(mFeFecDoc) & _
                 " ,OpeDoc_Cms = " & PreparaStr(0) & " WHERE OpeDoc_Cve = " & PreparaStr(strClave)
                 dapCompras.UpdateCommand = New SqlClient.SqlCommand(strCompras, cnnBDOpe)
                 '*+ ----------------------------------------------
@@ -906,6 +907,7 @@ Partial Public Class frmFac_FacturarRetail
             Call Grabar_ErrLogFac()
             bolErr = True
             MessageBox.Show(ex.Message.ToString)
+            Exit Sub
         Finally
             dapCompras.Dispose()
         End Try
@@ -990,6 +992,7 @@ Partial Public Class frmFac_FacturarRetail
         cnnBDOpe.ConnectionString = modstrcnnBDOpe
         cnnBDOpe.Open()
 
+        Try
         For intI = 0 To davCdx.Count - 1
             strCveIns = davCdx.Item(intI).Item("aIns")
             decCan = davCdx.Item(intI).Item("aCan")
@@ -1009,9 +1012,10 @@ Partial Public Class frmFac_FacturarRetail
             strTxt = davCdx.Item(intI).Item("aTxt")
             Call Grabar_Insumo()
         Next
-
-        cnnBDOpe.Close()
-        cnnBDOpe.Dispose()
+        Finally
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
     End Sub
 
     Private Sub Grabar_Insumo()
@@ -1150,9 +1154,13 @@ Partial Public Class frmFac_FacturarRetail
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -1196,11 +1204,11 @@ Partial Public Class frmFac_FacturarRetail
         decIvaPol = decHab
 
         If radD.Checked = False Then
-            ' When radD is not checked and the sides differ, VAT becomes customer minus sales.
-            ' Example: total 1160.01 and sales 1000 give VAT 160.01. Withholdings are not part of
-            ' this figure.
+            ' When radD is not checked and the sides differ, VAT becomes customer plus
+            ' withholdings minus sales. Example: total 1160.01, no withholdings and sales 1000 give
+            ' VAT 160.01.
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -1297,9 +1305,13 @@ Partial Public Class frmFac_FacturarRetail
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -1362,7 +1374,7 @@ Partial Public Class frmFac_FacturarRetail
 
         If radD.Checked = False Then
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -1455,9 +1467,13 @@ Partial Public Class frmFac_FacturarRetail
                 If mdecRetIva > 0 Then
                     strCta = mCtaIvaRet
                     strNom = mNomCtaIvaRet
-                    decDeb = mdecRetIva
+                    If radP.Checked = True Then
+                        decDeb = mdecRetIva
+                    Else
+                        decDeb = mdecRetIva * decTca
+                    End If
                     ' These invoice types post only VAT withholding, and zeroing ISR keeps it out
-                    ' of the later sums. In this branch the amount is not multiplied by decTca.
+                    ' of the later sums. In this branch the amount is multiplied by decTca as well.
                     mdecRetIsr = 0
                     decHab = 0
                     Registra_EnGrid2()
@@ -1516,7 +1532,7 @@ Partial Public Class frmFac_FacturarRetail
 
         If radD.Checked = False Then
             If decCliPol + mdecRetIsr + mdecRetIva <> decVtaPol + decIvaPol Then
-                decHab = decCliPol - decVtaPol
+                decHab = decCliPol + mdecRetIsr + mdecRetIva - decVtaPol
                 decIvaPol = decHab
             End If
         End If
@@ -1568,13 +1584,13 @@ Partial Public Class frmFac_FacturarRetail
                         decCan = davCdx(grdCdx.CurrentRowIndex)("aCan")
                         decUni = davCdx(grdCdx.CurrentRowIndex)("aUni")
                         decSel(intKont) = decSel(intKont) + (decCan * decUni)
-                        ' The cursor moves to the next row only when a flag is found. A row with
-                        ' no "1" in strVecSel is read again on the next pass.
-                        grdCdx.CurrentRowIndex = intSel + 1
                         Exit Do
                     End If
                     intKont = intKont + 1
                 Loop
+                ' The cursor moves to the next row after every pass, whether or not a flag is
+                ' found in strVecSel.
+                grdCdx.CurrentRowIndex = intSel + 1
             Next
             grdCdx.CurrentRowIndex = 0
             cnnBDOpe.Close()

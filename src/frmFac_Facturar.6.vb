@@ -630,6 +630,10 @@ Partial Public Class frmFac_Facturar
             lblIns.Focus()
         Else
             Leer_Pedimento()
+            If Not bolExistePed Then
+                lblIns.Focus()
+                Exit Sub
+            End If
             ' Uses strNumPed, strFecPed and strAduPed as they stand after Leer_Pedimento.
             strLblInsAnt = lblIns.Text.Trim + ". " + "Ped" + " " + strNumPed + " - " + strFecPed + " - " + strAduPed
             Verifica_PedFe()

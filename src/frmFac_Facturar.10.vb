@@ -472,9 +472,9 @@ Partial Public Class frmFac_Facturar
         Catch excep As System.Exception
             System.Windows.Forms.MessageBox.Show(excep.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -513,9 +513,9 @@ Partial Public Class frmFac_Facturar
         Catch excep As System.Exception
             System.Windows.Forms.MessageBox.Show(excep.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try

@@ -343,7 +343,7 @@ Public Class frmFac_ManEmail2
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
 

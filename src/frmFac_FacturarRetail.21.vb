@@ -29,7 +29,7 @@ Partial Public Class frmFac_FacturarRetail
     Private Sub ValidarcorreoElectrónicoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValidarcorreoElectrónicoToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         Validar_Emails()
-        If intErr = 0 Then
+        If Respuesta = MsgBoxResult.Yes AndAlso davCli.Count > 0 AndAlso intErr = 0 Then
             MessageBox.Show("Todos los registros tienen correo electrónico.", "Autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         Cursor.Current = Cursors.Default

@@ -387,7 +387,7 @@ Partial Public Class frmFac_FacturarRetail
             If darUpc.HasRows Then
                 If darUpc.Read Then
                     Try
-                        strNomIns = darIns.GetString(1).Trim
+                        strNomIns = darUpc.GetString(1).Trim
                     Catch ex As Exception
                         strNomIns = ""
                     End Try
@@ -402,9 +402,9 @@ Partial Public Class frmFac_FacturarRetail
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdUpc.Dispose()
+            If cmdUpc IsNot Nothing Then cmdUpc.Dispose()
             dapUpc.Dispose()
-            darUpc.Close()
+            If darUpc IsNot Nothing Then darUpc.Close()
             cnnBDOpeUpc.Close()
             cnnBDOpeUpc.Dispose()
         End Try
@@ -1829,9 +1829,10 @@ Partial Public Class frmFac_FacturarRetail
             strLinea = strLinea + "|"
 
         Catch ex As Exception
-            ' After the message, execution continues, and mFeCadOri receives whatever was built
-            ' before the error.
+            ' After the message, execution continues, and mFeCadOri is left empty rather than
+            ' holding a partial string.
             MessageBox.Show(ex.Message.ToString())
+            strLinea = ""
         End Try
         'Guardamos la cadena generada
         mFeCadOri = strLinea
@@ -1925,6 +1926,7 @@ Partial Public Class frmFac_FacturarRetail
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
+            strLinea = ""
         End Try
         'Guardamos la cadena generada
         mFeCadOri = strLinea

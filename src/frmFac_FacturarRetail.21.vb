@@ -65,7 +65,7 @@ Partial Public Class frmFac_FacturarRetail
                 , "Información...", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show("No hay conexión a Cuentas por Cobrar", "Información no disponible...",
-                MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Warning)
+                MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
     End Sub
 

@@ -31,10 +31,10 @@ Partial Public Class frmFac_RecElePago
         End Try
 
         Dim listSoc As New List(Of String)
-        ' Without the list file, the name is only uppercased and trimmed, and it keeps its periods
-        ' and commas.
+        ' Without the list file, the name is only uppercased and trimmed, without periods and
+        ' commas unless chkNo is checked.
         If Not IO.File.Exists(Mid(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt") Then
-            strNomEmpXml = strNombreEmpresa.Trim
+            strNomEmpXml = strNomEmpXml.Trim
             Exit Sub
         End If
         Dim archivos() As String = IO.File.ReadAllLines(Mid(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt")
@@ -56,7 +56,7 @@ Partial Public Class frmFac_RecElePago
             ' entry "SA DE CV" matches " SA DE CV " at index 3, which leaves "ABC".
             Dim Idx As Integer = strNomEmpXml.LastIndexOf(strLinea)
             If Idx <> -1 Then
-                strNomEmpXml = strNomEmpXml.Remove(Idx, strLinea.Length).Insert(Idx, "")
+                strNomEmpXml = strNomEmpXml.Remove(Idx, strLinea.Length).Insert(Idx, " ").TrimEnd
             End If
             ' At most one suffix is removed. Once the name differs from the padded copy, the loop
             ' stops.

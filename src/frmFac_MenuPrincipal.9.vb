@@ -89,9 +89,9 @@ Partial Public Class frmFac_MenuPrincipal
         ' Mid$(CurDir(), 1, 2) is the drive of the current directory, e.g. "C:". SierraDocs is
         ' looked up on that drive, not beside the executable.
         If Not File.Exists(Mid$(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt") Then
-            ' Without the suffix file, the result is only the uppercased, trimmed name. Periods
-            ' and commas are kept in this case.
-            strNomEmpXml = strNombreEmpresa.Trim
+            ' Without the suffix file, the result is only the uppercased name without periods and
+            ' commas, trimmed.
+            strNomEmpXml = strNomEmpXml.Trim
             Exit Sub
         End If
         Dim valores() As String = File.ReadAllLines(Mid$(CurDir(), 1, 2) & "\SierraDocs\SocMerc.txt")
@@ -119,7 +119,7 @@ Partial Public Class frmFac_MenuPrincipal
             ' " SA " also matches inside "X SA DE CV ".
             int1 = strNomEmpXml.LastIndexOf(strLinea)
             If int1 <> -1 Then
-                strNomEmpXml = strNomEmpXml.Remove(int1, strLinea.Length).Insert(int1, "")
+                strNomEmpXml = strNomEmpXml.Remove(int1, strLinea.Length).Insert(int1, " ").TrimEnd
 
             End If
             If strNomEmpXml <> strNomEmpA Then

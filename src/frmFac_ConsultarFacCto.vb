@@ -342,7 +342,7 @@ Public Class frmFac_ConsultarFacCto
 
         strTip = "F"
         'Condiciones de filtrado
-        strFilNombre = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*')"
+        strFilNombre = "(aNom LIKE '*" & Replace(EscapaLike(txtNombre.Text), "'", "''") & "*')"
         ' The selected sign is placed between column and value, so sign ">" gives a condition of
         ' the form (aCto >'value').
         strFilCto = "(aCto " & cmbSigno.SelectedItem & PreparaStr(CStr(decCtoX)) & ")"

@@ -300,6 +300,7 @@ Partial Public Class frmFac_ConsultarFacturas
         strFiltro = ""
         strNombre = txtNombre.Text.Trim
         If Mid(strNombre, 1, 1) = "*" Then strNombre = Mid(strNombre, 2)
+        If bolVista Then strNombre = EscapaLike(strNombre)
         strFilNombre = "(aNom LIKE " & PreparaStr(strCom & strNombre & strCom) & ")"
         If strNombre <> "" Then Agrega_Filtro(strFilNombre)
         Agrega_Filtro(strFilTip)

@@ -367,7 +367,7 @@ Partial Public Class frmFac_ReimprimeFactura
         End Select
         ' The name filter only joins when txtNombre is not empty. It is escaped inline because
         ' PreparaStr would turn a blank into NULL.
-        strFilNombre = "(aNom LIKE '*" + Replace(txtNombre.Text, "'", "''") + "*')"
+        strFilNombre = "(aNom LIKE '*" + Replace(EscapaLike(txtNombre.Text), "'", "''") + "*')"
         ' With an empty folio box this becomes LIKE '*', so the folio test is always part of the
         ' filter.
         strFilFac = "(aFol LIKE " + PreparaStr(txtFactura.Text + "*") + ")"

@@ -48,6 +48,22 @@ Partial Public Class CancelacionTests
     End Sub
 
     <Fact>
+    Public Sub CancellingAnInvoiceWhoseWatermarkFailsKeepsItsPdf()
+        Conectar()
+        Facturar("CANC-3", "00000128", Timbrar("128"))
+        ' No Logos folder under this %programfiles%: the watermark step throws, and the issued PDF must stay.
+        Dim strDir = Path.Combine(Path.GetTempPath(), "canc" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        Environment.SetEnvironmentVariable("programfiles", strDir)
+        mPathPdf = strDir & "/"
+        Using fs As New FileStream(mPathPdf & "A00000128 02-03-2026 CLIENTE UNO SA.pdf", FileMode.Create)
+            Dim pdf As New iTextSharp.text.Document : iTextSharp.text.pdf.PdfWriter.GetInstance(pdf, fs) : pdf.Open() : pdf.Add(New iTextSharp.text.Paragraph("Factura 128")) : pdf.Close()
+        End Using
+        Assert.Contains(Cancelar("00000128"), Function(m) m.Contains("Factura cancelada con exito."))
+        Assert.True(File.Exists(mPathPdf & "A00000128 02-03-2026 CLIENTE UNO SA.pdf"))
+    End Sub
+
+    <Fact>
     Public Sub CancellingAnInvoiceAlreadyCancelledAtTheProviderIsRefused()
         Conectar()
         Dim strUuid = Timbrar("126")

@@ -74,6 +74,36 @@ Public Class CartaPorteTests
     End Sub
 
     <Fact>
+    Public Sub DeletedQuantityAndGoodsRowsLeaveTheTotalsAndSavedFiguresFilterByName()
+        Preparar()
+        modClaveIns = "1000001" : mdavCdx1 = New DataView : mdavCdx2 = New DataView : mdavCdx3 = New DataView
+        Using frm As New frmFac_AltaCartaPorte
+            frm.Show()
+            frm.txtTipIns.Text = "1" : frm.txtIns.Text = "000001"
+            ' The quantity row just saved is the grid's current row; deleted, the goods quantity drops to what remains.
+            Clic(frm.picMe) : Clic(frm.btnGct_me)
+            Assert.Equal({"1", "0"}, {frm.txtCanMer_Me.Text, frm.grdCdx5.CurrentRowIndex.ToString})
+            Clic(frm.btnBct_me)
+            Assert.Equal("0", frm.txtCanMer_Me.Text)
+            ' Likewise the goods row: the weight and piece totals the invoice reads drop with it.
+            Clic(frm.picMe) : Clic(frm.btnGct_me) : Clic(frm.btnGra_Me)
+            Assert.Equal({650.25D, 0}, {CDec(frm.txtPesBru_Me.Text), frm.grdCdx2.CurrentRowIndex})
+            Clic(frm.btnBor_Me)
+            Assert.Equal({"0", "0", "0"}, {frm.txtPesBru_Me.Text, frm.txtPesNet_Me.Text, frm.txtNumTot_Me.Text})
+            Clic(frm.picFt) : Clic(frm.btnGra_ft)
+        End Using
+        ' The saved-figure picker (mTip 4) filters on the name typed.
+        mTip = 4
+        Using frm As New frmFac_CartaPorteData
+            frm.Show()
+            frm.txtDes.Text = "Ejemplo"
+            Assert.Equal(1, frm.DataGridView1.Rows.Count)
+            frm.txtDes.Text = "Zz"
+            Assert.Equal(0, frm.DataGridView1.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LocationWithoutPostalCodeIsRefused()
         Preparar()
         ' A new carta porte, opened as picNet and frmFac_Facturar open it (no supply chosen yet).

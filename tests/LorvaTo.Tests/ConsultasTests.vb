@@ -136,6 +136,21 @@ Public Class ConsultasTests
     End Sub
 
     <Fact>
+    Public Sub AuditoriaCxcAvisaFechasInvertidasYBuscaNombresConAsterisco()
+        modVecFac = StrDup(120, "1")
+        Using frm As New frmFac_ConsultarAudFacCxc
+            frm.Show()
+            frm.dtpFechaIni.Value = #5/9/2026# : frm.dtpFechaFin.Value = #5/8/2026#
+            Assert.Contains(Responder(Sub() frm.CalcularToolStripButton.PerformClick()), Function(m) m.Contains("fecha final es anterior"))
+            frm.dtpFechaIni.Value = #5/8/2026#
+            frm.CalcularToolStripButton.PerformClick()
+            ' An asterisk inside the name is text, not a pattern the filter cannot read.
+            frm.txtNombre.Text = "CONSULTA*00775"
+            Assert.Equal(0, CType(frm.grdCdx.DataSource, DataView).Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ServicioSeBuscaPorDescripcionYSeDevuelveSuClave()
         Ejecutar(modstrcnnBDPol, "INSERT INTO PolSerie (PolSerie_Cve, PolSerie_Ins, PolSerie_Des, PolSerie_Nom) VALUES ('SRV-771', 'INS771', 'MANTENIMIENTO PREVENTIVO', 'CONSULTA 00771')")
         Ejecutar(modstrcnnBDPol, "INSERT INTO PolSerie (PolSerie_Cve, PolSerie_Ins, PolSerie_Des, PolSerie_Nom) VALUES ('SRV-772', 'INS771', 'INSTALACION', 'CONSULTA 00772')")
@@ -194,6 +209,19 @@ Public Class ConsultasTests
             Assert.Equal(300D, CDec(CType(frm.grdCdx.DataSource, DataView)(0)("May")))
             frm.txtNombre.Text = "CONSULTA 00769"
             Assert.Equal("0", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnualPorClienteAlAbrirSumaHastaElMesQueMuestra()
+        Tipos()
+        Documento("ANU-9", "F", "00795", "ANU00009", "20260107", 60, 0)
+        modTip = 5 : modRep = 30 : modStaRep = 1 : modVecFac = StrDup(23, "0") & "1" & StrDup(96, "0")
+        Using frm As New frmFac_ConsultarAnualIns
+            ' Character 24 calculates on opening, up to the month the list shows (January is in every range).
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.txtNombre.Text = "CONSULTA 00795"
+            Assert.Equal("00795=120.00", Renglones(frm.grdCdx.DataSource, "aCve", "aTot"))
         End Using
     End Sub
 
@@ -283,6 +311,17 @@ Public Class ConsultasTests
             Assert.Equal("ACN00001=232.00", Filas(CType(frm.grdCdx.DataSource, DataView)))
             frm.dtpFechaFin.Value = #5/12/2026# : frm.cmbAudCxc.SelectedIndex = 2
             Assert.Equal("0", frm.lblReg.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AuditoriaContabilidadAvisaFechasInvertidas()
+        modVecFac = StrDup(120, "1")
+        Using frm As New frmFac_ConsultarAudFacCnt
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.dtpFechaIni.Value = #5/13/2026# : frm.dtpFechaFin.Value = #5/12/2026#
+            Assert.Contains(Responder(Sub() frm.CalcularToolStripButton.PerformClick(), "Yes"), Function(m) m.Contains("fecha inicial es mayor"))
+            Assert.True(frm.CalcularToolStripButton.Enabled)
         End Using
     End Sub
 

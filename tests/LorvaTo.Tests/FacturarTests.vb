@@ -111,6 +111,106 @@ Public Class FacturarTests
         Assert.Single(Directory.GetFiles(mPathPdf, "* CLIENTE PRUEBA.pdf"))
     End Sub
 
+    ' An invoice in dollars is saved in pesos; its printed lines are converted back to dollars at the invoice's rate.
+    <Fact>
+    Public Sub DollarInvoiceIsPrintedInDollars()
+        Dim frm As frmFac_Facturar = Nothing
+        Dim lstMsg = Responder(Sub()
+                                   Configurar()
+                                   Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00071') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00071', 'XAXX010101000', 'CLIENTE DOLARES', 'JUAREZ', 'CENTRO', '001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
+                                   frm = New frmFac_Facturar
+                                   frm.Show()
+                                   frm.txtAlm.Text = "001" : frm.txtCli.Text = "00071" : frm.txtAge.Text = "0001"
+                                   frm.cmbTipoFac.SelectedIndex = 1
+                                   frm.txtTca.Text = "20" : frm.radD.Checked = True
+                                   Renglon(frm, "00001", "2", "100")
+                                   Renglon(frm, "00002", "1", "50")
+                                   frm.GuardarToolStripButton1.PerformClick()
+                               End Sub, "Yes")
+        frm.Close()
+        Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
+        Assert.Equal({"100", "50"}, frm.davCdxIns.Cast(Of DataRowView).Select(Function(r) CDec(r("aUni")).ToString("0")).ToArray())
+    End Sub
+
+    ' Flete (type 5): the VAT withholding is taken on the freight items (position 99 of OpeIns_Vec), not on the whole subtotal.
+    <Fact>
+    Public Sub FreightWithholdingIsTakenOnTheFreightItemsOnly()
+        Dim frm As frmFac_Facturar = Nothing
+        Responder(Sub()
+                      Configurar()
+                      Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_PorcFlet = 4")
+                      Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = '000003') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Pve, OpeIns_CatSat, OpeIns_UniSat, OpeIns_Vec) VALUES ('000003', 'FLETE', 'SERV', 0, '1', 200, '78101800', 'E48', @p0)", New String("0"c, 98) & "1")
+                      frm = New frmFac_Facturar
+                      frm.Show()
+                      frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070" : frm.txtAge.Text = "0001"
+                      frm.cmbTipoFac.SelectedIndex = 5
+                      Renglon(frm, "00003", "1", "200")
+                      Renglon(frm, "00002", "1", "50")
+                  End Sub, "Yes")
+        frm.Close()
+        Assert.Equal("8.00", frm.lblRetIva.Text)
+    End Sub
+
+    ' Flag 88 puts the package count before the description; a quantity entered again replaces it instead of stacking a second one.
+    <Fact>
+    Public Sub PackageCountIsNotStackedWhenTheQuantityIsEnteredAgain()
+        Dim frm As frmFac_Facturar = Nothing
+        Responder(Sub()
+                      Configurar()
+                      Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_VecFac = @p0", Banderas(3, 8, 25, 88, 96))
+                      frm = New frmFac_Facturar
+                      frm.Show()
+                      frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070" : frm.txtAge.Text = "0001"
+                      frm.txtTipIns.Text = "0" : frm.txtIns.Text = "00001"
+                      frm.txtCan.Text = "0" : Enter(frm.txtCan)
+                      frm.txtCan.Text = "2" : Enter(frm.txtCan)
+                  End Sub, "Yes")
+        frm.Close()
+        Assert.Equal("0004         SERVICIO", frm.lblIns.Text)
+    End Sub
+
+    ' Altas > Facturar, Reimprimir factura (the client's pending remissions): the lines are billed at the remission's own
+    ' unit price, with its four decimals, not at the catalogue price.
+    <Fact>
+    Public Sub RemissionIsBilledAtItsUnitPrice()
+        Responder(AddressOf Configurar)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeDoc WHERE OpeDoc_Cve = 'S0007099000001') INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Fec, OpeDoc_Tca, OpeDoc_Mon, OpeDoc_StaRem, OpeDoc_StaPagRem) VALUES ('S0007099000001', 'S', '00070', '99000001', 'CLIENTE PRUEBA', '001', @p0, 1, 'P', '1', '0')", Date.Today)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeMov WHERE OpeMov_Cve = 'S0007099000001') INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES ('S0007099000001', '000001', 2, 87.125, 0, 27.88, 0, 'SERVICIO')")
+        Using frm As New frmFac_Facturar
+            Responder(Sub() Atender(Sub()
+                                        frm.Show() : frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070"
+                                        frm.MenuItem10.PerformClick()
+                                    End Sub,
+                                    Sub(f)
+                                        If TypeOf f IsNot frmFac_ReimprimeFactura Then Return
+                                        CType(f, frmFac_ReimprimeFactura).grdDoc.CurrentRowIndex = 0
+                                        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(CType(f, frmFac_ReimprimeFactura).grdDoc, {EventArgs.Empty})
+                                    End Sub), "Yes")
+            Assert.Equal({"000001", "87.125"}, {CStr(frm.davCdx(0)("aIns")).Trim, CDec(frm.davCdx(0)("aUni")).ToString("0.####")})
+        End Using
+    End Sub
+
+    ' Altas > Facturar, Consultar facturas: an earlier invoice's lines are copied at its unit price, with its four decimals.
+    <Fact>
+    Public Sub CopiedInvoiceKeepsItsUnitPrice()
+        Responder(AddressOf Configurar)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeDoc WHERE OpeDoc_Cve = 'F0007099000002') INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alo, OpeDoc_Fec, OpeDoc_Tca, OpeDoc_Mon) VALUES ('F0007099000002', 'F', '00070', '99000002', 'CLIENTE PRUEBA', '001', @p0, 1, 'P')", Date.Today)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeMov WHERE OpeMov_Cve = 'F0007099000002') INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES ('F0007099000002', '000001', 2, 87.125, 0, 27.88, 0, 'SERVICIO')")
+        Using frm As New frmFac_Facturar
+            Responder(Sub() Atender(Sub()
+                                        frm.Show() : frm.txtAlm.Text = "001" : frm.txtCli.Text = "00070"
+                                        frm.mnuConFac.PerformClick()
+                                    End Sub,
+                                    Sub(f)
+                                        If TypeOf f IsNot frmFac_ReimprimeFactura Then Return
+                                        Dim frmLis = CType(f, frmFac_ReimprimeFactura)
+                                        frmLis.txtFactura.Text = "99000002" : frmLis.grdDoc.CurrentRowIndex = 0
+                                        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmLis.grdDoc, {EventArgs.Empty})
+                                    End Sub), "Yes")
+            Assert.Equal({"000001", "87.125"}, {CStr(frm.davCdx(0)("aIns")).Trim, CDec(frm.davCdx(0)("aUni")).ToString("0.####")})
+        End Using
+    End Sub
+
     ' Altas > Clientes: the form and method of payment picked from their lists are those Facturar puts on the client's invoice.
     <Fact>
     Public Sub ClientsPickedPaymentFormAndMethodComeToTheInvoice()

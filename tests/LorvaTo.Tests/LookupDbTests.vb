@@ -70,6 +70,27 @@ Public Class LookupDbTests
         Assert.Equal("902,903", strClaves)
     End Sub
 
+    ' The same table saved with the accounting interface switched off keeps the account stored on the row.
+    <Fact>
+    Public Sub AccountingTableSavedWithTheInterfaceOffKeepsTheAccount()
+        Conectar()
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA"
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeZon WHERE OpeZon_Cve = '905') INSERT INTO OpeZon (OpeZon_Cve, OpeZon_Des) VALUES ('905', 'ZONA')")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeAcc WHERE OpeAcc_Clave = '902') INSERT INTO OpeAcc (OpeAcc_Clave, OpeAcc_Desc) VALUES ('902', 'GRUPO LOOKUP ALFA')")
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeTrc WHERE OpeTrc_Clave = '905902'; INSERT INTO OpeTrc (OpeTrc_Clave, OpeTrc_Zon, OpeTrc_Sel, OpeTrc_Cta, OpeTrc_Nom) VALUES ('905902', '905', '902', '5101 0001', 'VENTAS')")
+        Dim strVec = modVecCom : modVecCom = StrDup(250, "0")
+        Try
+            Using frm As New frmFac_AltaTabRef
+                Responder(Sub() frm.Show())
+                frm.txtZon.Text = "905" : frm.txtSel.Text = "902"
+                Responder(Sub() frm.GuardarToolStripButton.PerformClick())
+            End Using
+        Finally
+            modVecCom = strVec
+        End Try
+        Assert.Equal("5101 0001", CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpeTrc_Cta FROM OpeTrc WHERE OpeTrc_Clave = '905902'").Rows(0)(0)).Trim)
+    End Sub
+
     ''' <summary>Picks the row with key strCve in the lookup of type T that the menu item opens, as Enter on it does.</summary>
     Private Shared Sub Elegir(Of T As frmFac_ConsultaCatalogo)(ByVal mnu As MenuItem, ByVal strCve As String)
         Atender(Sub() mnu.PerformClick(),

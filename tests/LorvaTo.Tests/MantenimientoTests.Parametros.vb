@@ -33,6 +33,43 @@ Partial Public Class MantenimientoTests
         End Using
     End Sub
 
+    ' Parámetros: a default client whose name is NULL in OpeCli is found, shows no name and keeps its key.
+    <Fact>
+    Public Sub DefaultClientWithoutNameKeepsItsKey()
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = '00077'; INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc) VALUES ('00077', 'XAXX010101000')")
+        Using frm As New frmFac_ManParametros
+            Responder(Sub() frm.Show())
+            frm.txtCli.Text = "00077"
+            Assert.Equal({"00077", ""}, {frm.txtCli.Text, frm.lblCli.Text})
+        End Using
+    End Sub
+
+    ' Cuentas de IVA saved with the accounting interface switched off keeps the accounts stored.
+    <Fact>
+    Public Sub VatAccountsSavedWithTheInterfaceOffAreKept()
+        Conectar()
+        modClaveUsuarioAcceso = "01" : modNombreUsuarioAcceso = "PRUEBA"
+        For Each strCol In Split("CveBcoSat char(3)|CtaBcoSat char(20)|CtaIvaPorPag char(19)|NomCtaIvaPorPag char(100)|InsPdv char(80)|CtaIvaRetOut char(19)|NomCtaIvaRetOut char(100)|PorOut decimal(18,6)|PorRetIsr decimal(18,6)|CtaIeps char(19)|NomCtaIeps char(100)", "|")
+            Try ' the columns the start's Verifica_Version adds, in its order
+                Ejecutar(modstrcnnBDOpe, "ALTER TABLE OpePrm ADD OpePrm_" & strCol)
+            Catch ex As SqlClient.SqlException
+            End Try
+        Next
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_CtaIvaF = '2110 0001' WHERE OpePrm_Cve = '0001'")
+        Dim strVec = modVecFac
+        modVecFac = StrDup(250, "0")
+        Try
+            Using frm As New frmFac_ManCtaIva
+                Responder(Sub() frm.Show())
+                Responder(Sub() frm.GuardarToolStripButton.PerformClick())
+            End Using
+        Finally
+            modVecFac = strVec
+        End Try
+        Assert.Equal("2110 0001", CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_CtaIvaF FROM OpePrm WHERE OpePrm_Cve = '0001'").Rows(0)(0)).Trim)
+    End Sub
+
     ' Actualizar precios: a 10% margin on sale asked for one group reprices that group's items and no other.
     <Fact>
     Public Sub PriceUpdateOnAGroupChangesOnlyThatGroup()
@@ -54,5 +91,38 @@ Partial Public Class MantenimientoTests
         End Using
         Dim dat = Ejecutar(modstrcnnBDOpe, "SELECT OpeIns_Cve, OpeIns_Pve FROM OpeIns WHERE OpeIns_Cve LIKE 'MP%' ORDER BY OpeIns_Cve")
         Assert.Equal({100D, 100D, 50D}, dat.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(1))).ToArray())
+    End Sub
+
+    ' Actualizar precios with a margin on sale of 100% or more has no price to give: it is refused and no price changes.
+    <Fact>
+    Public Sub PriceUpdateWithASaleMarginOver100IsRefused()
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = 'MP0009'")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Gpo, OpeIns_Pco, OpeIns_Pve) VALUES ('MP0009', 'PRUEBA', '901', 90, 50)")
+        Using frm As New frmFac_AltaPrecios2
+            Responder(Sub() frm.Show())
+            frm.chkPorVta.Checked = True
+            frm.txtPorc.Text = "150"
+            Responder(Sub() frm.ACtualizarToolStripButton.PerformClick(), "Yes")
+        End Using
+        Assert.Equal(50D, CDec(Ejecutar(modstrcnnBDOpe, "SELECT OpeIns_Pve FROM OpeIns WHERE OpeIns_Cve = 'MP0009'").Rows(0)(0)))
+    End Sub
+
+    ' Precios > Actualizar costo en dólares with a family filter: the listed items take the cost of their last purchase.
+    <Fact>
+    Public Sub DollarCostRefreshOnAFamilyUpdatesTheListedItems()
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve LIKE 'DC%'; DELETE FROM OpeMov WHERE OpeMov_Cve = '3DC01'")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeDoc WHERE OpeDoc_Cve = '3DC01') INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Fec, OpeDoc_Tca) VALUES ('3DC01', '20260105', 17.5)")
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeGpo WHERE OpeGpo_Clave = '912') INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Des) VALUES ('912', 'Familia')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Fam) VALUES ('DC0001', 'PRUEBA', '912')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Cto) VALUES ('3DC01', 'DC0001', 1, 350)")
+        Using frm As New frmFac_AltPrecios
+            Responder(Sub() frm.Show())
+            frm.txtGpo.Text = "912"
+            Assert.Equal("1", frm.lblReg.Text)
+            Responder(Sub() frm.ACtualizarToolStripButton.PerformClick(), "Yes")
+        End Using
+        Assert.Equal(20D, CDec(Ejecutar(modstrcnnBDOpe, "SELECT OpeIns_Pr4 FROM OpeIns WHERE OpeIns_Cve = 'DC0001'").Rows(0)(0)))
     End Sub
 End Class

@@ -91,6 +91,42 @@ Public Class RetailTests
         End Using
     End Sub
 
+    ' Pago exacto on the cash row that already holds 100 of the 174: the row takes the whole sale and the dialog closes.
+    <Fact>
+    Public Sub ExactPaymentOnARowAlreadyPaidSettlesTheSale()
+        Preparar()
+        mdecFpVta = 174
+        Using fp As New frmFac_ConPag
+            Responder(Sub() fp.Show())
+            Dim clic = Sub() GetType(frmFac_ConPag).GetMethod("grdCdxFp_Click", Privado).Invoke(fp, {fp.grdCdxFp, EventArgs.Empty})
+            clic() : fp.txtFpImp.Text = "100"
+            GetType(frmFac_ConPag).GetMethod("txtFpImp_KeyDown", Privado).Invoke(fp, {fp.txtFpImp, New KeyEventArgs(Keys.Enter)})
+            fp.grdCdxFp.CurrentRowIndex = 0 : clic()
+            fp.btnPagoExacto.PerformClick()
+            Assert.Equal(174D, mdecFpPag)
+            Assert.False(fp.Visible)
+        End Using
+    End Sub
+
+    ' Borrar on the only line leaves nothing to pay: the total is not the removed line's amount.
+    <Fact>
+    Public Sub DeletingTheOnlyLineLeavesNothingToPay()
+        Preparar()
+        Using frm As New frmFac_FacturarRetail
+            Responder(Sub() frm.Show())
+            frm.chkUpc.Checked = True
+            Escanear(frm, "750100000001")
+            Assert.Equal("116.00", frm.lblTotal.Text)
+            Responder(Sub()
+                          frm.grdCdx.CurrentRowIndex = 0
+                          GetType(frmFac_FacturarRetail).GetMethod("grdCdx_Click", Privado).Invoke(frm, {frm.grdCdx, EventArgs.Empty})
+                          frm.btnBorrar.PerformClick()
+                      End Sub)
+            Assert.Equal(0, CType(frm.grdCdx.DataSource, DataView).Count)
+            Assert.Equal("0.00", frm.lblTotal.Text)
+        End Using
+    End Sub
+
     ' A barcode no product has is refused with the program's message and adds no line.
     <Fact>
     Public Sub UnknownBarcodeIsRefused()
@@ -100,6 +136,18 @@ Public Class RetailTests
             frm.chkUpc.Checked = True
             Assert.Contains(Escanear(frm, "999999999999"), Function(m) m.Contains("No existe el código upc"))
             Assert.Equal(0, CType(frm.grdCdx.DataSource, DataView).Count)
+        End Using
+    End Sub
+
+    ' A customer whose name starts with "*" is marked not authorized: reading its key refuses it.
+    <Fact>
+    Public Sub CustomerMarkedNotAuthorizedIsRefused()
+        Preparar()
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = 'NA001') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Ciu) VALUES ('NA001', 'XAXX010101000', '*MOROSO', '001')")
+        Using frm As New frmFac_FacturarRetail
+            Responder(Sub() frm.Show())
+            Assert.Contains(Responder(Sub() frm.txtCli.Text = "NA001"), Function(m) m.Contains("Cliente no autorizado"))
+            Assert.Equal("", frm.txtCli.Text)
         End Using
     End Sub
 

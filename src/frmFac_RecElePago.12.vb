@@ -123,9 +123,9 @@ Partial Public Class frmFac_RecElePago
 
                 ErrorProv.SetError(txtNumOpe, "")
                 Try
-                    ' In this group the length is taken without Trim, so text made only of spaces
-                    ' counts as an operation number. The other groups trim first.
-                    If Len(txtNumOpe.Text) = 0 Then
+                    ' The length is taken after Trim, as in the other groups, so text made only of
+                    ' spaces does not count as an operation number.
+                    If Len(txtNumOpe.Text.Trim) = 0 Then
                         Beep()
                         ErrorProv.SetError(txtNumOpe, "Debe indicar un número de operación...")
                         txtNumOpe.Focus()

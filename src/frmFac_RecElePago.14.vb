@@ -7,7 +7,7 @@ Partial Public Class frmFac_RecElePago
         If mBcoEmi = "" Then
             Beep()
             ErrorProv.SetError(txtCli, "El cliente no tiene asignado banco SAT")
-            txtCli.Enabled = False
+            txtCli.Enabled = True
             txtCli.Focus()
             Return False
         Else
@@ -317,7 +317,7 @@ Partial Public Class frmFac_RecElePago
                     Case 0
                         decPago = decPagOri
                     Case 1
-                        decPago = decPago * CDec(txtTca.Text)
+                        decPago = CDec(decPagOri) * CDec(txtTca.Text)
                 End Select
         End Select
         ' Debit and credit of the same amount, so the IVA pair never changes the balance.
@@ -460,6 +460,7 @@ Partial Public Class frmFac_RecElePago
             davCdx2 = dasCdx2.Tables("tabCdx2").DefaultView
             grdCdx2.DataSource = davCdx2
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
         Finally
             dapCdx2.Dispose()
             cnnBDCnt.Close()

@@ -63,9 +63,9 @@ Partial Public Class frmFac_RecElePago
                                                      PreparaStr(strFolioCnt) & "," &
                                                      PreparaStr(strFechaG) & "," &
                                                      PreparaStr("FAC") & "," &
-                                                     PreparaStr(mNumBcoEmi) & "," &
+                                                     PreparaStr(mBanOri) & "," &
                                                      PreparaStr(mCtaBanOri) & "," &
-                                                     PreparaStr(mNumBcoRec) & "," &
+                                                     PreparaStr(mBanDes) & "," &
                                                      PreparaStr(mCtaBanDes) & "," &
                                                      PreparaStr(mRfcBenef) & "," &
                                                      PreparaStr(mNomBenef) & "," &
@@ -226,7 +226,7 @@ Partial Public Class frmFac_RecElePago
         Select Case cmbMon.SelectedIndex
             Case 0
                 If strTipMon = "1" Then
-                    For intJ = 0 To davFac.Count - 1
+                    For intJ = 0 To davCdx.Count - 1
                         Try
                             davCdx(intJ)("aCdxPag") = davCdx(intJ)("aCdxPag") * CDec(txtTca.Text)
                         Catch ex As Exception
@@ -273,8 +273,8 @@ Partial Public Class frmFac_RecElePago
                 Catch ex As Exception
                     strDes = "REP/" & lblFol.Text.Trim
                 End Try
-                If Len(strCon) > 150 Then
-                    strCon = Mid(strCon, 1, 150)
+                If Len(strDes) > 150 Then
+                    strDes = Mid(strDes, 1, 150)
                 End If
             End If
             decDeb = 0

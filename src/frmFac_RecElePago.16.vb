@@ -5,6 +5,7 @@ Partial Public Class frmFac_RecElePago
     Private Sub mnuConBancos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConBancos.Click
         Dim frmCon As New frmFac_ConsultarBancos
         frmCon.ShowDialog()
+        frmCon.Dispose()
         ' An empty mCveBan means no bank was chosen in the dialog, so the current text is kept.
         If mCveBan = "" Then
             Me.txtBan.Focus()
@@ -283,7 +284,7 @@ Partial Public Class frmFac_RecElePago
         Finally
             Me.cmdZon.Dispose()
             Me.dapZon.Dispose()
-            Me.darZon.Close()
+            If Me.darZon IsNot Nothing Then Me.darZon.Close()
             Me.cnnBDOpeZon.Close() : Me.cnnBDOpeZon.Dispose()
         End Try
     End Sub
@@ -426,7 +427,7 @@ Partial Public Class frmFac_RecElePago
     End Function
 
     Public Function PruebaConexion_BDCxcT(Optional ByVal UserName As String = "", Optional ByVal Password As String = "", Optional ByVal DataSource As String = "") As String
-        If Me.cnnBDOpe.State <> ConnectionState.Open Then
+        If Me.cnnBDCxc.State <> ConnectionState.Open Then
             Try
                 Me.cnnBDCxc.ConnectionString = strcnnBDCxc : cnnBDCxc.Open() : Return ""
             Catch ex As Exception : Return ex.Message

@@ -28,7 +28,7 @@ Partial Public Class frmFac_RecElePago
             ' Mode "1" builds UNC paths on the share of the server named modNomSvrSql. Any modCnx
             ' value other than "0", "1" or "2" leaves both paths unchanged.
             strPathCfdCom = "\\" & modNomSvrSql & "\c\\SierraDocs\FE\Spei\Cfd\" & modAno
-            strPathPdf = "\\" & modNomSvrSql & "\c\SierraDocs\FE\Ventas\Pdf\" & modAno & "\"
+            strPathPdf = "\\" & modNomSvrSql & "\c\SierraDocs\FE\Ventas\PdfRe\" & modAno & "\"
         End If
         bLoad = True
         mTipFacRep = "0"
@@ -92,6 +92,7 @@ Partial Public Class frmFac_RecElePago
                 Beep()
                 MessageBox.Show("Tiene activado calcular saldo de Cxc" & Chr(13) & "Asignar tipo de abono en datos generales", "No autorizado,", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Close()
+                Exit Sub
             End If
         End If
         Dim fResizeForm As New claseResizeForm()
@@ -200,6 +201,10 @@ Partial Public Class frmFac_RecElePago
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter Then
             ' Reformats the amount with thousands separators; for example, 1234.5 becomes
             ' "1,234.50". A payment form whose code starts with "03" also enables cmbTipCadPag.
+            If Not IsNumeric(txtImp.Text) Then
+                Beep()
+                Exit Sub
+            End If
             txtImp.Text = Format(CDec(txtImp.Text), "#,##0.00").ToString
             txtFac.Enabled = True
             If Mid(cmbForPag.SelectedItem, 1, 2) = "03" Then

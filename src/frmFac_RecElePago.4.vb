@@ -3,8 +3,12 @@ Partial Public Class frmFac_RecElePago
 
     Private Sub txtSalAnt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSalAnt.KeyDown
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter Then
-            ' This CDec has no fallback, so text that isn't a number throws.
-            txtSalAnt.Text = Format(CDec(txtSalAnt.Text), "#,##0.00").ToString
+            ' Text that isn't a number is shown as 0.00.
+            Try
+                txtSalAnt.Text = Format(CDec(txtSalAnt.Text), "#,##0.00").ToString
+            Catch ex As Exception
+                txtSalAnt.Text = Format(0, "#,##0.00").ToString
+            End Try
             txtPar.Focus()
         End If
     End Sub
@@ -67,7 +71,13 @@ Partial Public Class frmFac_RecElePago
             ' pesos.
             If strTipMon = "0" And cmbMon.SelectedIndex = 0 Then
             Else
-                If CDec(txtTca.Text) <= 1 Then
+                Dim decTcaLei As Decimal
+                Try
+                    decTcaLei = CDec(txtTca.Text)
+                Catch ex As Exception
+                    decTcaLei = 0
+                End Try
+                If decTcaLei <= 1 Then
                     Beep()
                     ErrorProv.SetError(txtTca, "Debe indicar un tipo de cambio...")
                     txtTca.Focus()
@@ -325,8 +335,16 @@ Partial Public Class frmFac_RecElePago
                             ErrorProv.SetError(txtFac, "No existe factura...")
                             txtFac.Focus()
                         End If
+                    Else
+                        Beep()
+                        ErrorProv.SetError(txtFac, "No existe factura...")
+                        txtFac.Focus()
                     End If
                 End If
+            Else
+                Beep()
+                ErrorProv.SetError(txtFac, "No existe factura...")
+                txtFac.Focus()
             End If
         End If
     End Sub

@@ -238,8 +238,8 @@ Partial Public Class frmFac_RecElePago
                 dr1("aJpg") = imageData
             Catch ex As Exception
             Finally
-                br.Close()
-                fs.Close()
+                If Not br Is Nothing Then br.Close()
+                If Not fs Is Nothing Then fs.Close()
             End Try
         Next
         cnnBDOpeFac.Close()
@@ -284,7 +284,7 @@ Partial Public Class frmFac_RecElePago
 
     Private Sub Grabar_factura()
         Try
-            If Len(intFolio) > modintDigFac Then
+            If Len(intFolio.ToString) > modintDigFac Then
                 modintDigFac = 8
             End If
             strFolio = StrDup(modintDigFac - Len(intFolio.ToString), "0") & intFolio.ToString

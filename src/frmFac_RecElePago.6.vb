@@ -314,7 +314,7 @@ Partial Public Class frmFac_RecElePago
         Finally
             cmdFac.Dispose()
             dapFac.Dispose()
-            darFac.Close()
+            If darFac IsNot Nothing Then darFac.Close()
             cnnBDOpeFac.Close()
             cnnBDOpeFac.Dispose()
         End Try

@@ -31,9 +31,8 @@ Partial Public Class frmFac_RecElePago
         ' into the Folio attribute below.
         Genera_Folio()
 
-        ' Any exception from here to the save is swallowed by the empty handler below. No file is
-        ' written, nothing is reported, and a CFDINoTimbrado.xml left from an earlier run stays on
-        ' disk.
+        ' Any exception from here to the save is reported by the handler below, and no file is
+        ' written.
         Try
 
             'Escribir XML cfdi 4.0
@@ -397,9 +396,9 @@ Partial Public Class frmFac_RecElePago
                     End If
                 Case "05"
                     Try
-                        mCliRfc = txtRfcBcoEmi.Text.Trim
+                        mRfcBcoEmi = txtRfcBcoEmi.Text.Trim
                     Catch ex As Exception
-                        mCliRfc = ""
+                        mRfcBcoEmi = ""
                     End Try
 
                     Try
@@ -409,9 +408,9 @@ Partial Public Class frmFac_RecElePago
                     End Try
 
                     Try
-                        mRfcEmp = txtRfcBcoRec.Text.Trim
+                        mRfcBcoRec = txtRfcBcoRec.Text.Trim
                     Catch ex As Exception
-                        mRfcEmp = ""
+                        mRfcBcoRec = ""
                     End Try
 
                     Try
@@ -427,9 +426,9 @@ Partial Public Class frmFac_RecElePago
                 Case "06"
 
                     Try
-                        mCliRfc = txtRfcBcoEmi.Text.Trim
+                        mRfcBcoEmi = txtRfcBcoEmi.Text.Trim
                     Catch ex As Exception
-                        mCliRfc = ""
+                        mRfcBcoEmi = ""
                     End Try
 
                     Try
@@ -593,6 +592,7 @@ Partial Public Class frmFac_RecElePago
             CFDICompleto.PreserveWhitespace = False
             CFDICompleto.Save(mPathCfdRe & "CFDINoTimbrado.xml")
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
 

@@ -143,7 +143,8 @@ Partial Public Class frmFac_ReimprimeFactura
                 Carga_RegsFactura()
 
                 ' The three connections are opened once for the whole loop and are closed and
-                ' disposed only after the loop finishes.
+                ' disposed when the loop ends, also if it stops with an error.
+                Try
                 cnnBDCveSat.ConnectionString = modstrcnnBDOpe
                 cnnBDCveSat.Open()
 
@@ -240,12 +241,14 @@ Partial Public Class frmFac_ReimprimeFactura
 
 
                 Next
+                Finally
                 cnnBDCveSat.Close()
                 cnnBDCveSat.Dispose()
                 cnnBDUniSat.Close()
                 cnnBDUniSat.Dispose()
                 cnnBDOpeIva.Close()
                 cnnBDOpeIva.Dispose()
+                End Try
 
                 'Movimiento 21-jul2010, Antes se limpiaba mQrcode y aquí se decarga el archivo web y se carga al sistema con get_WebQrCode()
                 mQrcode = mQrcode ' 21-jul2010, ya no regresa la url

@@ -33,7 +33,11 @@ Partial Public Class frmFac_ReimprimeFactura
 					Catch ex As Exception
 						cmbTip.Text = ""
 					End Try
-					lblPrv.Text = darDoc.GetString(5)
+					Try
+						lblPrv.Text = darDoc.GetString(5)
+					Catch ex As Exception
+						lblPrv.Text = ""
+					End Try
 					Try
 						txtPrv.Text = darDoc.GetString(3).Trim()
 						Leer_Prv()
@@ -46,10 +50,12 @@ Partial Public Class frmFac_ReimprimeFactura
 						txtFac.Text = ""
 					End Try
 					' When position 56 of modVecFac is "1", the number is shown without leading
-					' zeros, so "000123" becomes "123". A non-numeric number throws here, and the
-					' outer Catch then skips every field after it.
+					' zeros, so "000123" becomes "123". A non-numeric number is left as it was.
 					If Mid(modVecFac, 56, 1) = "1" Then
-						txtFac.Text = CInt(txtFac.Text).ToString
+						Try
+							txtFac.Text = CInt(txtFac.Text).ToString
+						Catch ex As Exception
+						End Try
 					End If
 					Try
 						txtAlm.Text = darDoc.GetString(6).Trim()

@@ -472,6 +472,7 @@ Partial Public Class frmFac_ReimprimeFactura
                         ' Type N rows get aIet "E". All other rows keep the "I" set by the query.
                         If strTipo = "N" Then dr1.Item("aIet") = "E"
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message.ToString)
                     End Try
                 Catch ex As Exception
                 End Try

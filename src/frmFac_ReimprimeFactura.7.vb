@@ -353,7 +353,7 @@ Partial Public Class frmFac_ReimprimeFactura
                     Alta_Registro()
 
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message.ToString)
                 End Try
 
             Next
@@ -393,9 +393,10 @@ Partial Public Class frmFac_ReimprimeFactura
 
             ' Any failure here, including content the encoder rejects, is swallowed, and the
             ' caller gets no signal.
-            Dim oImg = Barcode.Write(str)
+            Using oImg = Barcode.Write(str)
 
-            oImg.Save(modPathBmp & modQrCodeBmp, System.Drawing.Imaging.ImageFormat.Png)
+                oImg.Save(modPathBmp & modQrCodeBmp, System.Drawing.Imaging.ImageFormat.Png)
+            End Using
 
         Catch ex As Exception
         End Try

@@ -135,6 +135,9 @@ Partial Public Class frmFac_ReimprimeFactura
             End If
             'Standar XML
             Crear_CadenaOriginal()
+            If Len(mFeCadOri) = 0 Then
+                Exit Sub
+            End If
             ' The signature covers mFeCadOri, so the original string must be built first.
             ' Crear_Xml runs after both.
             mFeSelDig = LorvaTo.CFD.CryptoCFD.Cifrar(mFeRutSel, New StringBuilder(mFeSelPsw), mFeCadOri)
@@ -268,6 +271,9 @@ Partial Public Class frmFac_ReimprimeFactura
             strLinea += "|"
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
+            mFeCadOri = ""
+            mFeSelDig = ""
+            Exit Sub
         End Try
         mFeCadOri = strLinea
     End Sub

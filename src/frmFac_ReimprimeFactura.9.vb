@@ -49,6 +49,7 @@ Partial Public Class frmFac_ReimprimeFactura
         ' The file name is path, series, padded folio, date and customer joined directly, so
         ' mPathCfd must end with a separator. An existing file with the same name is overwritten.
         xmlw = New XmlTextWriter(mPathCfd & mFeSer & mFac & " " & mFec & " " & mCli & ".xml", System.Text.Encoding.UTF8)
+        Try
 
         'Escribiendo el documento
         xmlw.WriteStartDocument()
@@ -358,7 +359,9 @@ Partial Public Class frmFac_ReimprimeFactura
         xmlw.WriteEndElement()
         xmlw.WriteEndDocument()
         xmlw.Flush()
-        xmlw.Close()
+        Finally
+            xmlw.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -544,7 +547,7 @@ Partial Public Class frmFac_ReimprimeFactura
         Finally 'Cerrando objetos
             cmdCveS.Dispose()
             dapCveS.Dispose()
-            darCveS.Close()
+            If darCveS IsNot Nothing Then darCveS.Close()
         End Try
     End Sub
     ''' <summary>

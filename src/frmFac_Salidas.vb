@@ -86,6 +86,8 @@ Public Class frmFac_Salidas
             dtpFecSal1.Value = datFecha1.Date
             dtpFecSal2.Value = datFecha2.Date
         Catch ex As Exception
+            GenerarToolStripButton1.Enabled = False
+            MessageBox.Show("No se pudieron obtener las fechas de las remisiones: " + ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cnnBDOpeFec.Close()
             cnnBDOpeFec.Dispose()

@@ -15,7 +15,7 @@ Partial Public Class frmFac_Facturar
     Private Sub Proceso_Grabar()
         Asignar_strIncFolio()
         Generar_FolioAntesDeTimbrar()
-        If Len(intFolio) > modintDigFac Then
+        If Len(intFolio.ToString) > modintDigFac Then
             modintDigFac = 8
         End If
         ' Left-pads the folio with zeros to modintDigFac digits. For example, 123 with 6 digits

@@ -10,7 +10,14 @@ Partial Public Class frmFac_RecElePago
     ''' Payment codes not listed in the Select Case get only the amount comparison and return True.
     ''' </summary>
     Private Function Validar_Campos2() As Boolean
-        decImpV = Math.Abs(CDec(txtImp.Text))
+        Try
+            decImpV = Math.Abs(CDec(txtImp.Text))
+        Catch ex As Exception
+            Beep()
+            ErrorProv.SetError(txtImp, "Debe indicar un importe mayor de cero...")
+            txtImp.Focus()
+            Return False
+        End Try
         decPagV = lblTotPag.Text
         ' The block limit is an absolute gap above 1 between the payment and the applied total.
         ' Example: 1000.00 against 998.50 gives 1.50 and blocks, while 1000.00 against 999.50
@@ -343,7 +350,7 @@ Partial Public Class frmFac_RecElePago
         Finally
             cmdBanSat.Dispose()
             dapBanSat.Dispose()
-            darBanSat.Close()
+            If darBanSat IsNot Nothing Then darBanSat.Close()
             cnnBDOpeSat.Close()
             cnnBDOpeSat.Dispose()
         End Try

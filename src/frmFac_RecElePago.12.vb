@@ -29,10 +29,16 @@ Partial Public Class frmFac_RecElePago
     Private Function Validar_Campos() As Boolean
         Dim Opcion As String
 
-        ' txtImp and lblTotPag must hold text CDec can convert. No Try covers these lines, so an
-        ' empty or non-numeric value raises an exception to the caller instead of returning False.
-        ' The sign of the payment is dropped here, so "-1000" is compared as 1000.
-        decImpV = Math.Abs(CDec(txtImp.Text))
+        ' An empty or non-numeric payment amount marks txtImp and returns False. The sign of the
+        ' payment is dropped here, so "-1000" is compared as 1000.
+        Try
+            decImpV = Math.Abs(CDec(txtImp.Text))
+        Catch ex As Exception
+            Beep()
+            ErrorProv.SetError(txtImp, "Debe indicar un importe mayor de cero...")
+            txtImp.Focus()
+            Return False
+        End Try
 
 
         decPagV = CDec(lblTotPag.Text)

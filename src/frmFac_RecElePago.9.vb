@@ -432,13 +432,13 @@ Partial Public Class frmFac_RecElePago
                     End Try
 
                     Try
-                        mCtaEmp = txtCtaBcoRec.Text.Trim
+                        mCtaEmi = txtCtaBcoEmi.Text.Trim
                     Catch ex As Exception
-                        mCtaEmp = ""
+                        mCtaEmi = ""
                     End Try
 
                     foja.WriteAttributeString("RfcEmisorCtaOrd", mRfcBcoEmi)
-                    foja.WriteAttributeString("CtaOrdenante", mCtaEmp)
+                    foja.WriteAttributeString("CtaOrdenante", mCtaEmi)
             End Select
 
             For intI = 0 To davCdx.Count - 1

@@ -134,4 +134,37 @@ Public Class PagosTests
         Assert.Equal("41.379310", xml.Descendants(XName.Get("TrasladoDR", "http://www.sat.gob.mx/Pagos20")).Single().Attribute("ImporteDR").Value)
         Assert.NotEmpty(CType(modDataView(0)("aJpg"), Byte())) ' the printed receipt carries its own QR image
     End Sub
+
+    <Fact>
+    Public Sub WalletReceiptCarriesTheTypedOrderingAndBeneficiaryBanks()
+        FacturarPpd("PAG-5", "00000205")
+        mPathCfdRe = IO.Path.Combine(IO.Path.GetTempPath(), "pag" & Guid.NewGuid.ToString("N")) & "/" : mPathPdfRe = mPathCfdRe
+        IO.Directory.CreateDirectory(mPathCfdRe)
+        mFeRutCer = CertificadoPrueba.RutaCer : mFeRutSel = CertificadoPrueba.RutaKey : mFeSelPsw = CertificadoPrueba.Password
+        mUsuPac = "usuario" : mPswPac = "clave" : modRfc = "EKU9003173C9" : modCodPos = "64000" : mNomEmpXml = "EMPRESA PRUEBA" : mRegFisEmp = "601" : mFeNumCer = "" : Mid(modVecFac, 96, 1) = "1" : Mid(modVecFac, 64, 1) = "1"
+        Environment.SetEnvironmentVariable("programfiles", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramFiles"))
+        LorvaTo.My.MySettings.Default("UrlBuzonFiscal") = FacturarTests.Servicio
+        Using frm = Capturar("205", "1160")
+            ' Form 05 (monedero electrónico): the ordering and beneficiary RFCs and accounts as typed.
+            frm.cmbForPag.SelectedIndex = frm.cmbForPag.Items.Cast(Of String).ToList.FindIndex(Function(i) i.StartsWith("05"))
+            frm.txtRfcBcoEmi.Text = "BBA830831LJ2" : frm.txtCtaBcoEmi.Text = "1234567890"
+            frm.txtRfcBcoRec.Text = "BNM840515VB1" : frm.txtCtaBcoRec.Text = "0987654321"
+            frm.txtPago.Text = "1160" : Tecla(frm.txtPago)
+            Imprimir(Sub() frm.ImprimirToolStripButton.PerformClick())
+        End Using
+        Dim pago = XDocument.Load(IO.Directory.GetFiles(mPathCfdRe, "P*.xml").Single()).Descendants(XName.Get("Pago", "http://www.sat.gob.mx/Pagos20")).Single()
+        Assert.Equal({"05", "BBA830831LJ2", "1234567890", "BNM840515VB1", "0987654321"}, {"FormaDePagoP", "RfcEmisorCtaOrd", "CtaOrdenante", "RfcEmisorCtaBen", "CtaBeneficiario"}.Select(Function(a) pago.Attribute(a).Value))
+    End Sub
+
+    <Fact>
+    Public Sub EmptiedAmountIsMarkedInsteadOfThrowing()
+        FacturarPpd("PAG-6", "00000206")
+        Using frm = Capturar("206", "1160")
+            frm.txtPago.Text = "1160" : Tecla(frm.txtPago)
+            ' Enter on an emptied amount keeps the form; printing with it marks the amount.
+            frm.txtImp.Text = "" : Tecla(frm.txtImp)
+            Assert.Empty(Responder(Sub() frm.ImprimirToolStripButton.PerformClick()))
+            Assert.Equal("Debe indicar un importe mayor de cero...", frm.ErrorProv.GetError(frm.txtImp))
+        End Using
+    End Sub
 End Class

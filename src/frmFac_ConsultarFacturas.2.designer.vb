@@ -1,4 +1,0 @@
-Partial Class frmFac_ConsultarFacturas
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -12,7 +12,7 @@ Public Class CartaPorteTests
     Private Shared Sub Preparar()
         Conectar()
         If strCatalogo = modstrBDOpe Then Return
-        Dim strFuente = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
+        Dim strFuente = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.VerificaVersion.vb")
         For Each m As Match In Regex.Matches(File.ReadAllText(strFuente), "strNvaTab = ""(CREATE TABLE (\w+)[^""]+)""")
             Ejecutar(modstrcnnBDOpe, "IF OBJECT_ID('" & m.Groups(2).Value & "') IS NULL " & m.Groups(1).Value)
         Next

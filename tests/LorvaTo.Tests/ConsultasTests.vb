@@ -350,7 +350,7 @@ Public Class ConsultasTests
 
     <Fact>
     Public Sub SeriesPorClienteYSerieDevuelvenLaElegida()
-        Ejecutar(modstrcnnBDOpe, "IF OBJECT_ID('OpeSerie') IS NULL " & Text.RegularExpressions.Regex.Match(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")), "CREATE TABLE OpeSerie [^""]+").Value)
+        Ejecutar(modstrcnnBDOpe, "IF OBJECT_ID('OpeSerie') IS NULL " & Text.RegularExpressions.Regex.Match(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.VerificaVersion.vb")), "CREATE TABLE OpeSerie [^""]+").Value)
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeIns WHERE OpeIns_Cve = 'INS789') INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES ('INS789', 'BOMBA SUMERGIBLE')")
         Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpePrv WHERE OpePrv_Cve = '00789') INSERT INTO OpePrv (OpePrv_Cve, OpePrv_Nom) VALUES ('00789', 'PROVEEDOR 00789')")
         For Each strCli In {"00789", "00790"}

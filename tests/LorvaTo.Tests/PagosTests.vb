@@ -8,7 +8,7 @@ Public Class PagosTests
         Conectar()
         ' OpeCdxPag's payment columns and vwCdxPag come from Verifica_Version (frmFac_MenuPrincipal): its own texts, once per catalog.
         If strCatalogo <> modstrBDOpe Then
-            Dim strFuente = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.7.vb")
+            Dim strFuente = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "src", "frmFac_MenuPrincipal.VerificaVersion.vb")
             For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(strFuente), "strVersion = ""((ALTER TABLE OpeCdxPag|DROP VIEW vwCdxPag|CREATE VIEW vwCdxPag)[^""]*)""")
                 Try
                     Ejecutar(modstrcnnBDOpe, m.Groups(1).Value)

@@ -6,7 +6,7 @@ Imports System.Math
 Partial Public Class frmFac_ConsultarFacturas
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_ConsultarCompras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarFacturas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Colocar logo
         claExhibeLogo.clase_ExhibeLogo()

@@ -221,7 +221,7 @@ Public Class frmFac_AltPrecios
         End Try
     End Sub
 
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_AltPrecios_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
 

@@ -39,7 +39,7 @@ Public Class frmFac_AltaPedimentos
 
     End Sub
 
-    Private Sub frmPru_AltaGrupo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_AltaPedimentos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '#################
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -80,7 +80,7 @@ Public Class frmFac_AltaPedimentos
         txtCve.Focus()
     End Sub
 
-    Private Sub frmPru_AltaGrupo_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_AltaPedimentos_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Call Inicializar_camposTxt()
         txtCve.Focus()
 

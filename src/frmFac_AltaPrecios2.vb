@@ -161,7 +161,7 @@ Public Class frmFac_AltaPrecios2
 
     Private claRegSeg As New claseRegistraSeguridad
 
-    Private Sub frmFac_AltPrecios_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_AltaPrecios2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' A 64-bit process reads the x86 Program Files path. A 32-bit process gets the same folder
         ' from "programfiles".
@@ -224,7 +224,7 @@ Public Class frmFac_AltaPrecios2
 
     End Sub
 
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_AltaPrecios2_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
 

@@ -121,7 +121,7 @@ Public Class frmFac_AltaSeries
     ''' Fields are cleared and disabled first, so only the serie box accepts input when the form
     ''' opens.
     ''' </summary>
-    Private Sub frmPru_AltaGrupo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_AltaSeries_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '
         'Para exhibir el logo, se cargan las propiedades
         claExhibeLogo.clase_ExhibeLogo()
@@ -152,7 +152,7 @@ Public Class frmFac_AltaSeries
         txtSerie.Focus()
     End Sub
 
-    Private Sub frmPru_AltaGrupo_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_AltaSeries_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         '
         Inicializar_camposTxt() 'Inicializa los campos
         txtSerie.Focus()

@@ -90,7 +90,7 @@ Public Class frmFac_AltaTabRef
 
     Dim claRegSeg As New claseRegistraSeguridad
 
-    Private Sub frmPru_AltaTabRef_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_AltaTabRef_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim claTamPant As claseResizeForm
         Dim claLogo As claseLogoSierra
 
@@ -139,7 +139,7 @@ Public Class frmFac_AltaTabRef
         Me.txtZon.Focus()
     End Sub
 
-    Private Sub frmPru_AltaTabRef_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_AltaTabRef_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Call Inicializar_camposTxt()
         Me.txtZon.Focus()
     End Sub

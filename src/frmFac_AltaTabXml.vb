@@ -56,7 +56,7 @@ Public Class frmFac_AltaTabXml
     Private strFilNombre As String
     Private strCvex As String
 
-    Private Sub frmCom_AltaTabXml_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_AltaTabXml_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Exhibe_Tab()
         Exhibe_Prv()
         Exhibe_Xml()

@@ -28,7 +28,7 @@ Public Class frmFac_CartaPorteData
     Dim intK As Integer
     Dim bolLoadDgv As Boolean = False
 
-    Private Sub frmFac_CatSat_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_CartaPorteData_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Cleared first, so closing without a choice hands back empty text.
         mCve = ""
         mDes = ""

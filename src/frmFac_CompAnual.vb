@@ -24,7 +24,7 @@ Public Class frmFac_CompAnual
     Dim strcnnBDOpe As String, strBDOpe As String, strAnoX As String, strMsgAno As String, strMesOpe As String, strCve As String, strNomFis As String, strFilGpo As String, strFilOpc As String, bolSta(5) As Boolean, bolStaCnx As Boolean, bolRespuesta As Boolean, BolAnoActual As Boolean
     Dim bolExisteGpo As Boolean, bLoad As Boolean = True, strNomGpoCli As String, strGpoDes As String, strGpoX As String, claRegSeg As New claseRegistraSeguridad
 
-    Private Sub frmFac_EdoRes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_CompAnual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         modCtaContab = ""
         Carga_ComboAno()
         strClaveParametros = "0001"

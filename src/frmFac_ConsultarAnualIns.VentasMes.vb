@@ -5,7 +5,7 @@ Partial Public Class frmFac_ConsultarAnualIns
    Inherits System.Windows.Forms.Form
 
 
-   Private Sub frmCom_ConsultarCompras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+   Private Sub frmFac_ConsultarAnualIns_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       claExhibeLogo.clase_ExhibeLogo()
       PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -160,7 +160,7 @@ Public Class frmFac_ConsultarAudFacCnt
     Dim fs As System.IO.FileStream
     Dim br As System.IO.BinaryReader
 
-    Private Sub frmCom_ConsultarCompras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarAudFacCnt_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         modClaveIns = ""

@@ -166,7 +166,7 @@ Public Class frmFac_ConsultarAudFacCxc
     Private fs As System.IO.FileStream
     Private br As System.IO.BinaryReader
 
-    Private Sub frmCom_ConsultarCompras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarAudFacCxc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo

@@ -133,7 +133,7 @@ Public Class frmFac_ConsultarFacComp
 
     Dim claRegSeg As New claseRegistraSeguridad
 
-    Private Sub frmPol_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarFacComp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim rsz As claseResizeForm
 
         claExhibeLogo.clase_ExhibeLogo()
@@ -215,7 +215,7 @@ Public Class frmFac_ConsultarFacComp
     End Sub
 
 
-    Private Sub frmPol_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_ConsultarFacComp_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
 

@@ -17,7 +17,7 @@ Partial Public Class frmFac_ConsultarPresupuestos
 
 #Region " Windows Form Designer generated code "
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarPresupuestos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         modClaveAlm = ""
         modClaveIva = ""
@@ -122,7 +122,7 @@ Partial Public Class frmFac_ConsultarPresupuestos
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmFac_ConsultarPresupuestos_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
     End Sub
 

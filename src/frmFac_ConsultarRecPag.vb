@@ -54,7 +54,7 @@ Public Class frmFac_ConsultarRecPag
     Dim intI As Integer
     Dim bolExisteCli As Boolean
 
-    Private Sub frmRfc_CatalogoConceptos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarRecPag_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mClave = "" 'modulo1
         ' bLoad stays true while Iniciar sets the pickers and combo, so their change handlers do
         ' not filter before the grid is loaded.

@@ -84,7 +84,7 @@ Public Class frmFac_ConsultarSaldo
     Dim bolError As Boolean
     Dim bolExisteCli As Boolean
 
-    Private Sub frmRfc_CatalogoConceptos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarSaldo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mClave = "" 'regresa cadena
         ' Limite_Fechas sets both date pickers, which fires their ValueChanged handlers. With
         ' bLoad True those handlers skip Procesa_grid, since the rows have not been loaded yet.

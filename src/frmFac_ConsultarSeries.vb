@@ -120,7 +120,7 @@ Public Class frmFac_ConsultarSeries
         InitializeComponent()
     End Sub
 
-    Private Sub frmCnt_ConsultaSerie_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarSeries_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 

@@ -12,7 +12,7 @@ Public Class frmFac_ConsultarServicios
     Dim strFiltro As String
     Dim strFilNombre As String
 
-    Private Sub frmCnt_ConsultaZon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ConsultarServicios_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         modClaveDep = ""
         modClaveSer = ""
         Inicializar_filtros()

@@ -9,7 +9,7 @@ Partial Public Class frmFac_Facturar
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_Facturar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         modClaveAlm = ""
@@ -457,7 +457,7 @@ Partial Public Class frmFac_Facturar
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmFac_Facturar_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
     End Sub
 

@@ -7,7 +7,7 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmFac_FacturarRetail
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_FacturarRetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -270,7 +270,7 @@ Partial Public Class frmFac_FacturarRetail
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmFac_FacturarRetail_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Closed
 
     End Sub
 

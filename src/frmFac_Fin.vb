@@ -4,7 +4,7 @@
 Public Class frmFac_Fin
     Dim intI As Integer = 0
 
-    Private Sub frmCom_Fin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmFac_Fin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Timer1.Enabled = True
     End Sub
 

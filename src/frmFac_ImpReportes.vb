@@ -156,7 +156,7 @@ Partial Public Class frmFac_ImpReportes
     ''' Steps run in a fixed order: pick the program files folder, load the report under a wait
     ''' cursor, resize, centre, then set the icon.
     ''' </summary>
-    Private Sub frmCnt_ImpReportes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ImpReportes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Within a 32-bit process on 64-bit Windows this variable reads "x86", so the AMD64 branch
         ' is taken only when the process itself runs as 64-bit, and then the Program Files (x86)
         ' folder is chosen.
@@ -194,7 +194,7 @@ Partial Public Class frmFac_ImpReportes
 
     End Sub
 
-    Private Sub frmCnt_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Select Case modRep
             Case 6, 7, 10, 11, 12, 13, 14, 15, 17, 18, 19, 22, 23
 

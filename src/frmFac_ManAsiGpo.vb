@@ -69,7 +69,7 @@ Public Class frmFac_ManAsiGpo
 
 #End Region
 
-    Private Sub frmPru_AsignarSel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManAsiGpo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 
@@ -105,7 +105,7 @@ Public Class frmFac_ManAsiGpo
 
     End Sub
 
-    Private Sub frmPru_AsignarSel_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_ManAsiGpo_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Me.Close()
 
     End Sub

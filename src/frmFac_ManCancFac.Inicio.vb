@@ -3,7 +3,7 @@ Partial Public Class frmFac_ManCancFac
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, _
+    Private Sub frmFac_ManCancFac_Load(ByVal sender As System.Object, _
                                     ByVal e As System.EventArgs) _
                                     Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
@@ -177,7 +177,7 @@ Partial Public Class frmFac_ManCancFac
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, _
+    Private Sub frmFac_ManCancFac_Closed(ByVal sender As Object, _
                        ByVal e As System.EventArgs) _
                        Handles Me.Closed
         ' If a previous-year invoice is still shown, the shared year, connection and parameters

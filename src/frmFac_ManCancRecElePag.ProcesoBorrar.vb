@@ -7,7 +7,7 @@ Partial Public Class frmFac_ManCancRecElePag
     ''' Fills combos, documents and grid, then applies the modVecFac flags. It also blocks an
     ''' audited operating month and tests connections to the two previous years.
     ''' </summary>
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManCancRecElePag_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Mostramos logo en el grid
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -172,7 +172,7 @@ Partial Public Class frmFac_ManCancRecElePag
         txtNombre.Focus()
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmFac_ManCancRecElePag_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         ' Closing the form while a previous-year receipt is shown restores the current year, its
         ' connection and its parameters.
         If bolFacAnoAnt = True Then

@@ -90,7 +90,7 @@ Public Class frmFac_ManCierreAnual
     Dim decCif As Decimal
     Dim intEnt, intSal, intTra, intDev, intVen, intAnr, intCon, intOco, intPdp, intPre As Integer
 
-    Private Sub frmCnt_CierreAnual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManCierreAnual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Carga_ParametrosImagenes()
         '======== Exhibe Logo de la Empresa
         claExhibeLogo.clase_ExhibeLogo()

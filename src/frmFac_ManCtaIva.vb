@@ -98,7 +98,7 @@ Public Class frmFac_ManCtaIva
     Dim strCtaIeps As String
     Dim strDesIeps As String
     Dim claRegSeg As New claseRegistraSeguridad
-    Private Sub frmCnt_ManCtaIva_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManCtaIva_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         Me.PicLogo.Image = claExhibeLogo.clase_imgLogo
         ' Clears any account left in modCtaContab by an earlier screen.

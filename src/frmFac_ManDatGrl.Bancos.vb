@@ -6,7 +6,7 @@ Partial Public Class frmFac_ManDatGrl
 #End Region
 
 #Region "Load"
-    Private Sub frmCnt_DatGrl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManDatGrl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
         Msg_Error()

@@ -37,7 +37,7 @@ Public Class frmFac_ManEmail2
     Private ofd As New OpenFileDialog
     Private strClave As String = "0001"
 
-    Private Sub frmCom_ManEmail2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmFac_ManEmail2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         ' PROCESSOR_ARCHITECTURE reports the architecture of the running process, so only a 64-bit
         ' process takes this branch.

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmFac_ManParametros
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmPru_Parametros_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ManParametros_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
             strPF = Environment.GetEnvironmentVariable("programfiles(x86)")

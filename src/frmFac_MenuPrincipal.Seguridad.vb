@@ -12,7 +12,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmFac_MenuPrincipal
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmFac_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim frmCerrarSesion As New frmFac_CerrarSesion
         frmCerrarSesion.ShowDialog()

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmFac_ReimprimeFactura
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFac_ReimprimeFactura_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 
@@ -155,7 +155,7 @@ Partial Public Class frmFac_ReimprimeFactura
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmFac_ReimprimeFactura_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
     End Sub
     Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
         If modLoad = 1 Then

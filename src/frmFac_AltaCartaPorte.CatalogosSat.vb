@@ -760,7 +760,7 @@ Partial Public Class frmFac_AltaCartaPorte
 #Region "Cancelar ubicaciones"
 
     Private Sub btnCan_Cp_Click(sender As System.Object, e As System.EventArgs) Handles btnCan_Cp.Click
-        Inioializa_Cp()
+        Inicializa_Cp()
     End Sub
 
     Private Sub btnCan_Ub_Click(sender As System.Object, e As System.EventArgs) Handles btnCan_Ub.Click

@@ -51,7 +51,7 @@ Partial Public Class frmFac_AltaCartaPorte
          txtDisRec_Cp.Text = "0.0"
       End Try
    End Sub
-   Private Sub Inioializa_Cp()
+   Private Sub Inicializa_Cp()
       cmbTraInt_Cp.SelectedIndex = 0
       ' The integer 0 is converted to the text "0".
       txtDisRec_Cp.Text = 0

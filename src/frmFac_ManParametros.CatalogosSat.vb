@@ -144,7 +144,7 @@ Partial Public Class frmFac_ManParametros
         End Try
     End Sub
 
-    Private Sub txtPorDesp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPorDes.LostFocus
+    Private Sub txtPorDes_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPorDes.LostFocus
         Try
             ' This formats the value to four decimals, so "2.5" becomes "2.5000". Empty or
             ' unparsable text becomes "0.0000". CDec parses with the current culture.

@@ -148,25 +148,25 @@ Partial Public Class frmFac_ManCancRecElePag
         Call Reasignar_PathPdf()
         '
         'Redimensionamos objetos en funcion de la resolucion de pantalla
-        Dim sender2 As New claseResizeForm
-        Call sender2.ResizeForm(Me, mWidht, mHeight)
+        Dim fResizeForm As New claseResizeForm
+        Call fResizeForm.ResizeForm(Me, mWidht, mHeight)
         ' ResizeGrid works on the shared mGrd field, so it is set before each call.
         mGrd = grdDoc
-        Call sender2.ResizeGrid()
+        Call fResizeForm.ResizeGrid()
         mGrd = grdCdx
-        Call sender2.ResizeGrid()
+        Call fResizeForm.ResizeGrid()
         Me.CenterToScreen()
         '
         'Logo de autorizacion
-        Dim sender1 As New claseLogoSierra
-        Call sender1.clase_ExhibeLogo()
+        Dim fLogoSierra As New claseLogoSierra
+        Call fLogoSierra.clase_ExhibeLogo()
         ' A missing logo or icon must not stop the form from loading, so these errors are ignored.
         Try
-            PicLogo.Image = sender1.clase_picLogo1c
+            PicLogo.Image = fLogoSierra.clase_picLogo1c
         Catch ex As Exception
         End Try
         Try
-            Me.Icon = sender1.clase_icon
+            Me.Icon = fLogoSierra.clase_icon
         Catch ex As Exception
         End Try
         txtNombre.Focus()
@@ -483,14 +483,14 @@ Partial Public Class frmFac_ManCancRecElePag
                     'Envia email con PDF
                     bolInter = False
                     If Mid$(modVecFac, 59, 1) = "1" Or Mid$(modVecFac, 60, 1) = "1" Then
-                        Dim sender As New frmFac_ManEnviando
-                        sender.Show("Enviando Email...")
+                        Dim frmEnviando As New frmFac_ManEnviando
+                        frmEnviando.Show("Enviando Email...")
                         bolInter = frmFac_ManEmail2.Enviar_Correo(strEmail1, strEmail2, mFac & " " & mFec & mAsuEmi, mMsgEmi, strPdf2)
                         If bolInter = False Then
                             Beep()
                             MessageBox.Show("Hay problemas con el internet." & Chr(13) & "No se envió el correo electrónico.", "Correo electrónico no enviado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
-                        sender.Hide()
+                        frmEnviando.Hide()
                     End If
                 End If
                 '

@@ -337,13 +337,13 @@ Partial Public Class frmFac_RecElePago
 
     Private Sub Buscar_Iva()
         'Obtener el saldo del IVA en curso
-        Dim ap As Double
+        Dim dblAnoDoc As Double
         decIvaX = 0
-        ap = Val(strAnoDoc)
+        dblAnoDoc = Val(strAnoDoc)
         ' The document year picks the database: the current year, one year back or two years back.
         ' Each is used only when its connection is available. Any other year leaves decIvaX at
         ' zero.
-        If ap = Val(modAno) Then
+        If dblAnoDoc = Val(modAno) Then
             If modStaCnx = 1 Then
                 cnnBDCnt.ConnectionString = modstrcnnBDCnt
                 cnnBDCnt.Open()
@@ -353,7 +353,7 @@ Partial Public Class frmFac_RecElePago
                 cnnBDCnt.Close()
                 cnnBDCnt.Dispose()
             End If
-        ElseIf ap = Val(modAno) - 1 Then
+        ElseIf dblAnoDoc = Val(modAno) - 1 Then
             If bolCnxBDCntAnt1 = True Then
                 cnnBDCnt.ConnectionString = strcnnBDCnt1
                 cnnBDCnt.Open()
@@ -361,7 +361,7 @@ Partial Public Class frmFac_RecElePago
                 cnnBDCnt.Close()
                 cnnBDCnt.Dispose()
             End If
-        ElseIf ap = Val(modAno) - 2 Then
+        ElseIf dblAnoDoc = Val(modAno) - 2 Then
             If bolCnxBDCntAnt2 = True Then
                 cnnBDCnt.ConnectionString = strcnnBDCnt2
                 cnnBDCnt.Open()

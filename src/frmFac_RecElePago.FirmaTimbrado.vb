@@ -148,18 +148,18 @@ Partial Public Class frmFac_RecElePago
             Try
                 Dim pLlavePrivada As RSACryptoServiceProvider
                 Dim bBufer() As Byte
-                Dim FdP As RSACryptoServiceProvider
-                Dim FbF() As Byte
+                Dim pFirmador As RSACryptoServiceProvider
+                Dim bFirma() As Byte
                 Dim fSello As String
                 fSello = String.Empty
                 pLlavePrivada = cert.PrivateKey
-                FdP = New RSACryptoServiceProvider
+                pFirmador = New RSACryptoServiceProvider
                 ' The fresh provider is what makes SignData with SHA-256 work; the provider
                 ' attached to the certificate's key may not support that algorithm.
-                FdP.ImportParameters(pLlavePrivada.ExportParameters(True))
+                pFirmador.ImportParameters(pLlavePrivada.ExportParameters(True))
                 bBufer = Encoding.UTF8.GetBytes(cadenaOriginal)
-                FbF = FdP.SignData(bBufer, "SHA256")
-                fSello = Convert.ToBase64String(FbF)
+                bFirma = pFirmador.SignData(bBufer, "SHA256")
+                fSello = Convert.ToBase64String(bFirma)
                 firma = fSello
                 mFeSelDig = firma
             Catch ex As Exception

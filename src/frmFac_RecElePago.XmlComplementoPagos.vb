@@ -19,7 +19,7 @@ Partial Public Class frmFac_RecElePago
     Sub CreaCFDIComplementoPagos40_XMLWriter()
         Dim decImpPag As Decimal
         Dim decTcaFac As Decimal
-        Dim dblImpPagTot As Decimal
+        Dim decImpPagTot As Decimal
 
         Dim w As StringWriter
         Dim foja As XmlWriter
@@ -342,11 +342,11 @@ Partial Public Class frmFac_RecElePago
                 End Select
 
                 'Importe del pagoM
-                dblImpPagTot += decImpPag
+                decImpPagTot += decImpPag
             Next intI
 
             foja.WriteAttributeString("MonedaP", Mid(cmbMon.SelectedItem, 1, 3))
-            foja.WriteAttributeString("Monto", Format(dblImpPagTot, "##0.00").ToString)
+            foja.WriteAttributeString("Monto", Format(decImpPagTot, "##0.00").ToString)
             foja.WriteAttributeString("NumOperacion", txtNumOpe.Text)
 
             Try

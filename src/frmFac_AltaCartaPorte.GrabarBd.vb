@@ -246,9 +246,7 @@ Partial Public Class frmFac_AltaCartaPorte
                     & "	  SELECT 0; " _
                     & "  END "
 
-            Dim str_ChkRemolq_Tr As String = ""
             Dim str_PriSeg_Tr As String = ""
-            str_ChkRemolq_Tr = CType(ChkRemolq_Tr.CheckState, String)
             ' Thousands separators are removed, so "1,250.50" is stored as "1250.50". This value
             ' is not trimmed, unlike the other fields.
             str_PriSeg_Tr = txtPriSeg_Tr.Text.Replace(",", "")

@@ -98,7 +98,6 @@ Partial Public Class frmFac_ConsultarAnualIns
     Private Sub Leer_Mov2()
         'Para leer los movimientos del cliente seleccionado
 
-        Dim strCant As String
 
         Try
             dasMov2.Clear()
@@ -130,7 +129,6 @@ Partial Public Class frmFac_ConsultarAnualIns
             cnnBDOpeMov2.Dispose()
         End Try
 
-        strCant = davMov2.Count.ToString
 
     End Sub
 

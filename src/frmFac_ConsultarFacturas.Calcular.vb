@@ -6,9 +6,8 @@ Partial Public Class frmFac_ConsultarFacturas
 
         Cursor.Current = Cursors.WaitCursor        '<-- convierte el cursor en reloj de arena
 
-        Dim opc As Integer = modRep
         ' Only mode 6 loads the report; every other value takes the invoice path.
-        If opc = 6 Then
+        If modRep = 6 Then
             Call Carga_Reporte()
         Else
             chkUpc.Checked = True

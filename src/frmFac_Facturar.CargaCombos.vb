@@ -388,10 +388,7 @@ Partial Public Class frmFac_Facturar
         cnnBDInsExp.Close()
         cnnBDInsExp.Dispose()
         PBar1.Visible = False
-        Dim NumeroArchivo As Integer = 1
-        Dim newNumeroArchivo(0) As Integer
-        newNumeroArchivo(0) = NumeroArchivo
-        FileClose(newNumeroArchivo)
+        FileClose(1)
         End Try
 
     End Sub
@@ -412,10 +409,7 @@ Partial Public Class frmFac_Facturar
             intK = intK + 1
         Loop
         'Dejar de usar el archivo
-        Dim NumeroArchivo As Integer = 1
-        Dim newNumeroArchivo(0) As Integer
-        newNumeroArchivo(0) = NumeroArchivo
-        FileClose(newNumeroArchivo)
+        FileClose(1)
     End Sub
 
     ''' <summary>

@@ -534,7 +534,6 @@ Partial Public Class frmFac_ImpReportes
                     cyrReporte24.Load(strFactura)
                     cyrReporte24.SetDataSource(datTabla)
                     cyrReporte24.SetParameterValue("NombreEmpresa", modNombreEmpresa) 'envia parametro al reporte
-                    strMoneda = "TOTAL  " & modMoneda
                     ' Format with "##.00" always shows two decimals and drops a leading zero. For
                     ' example, 16 gives "IVA  16.00 %" and 0.5 gives "IVA  .50 %".
                     strIva = "IVA  " & Format(modDecPorIva, "##.00").ToString & " %"

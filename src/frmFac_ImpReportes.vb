@@ -143,7 +143,7 @@ Partial Public Class frmFac_ImpReportes
     Dim datTabla3 As New DataTable
     Dim strDirSie As String = "\Sistemas SIERRA"
     Dim strDirFac As String = "\Facturación\Reps"
-    Dim strMoneda, strIva As String
+    Dim strIva As String
     Dim intI As Integer
     Dim strMon As String
     Dim strFolio As String

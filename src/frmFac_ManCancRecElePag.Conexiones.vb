@@ -167,8 +167,6 @@ Partial Public Class frmFac_ManCancRecElePag
         Dim Timbrar As SF_ConectorWS_TypeLib.Timbrar
 
         Dim vrResultado As String
-        Dim vrResultado2 As String
-        Dim vrResultado3 As String
         Dim docResultado As XmlDocument
 
         Timbrar = New SF_ConectorWS_TypeLib.Timbrar
@@ -187,11 +185,9 @@ Partial Public Class frmFac_ManCancRecElePag
 
         vrResultado = Timbrar.cancelar(CertificadoPac, ClaveCertPac, mFeRutCer, mFeRutSel, mFeSelPsw, strUuid, mStaFac)
 
-        vrResultado2 = vrResultado
         ' The CFDIResultadoCancelacion wrapper tags are removed before parsing. The stripped text,
         ' not the raw reply, is what the function returns.
-        vrResultado3 = vrResultado2.Replace("<CFDIResultadoCancelacion>", "")
-        vrResultado = vrResultado3.Replace("</CFDIResultadoCancelacion>", "")
+        vrResultado = vrResultado.Replace("<CFDIResultadoCancelacion>", "").Replace("</CFDIResultadoCancelacion>", "")
         Try
             docResultado.LoadXml(vrResultado)
 

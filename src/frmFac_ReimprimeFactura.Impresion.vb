@@ -17,9 +17,6 @@ Partial Public Class frmFac_ReimprimeFactura
 
     Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
         Dim f As frmFac_ImpReportes
-        Dim X As Exception
-        Dim Y As Exception
-        Dim z As Exception
 
 
         ' Cambio de fecha 21-dic-07
@@ -29,8 +26,7 @@ Partial Public Class frmFac_ReimprimeFactura
             ' treated as an invoice ("F").
             strTipo = Me.davDoc.Item(Me.grdDoc.CurrentRowIndex).Item("aTip").ToString.Trim
 
-        Catch X
-
+        Catch ex As Exception
             strTipo = "F"
 
         End Try
@@ -64,7 +60,7 @@ Partial Public Class frmFac_ReimprimeFactura
             Else
                 Try
                     modDecPorIva = CDec(lblIva.Text)
-                Catch Z
+                Catch ex As Exception
                     modDecPorIva = 0
                 End Try
             End If
@@ -168,7 +164,7 @@ Partial Public Class frmFac_ReimprimeFactura
 
                     Try
                         strMon = davCdxIns.Item(0).Item("aMon").Trim()
-                    Catch Y
+                    Catch ex As Exception
                         strMon = "0"
                     End Try
 
@@ -180,26 +176,26 @@ Partial Public Class frmFac_ReimprimeFactura
 
                     Try
                         mRegFis = davCdxIns.Item(0).Item("aRegFis").Trim()
-                    Catch y
+                    Catch ex As Exception
                         mRegFis = "601 General de Ley Personas Morales"
                     End Try
 
                     Try
                         mMetPag = davCdxIns.Item(0).Item("aMetPag").Trim()
-                    Catch y
+                    Catch ex As Exception
                         mMetPag = "PPD Pago en parcialidades o diferido"
                     End Try
                     mMetPagDes = mMetPag
 
                     Try
                         mForPag = davCdxIns.Item(0).Item("aForPag").Trim()
-                    Catch y
+                    Catch ex As Exception
                         mForPag = "03 Transferencia electrónica de fondos"
                     End Try
 
                     Try
                         mCtaPag = davCdxIns.Item(0).Item("aCtaPag").Trim()
-                    Catch y
+                    Catch ex As Exception
                         mCtaPag = "G03 Gastos en general"
                     End Try
 

@@ -84,9 +84,7 @@ Partial Public Class frmFac_ReimprimeFactura
                 ' any other year the last entry, index 11, is used. modAno is compared as text
                 ' with Year.ToString, so it must hold just the year digits with no spaces. intMes
                 ' keeps the same index.
-                Dim datcan1 As Date = Today()
-                Dim inttecri As Integer = datcan1.Year
-                If inttecri.ToString = modAno Then
+                If Today.Year.ToString = modAno Then
                     If Today.Month = 1 Then
                         cmbMes.SelectedIndex = 0
                         intMes = 0

@@ -206,8 +206,7 @@ Partial Public Class frmFac_AltaCartaPorte
         If davCdx1.Count < 2 Or
            orCount = 0 Then
             intRespuesta = MessageBox.Show("No se dieron de alta las Ubicaciones requeridas, Origen y/o Destino (minimo 1 de c/u) " + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "Ubicaciones", MessageBoxButtons.YesNo)
-            ' 6 is the value of DialogResult.Yes.
-            If intRespuesta = 6 Then
+            If intRespuesta = DialogResult.Yes Then
                 Me.Close()
                 Exit Sub
             Else
@@ -217,7 +216,7 @@ Partial Public Class frmFac_AltaCartaPorte
         End If
         If davCdx2.Count = 0 Then
             intRespuesta = MessageBox.Show("No se capturaron  Mercancias" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "Mercancias", MessageBoxButtons.YesNo)
-            If intRespuesta = 6 Then
+            If intRespuesta = DialogResult.Yes Then
                 Me.Close()
                 Exit Sub
             Else
@@ -228,7 +227,7 @@ Partial Public Class frmFac_AltaCartaPorte
         End If
         If davCdx3.Count = 0 Then
             intRespuesta = MessageBox.Show("No se capturo informacion de la Figura Transporte" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "FiguraTransporte", MessageBoxButtons.YesNo)
-            If intRespuesta = 6 Then
+            If intRespuesta = DialogResult.Yes Then
                 Me.Close()
                 Exit Sub
             Else
@@ -239,7 +238,7 @@ Partial Public Class frmFac_AltaCartaPorte
         If String.IsNullOrEmpty(txtPerSct_Tr.Text) Or
            String.IsNullOrEmpty(txtNumPerSct_Tr.Text) Then
             intRespuesta = MessageBox.Show("No se capturo informacion de Autotransporte" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "AutoTransporte", MessageBoxButtons.YesNo)
-            If intRespuesta = 6 Then
+            If intRespuesta = DialogResult.Yes Then
                 Me.Close()
                 Exit Sub
             Else
@@ -253,7 +252,7 @@ Partial Public Class frmFac_AltaCartaPorte
            String.IsNullOrEmpty(txtAseRes_Tr.Text) Or
             String.IsNullOrEmpty(txtPolRes_Tr.Text) Then
             intRespuesta = MessageBox.Show("La informacion capturada de Identificacion Vehicular esta incompleta" + vbCrLf + vbCrLf + "Desea salir de la captura de Carta Porte?", "IdentificacionVehicular", MessageBoxButtons.YesNo)
-            If intRespuesta = 6 Then
+            If intRespuesta = DialogResult.Yes Then
                 Me.Close()
                 Exit Sub
             Else

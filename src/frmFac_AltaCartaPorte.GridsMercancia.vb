@@ -147,7 +147,7 @@ Partial Public Class frmFac_AltaCartaPorte
             dapCdx4.Fill(dasCdx4, "tabCdx4")
             If dasCdx4 IsNot Nothing Then
                 grdCdx4.DataSource = dasCdx4.Tables("tabCdx4")
-                davCdx4 = CType(dasCdx4.Tables("tabCdx4"), DataTable).DefaultView
+                davCdx4 = dasCdx4.Tables("tabCdx4").DefaultView
             End If
         Catch exg4 As Exception
             MessageBox.Show("Error al exhibir grid: " & Err.Number & " " & Err.Description, "Error", _
@@ -346,7 +346,7 @@ Partial Public Class frmFac_AltaCartaPorte
             dapCdx5.Fill(dasCdx5, "tabCdx5")
             If dasCdx5 IsNot Nothing Then
                 grdCdx5.DataSource = dasCdx5.Tables("tabCdx5")
-                davCdx5 = CType(dasCdx5.Tables("tabCdx5"), DataTable).DefaultView
+                davCdx5 = dasCdx5.Tables("tabCdx5").DefaultView
             End If
         Catch exg4 As Exception
             MessageBox.Show("Error al exhibir grid: " & Err.Number & " " & Err.Description, "Error", _

@@ -1299,7 +1299,7 @@ Public Class frmFac_ConsultarFacComp
 
     Private Sub Calcula_total()
 
-        intReg = davCdxIns.Count.ToString
+        intReg = davCdxIns.Count
 
         Me.grdCdx.CurrentRowIndex = 0
 

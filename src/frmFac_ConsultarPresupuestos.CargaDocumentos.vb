@@ -420,7 +420,7 @@ Partial Public Class frmFac_ConsultarPresupuestos
     End Sub
 
     Private Sub Calcula_total()
-        intReg = davCdxIns.Count.ToString
+        intReg = davCdxIns.Count
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0
         ' Walks the rows by moving grdCdx's current row, so grdCdx must be bound to davCdxIns. The

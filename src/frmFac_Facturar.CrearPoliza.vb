@@ -710,7 +710,7 @@ Partial Public Class frmFac_Facturar
     Private Sub Calcula_total2()
         decDebe = 0
         decHaber = 0
-        intReg = davCdx2.Count.ToString
+        intReg = davCdx2.Count
         grdCdx2.CurrentRowIndex = 0
         ' Rows are read by moving grdCdx2.CurrentRowIndex. The last step leaves the final row
         ' selected. Totals show like 2320 as "2,320.00" under the current culture.

@@ -136,7 +136,7 @@ Partial Public Class frmFac_Facturar
 
         strFechaG = Format(CDate(dtpFec.Text), "yyyyMMdd").ToString
         strFechaG2 = strFechaG
-        strNumFac = CType(txtFac, TextBox).Text.Trim
+        strNumFac = txtFac.Text.Trim
 
         strCompras = ("INSERT INTO OpeDoc VALUES (" & PreparaStr(strClave) & "," & PreparaStr("Z") & "," & PreparaStr(txtCli.Text) & "," & PreparaStr(strNumFac) & "," & PreparaStr("N O   T I M B R A D A") & "," & PreparaStr(txtAlm.Text) & "," & PreparaStr("000") & "," & PreparaStr(strFechaG) & "," & PreparaStr(0) & "," & PreparaStr(1) & "," & PreparaStr(0) & "," & PreparaStr(0) & "," & PreparaStr(0) & "," & PreparaStr(0) & "," & PreparaStr("") & "," & PreparaStr(strFechaG2) & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("0") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr(0) & "," & PreparaStr(1) & "," & PreparaStr(strFechaG) & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("0") & "," & PreparaStr("0") & "," & PreparaStr("0") & "," & PreparaStr("") & "," & PreparaStr("") & "," & PreparaStr("0") & "," & PreparaStr("0") & "," & PreparaStr("") & "," & PreparaStr(Format(Today.Date, "yyyyMMdd").ToString) & "," & PreparaStr(0) & "," & PreparaStr(0) & "," & PreparaStr(0) & "," & PreparaStr("0") & "," & PreparaStr(0) & ")" _
                    )
@@ -177,7 +177,7 @@ Partial Public Class frmFac_Facturar
     End Sub
 
     Private Sub Asignar_StrCon()
-        strCon = ("F/" & CType(txtFac, TextBox).Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & lblCli.Text.Trim)
+        strCon = ("F/" & txtFac.Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & lblCli.Text.Trim)
         If Len(strCon) > 150 Then
             strCon = Mid(strCon, 1, 150)
         End If

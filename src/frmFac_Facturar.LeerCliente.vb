@@ -533,7 +533,7 @@ Partial Public Class frmFac_Facturar
 
         ' The row count is fixed before the loop. Each pass reads the current row, then moves to
         ' row intI.
-        intReg = CInt(davCdx.Count.ToString)
+        intReg = davCdx.Count
 
         grdCdx.CurrentRowIndex = 0
 

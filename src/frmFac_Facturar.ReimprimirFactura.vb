@@ -76,7 +76,7 @@ Partial Public Class frmFac_Facturar
             End Try
             ' Each field has its own handler so a null or missing column falls back to "" or 0 and
             ' the loop goes on.
-            txtCan.Text = Format(CDec(decCan), "#,##0.00").ToString
+            txtCan.Text = Format(decCan, "#,##0.00").ToString
             Try
                 lblUni.Text = dr3("aUco")
             Catch ex As Exception
@@ -98,7 +98,7 @@ Partial Public Class frmFac_Facturar
             Catch ex As Exception
                 decUni = 0
             End Try
-            txtUni.Text = Format(CDec(decUni), "#,##0.0000").ToString
+            txtUni.Text = Format(decUni, "#,##0.0000").ToString
             '-------------------------------------------------------------------
             Try
                 decExt = dr3("aExt")
@@ -216,7 +216,7 @@ Salir:
                     If radD.Checked = True Then
                         decUni = (decUni / decTca)
                     End If
-                    txtUni.Text = Format(CDec(decUni), "#,##0.0000").ToString
+                    txtUni.Text = Format(decUni, "#,##0.0000").ToString
                     '-------------------------------------------------------------------
                     'Valida autorizacion de precio
                     '-------------------------------------------------------------------

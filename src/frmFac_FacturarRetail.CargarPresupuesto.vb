@@ -17,7 +17,7 @@ Partial Public Class frmFac_FacturarRetail
         decHaber = 0
 
         ' An empty view gives zero, so the loop does not run and both totals stay at zero.
-        intReg = davCdx2.Count.ToString
+        intReg = davCdx2.Count
 
         grdCdx2.CurrentRowIndex = 0
 

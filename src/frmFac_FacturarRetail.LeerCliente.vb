@@ -335,7 +335,7 @@ Partial Public Class frmFac_FacturarRetail
     Private Sub Calcula_total()
         ' The count becomes text and then an Integer again by implicit conversion. The loop visits
         ' each line by moving the grid's current row, starting at row 0.
-        intReg = davCdx.Count.ToString
+        intReg = davCdx.Count
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0.0
         decTotIva = 0.0

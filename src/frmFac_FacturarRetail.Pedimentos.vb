@@ -337,7 +337,7 @@ Partial Public Class frmFac_FacturarRetail
         ' unit is 198.36.
         decUni = decUni * (1 - (decDsc / 100))
         ' The box shows the unit after discount but before VAT.
-        txtUni.Text = Format(CDec(decUni), "#,##0.0000").ToString
+        txtUni.Text = Format(decUni, "#,##0.0000").ToString
         decExt = decCan * decUni
         Registra_EnGrid()
         Inicializar_Insumo()

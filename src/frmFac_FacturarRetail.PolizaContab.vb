@@ -1717,7 +1717,7 @@ Partial Public Class frmFac_FacturarRetail
     End Sub
 
     Private Sub Asignar_StrCon()
-        strCon = ("F/" & CType(txtFac, TextBox).Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & lblCli.Text.Trim)
+        strCon = ("F/" & txtFac.Text.Trim & ", " & dtpFec.Value.ToShortDateString & ", " & lblCli.Text.Trim)
         If Len(strCon) > 150 Then
             strCon = Mid(strCon, 1, 150)
         End If

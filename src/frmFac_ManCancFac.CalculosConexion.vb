@@ -169,7 +169,7 @@ Partial Public Class frmFac_ManCancFac
     End Sub
 
     Private Sub Calcula_total()
-        intReg = davCdxIns.Count.ToString
+        intReg = davCdxIns.Count
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0
         For intI = 1 To intReg

@@ -597,7 +597,7 @@ Partial Public Class frmFac_ManCancRecElePag
 
     Private Sub Calcula_total()
 
-        intReg = davCdxIns.Count.ToString()
+        intReg = davCdxIns.Count
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0
         ' This walks the rows by moving the grid's current row and reading aDocPag at that index.

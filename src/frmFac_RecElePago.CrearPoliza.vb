@@ -608,7 +608,7 @@ Partial Public Class frmFac_RecElePago
     Private Sub Calcula_total2()
         decDebe = 0 : decHaber = 0
         ' Walks the rows by moving the grid's current row, so the selection ends on the last row.
-        intReg = davCdx2.Count.ToString
+        intReg = davCdx2.Count
         grdCdx2.CurrentRowIndex = 0
         For intI = 1 To intReg
             decDebe = decDebe + CDec(davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aDeb"))

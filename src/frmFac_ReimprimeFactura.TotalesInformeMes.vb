@@ -29,7 +29,7 @@ Partial Public Class frmFac_ReimprimeFactura
 #End Region
 #Region " Calcula Total "
     Private Sub Calcula_total()
-        intReg = davCdxIns.Count.ToString
+        intReg = davCdxIns.Count
         grdCdx.CurrentRowIndex = 0
         'Definir subtotal
         decTotSub = 0

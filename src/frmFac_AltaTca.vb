@@ -50,7 +50,7 @@ Public Class frmFac_AltaTca
                         ' Column 13 is read by position from SELECT *, so it depends on the
                         ' table's column order; a NULL or non-decimal value falls back to a rate
                         ' of 1.
-                        modTca = darOpe.GetDecimal(13)
+                        modTca = darOpe.GetDecimal(OpePrm.Tca)
                     Catch ex As Exception
                         modTca = 1
                     End Try

@@ -37,7 +37,7 @@ Partial Public Class frmFac_Facturar
                     ' Each column is read in its own Try, so a NULL or wrong-typed column only
                     ' falls back to its own default and the remaining columns are still read.
                     Try
-                        modMesOpe = darOpe.GetString(7).Trim
+                        modMesOpe = darOpe.GetString(OpePrm.Mes).Trim
                         ' Left-pads the month to two digits, e.g. "3" becomes "03". A value longer
                         ' than two characters gives StrDup a negative count, which throws and
                         ' falls back to "01".
@@ -46,55 +46,55 @@ Partial Public Class frmFac_Facturar
                         modMesOpe = "01"
                     End Try
                     Try
-                        modDom = darOpe.GetString(9).Trim
+                        modDom = darOpe.GetString(OpePrm.Dom).Trim
                     Catch ex As Exception
                         modDom = ""
                     End Try
 
                     Try
-                        modCol = darOpe.GetString(10).Trim
+                        modCol = darOpe.GetString(OpePrm.Col).Trim
                     Catch ex As Exception
                         modCol = ""
                     End Try
 
                     Try
-                        modCiu = darOpe.GetString(11).Trim
+                        modCiu = darOpe.GetString(OpePrm.Ciu).Trim
                     Catch ex As Exception
                         modCiu = ""
                     End Try
 
                     Try
-                        modRfc = darOpe.GetString(12).Trim
+                        modRfc = darOpe.GetString(OpePrm.Rfc).Trim
                     Catch ex As Exception
                         modRfc = ""
                     End Try
 
                     Try
-                        modCp = darOpe.GetString(91).Trim
+                        modCp = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCp = ""
                     End Try
 
                     Try
-                        modTca = darOpe.GetDecimal(13)
+                        modTca = darOpe.GetDecimal(OpePrm.Tca)
                     Catch ex As Exception
                         modTca = 1
                     End Try
 
                     Try
-                        modMensaje = darOpe.GetString(14).Trim
+                        modMensaje = darOpe.GetString(OpePrm.Mensaje).Trim
                     Catch ex As Exception
                         modMensaje = ""
                     End Try
 
                     Try
-                        modInteres = darOpe.GetDecimal(15)
+                        modInteres = darOpe.GetDecimal(OpePrm.Interes)
                     Catch ex As Exception
                         modInteres = 0
                     End Try
 
                     Try
-                        modRevAut = darOpe.GetString(16).Trim
+                        modRevAut = darOpe.GetString(OpePrm.Rev_Aut).Trim
                     Catch ex As Exception
                         modRevAut = ""
                     End Try
@@ -103,51 +103,51 @@ Partial Public Class frmFac_Facturar
 
                         ' Columns 18 to 34 are not trimmed, so trailing spaces stored in them stay
                         ' in the values.
-                        modAlmCom = darOpe.GetString(18)
+                        modAlmCom = darOpe.GetString(OpePrm.Alm_Com)
                     Catch ex As Exception
                         modAlmCom = "001"
                     End Try
 
                     Try
 
-                        modAlmVta = darOpe.GetString(19)
+                        modAlmVta = darOpe.GetString(OpePrm.Alm_Vta)
                     Catch ex As Exception
                         modAlmVta = "001"
                     End Try
 
                     Try
 
-                        modAdu = darOpe.GetString(20)
+                        modAdu = darOpe.GetString(OpePrm.Aduana)
                     Catch ex As Exception
                         modAdu = ""
                     End Try
 
                     Try
-                        modCtaIva = darOpe.GetString(21)
+                        modCtaIva = darOpe.GetString(OpePrm.CtaIva)
                     Catch ex As Exception
                         modCtaIva = ""
                     End Try
 
                     Try
-                        modNomCtaIva = darOpe.GetString(22)
+                        modNomCtaIva = darOpe.GetString(OpePrm.NomCtaIva)
                     Catch ex As Exception
                         modNomCtaIva = ""
                     End Try
 
                     Try
-                        modTipo = darOpe.GetString(23)
+                        modTipo = darOpe.GetString(OpePrm.Tipo)
                     Catch ex As Exception
                         modTipo = ""
                     End Try
 
                     Try
-                        modCtaComPrv = darOpe.GetString(24)
+                        modCtaComPrv = darOpe.GetString(OpePrm.CtaComPrv)
                     Catch ex As Exception
                         modCtaComPrv = ""
                     End Try
 
                     Try
-                        modNomComPrv = darOpe.GetString(25)
+                        modNomComPrv = darOpe.GetString(OpePrm.NomComPrv)
                     Catch ex As Exception
                         modNomComPrv = ""
                     End Try
@@ -156,62 +156,62 @@ Partial Public Class frmFac_Facturar
                         ' Falls back to 250 "0" characters. Leer_ParametrosOpe uses the same
                         ' default for this column and for column 32, so the two methods should
                         ' change together.
-                        modVecCom = darOpe.GetString(26)
+                        modVecCom = darOpe.GetString(OpePrm.VecCom)
                     Catch ex As Exception
                         modVecCom = StrDup(250, "0")
                     End Try
 
                     Try
-                        modCtaIvaF = darOpe.GetString(27)
+                        modCtaIvaF = darOpe.GetString(OpePrm.CtaIvaF)
                     Catch ex As Exception
                         modCtaIvaF = ""
                     End Try
 
                     Try
-                        modNomCtaIvaF = darOpe.GetString(28)
+                        modNomCtaIvaF = darOpe.GetString(OpePrm.NomCtaIvaF)
                     Catch ex As Exception
                         modNomCtaIvaF = ""
                     End Try
 
                     Try
-                        modTipoF = darOpe.GetString(29)
+                        modTipoF = darOpe.GetString(OpePrm.TipoF)
                     Catch ex As Exception
                         modTipoF = ""
                     End Try
 
                     Try
-                        modCtaComCliF = darOpe.GetString(30)
+                        modCtaComCliF = darOpe.GetString(OpePrm.CtaComCliF)
                     Catch ex As Exception
                         modCtaComCliF = ""
                     End Try
 
                     Try
-                        modNomComCliF = darOpe.GetString(31)
+                        modNomComCliF = darOpe.GetString(OpePrm.NomComCliF)
                     Catch ex As Exception
                         modNomComCliF = ""
                     End Try
 
                     Try
-                        modVecFac = darOpe.GetString(32)
+                        modVecFac = darOpe.GetString(OpePrm.VecFac)
                     Catch ex As Exception
                         modVecFac = StrDup(250, "0")
                     End Try
 
                     Try
-                        modCtaVta = darOpe.GetString(33)
+                        modCtaVta = darOpe.GetString(OpePrm.CtaVta)
                     Catch ex As Exception
                         modCtaVta = ""
                     End Try
 
                     Try
-                        modCtaVtaNom = darOpe.GetString(34)
+                        modCtaVtaNom = darOpe.GetString(OpePrm.CtaVtaNom)
                     Catch ex As Exception
                         modCtaVtaNom = ""
                     End Try
 
 
                     Try
-                        mLugExp = darOpe.GetString(39).Trim
+                        mLugExp = darOpe.GetString(OpePrm.LugExp).Trim
                     Catch ex As Exception
                         mLugExp = ""
                     End Try
@@ -219,55 +219,55 @@ Partial Public Class frmFac_Facturar
                     mLugExp2 = mLugExp
 
                     Try
-                        modMensaje2 = darOpe.GetString(40).Trim
+                        modMensaje2 = darOpe.GetString(OpePrm.Mensaje2).Trim
                     Catch ex As Exception
                         modMensaje2 = ""
                     End Try
 
                     Try
-                        modImpNot = darOpe.GetString(41).Trim
+                        modImpNot = darOpe.GetString(OpePrm.ImpNot).Trim
                     Catch ex As Exception
                         modImpNot = ""
                     End Try
 
                     Try
-                        modCliPub = darOpe.GetString(42).Trim
+                        modCliPub = darOpe.GetString(OpePrm.CliPub).Trim
                     Catch ex As Exception
                         modCliPub = ""
                     End Try
 
                     Try
-                        modComent = darOpe.GetString(43).Trim
+                        modComent = darOpe.GetString(OpePrm.Coment).Trim
                     Catch ex As Exception
                         modComent = ""
                     End Try
 
                     Try
-                        modForFac = darOpe.GetString(44).Trim
+                        modForFac = darOpe.GetString(OpePrm.ForFac).Trim
                     Catch ex As Exception
                         modForFac = ""
                     End Try
 
                     Try
-                        modForPre = darOpe.GetString(45).Trim
+                        modForPre = darOpe.GetString(OpePrm.ForPre).Trim
                     Catch ex As Exception
                         modForPre = ""
                     End Try
 
                     Try
-                        modForNot = darOpe.GetString(46).Trim
+                        modForNot = darOpe.GetString(OpePrm.ForNot).Trim
                     Catch ex As Exception
                         modForNot = ""
                     End Try
 
                     Try
-                        ModAge = darOpe.GetString(47).Trim
+                        ModAge = darOpe.GetString(OpePrm.Age).Trim
                     Catch ex As Exception
                         ModAge = ""
                     End Try
 
                     Try
-                        modCarLin = darOpe.GetString(64).Trim
+                        modCarLin = darOpe.GetString(OpePrm.CarLin).Trim
                     Catch ex As Exception
                         modCarLin = ""
                     End Try
@@ -279,14 +279,14 @@ Partial Public Class frmFac_Facturar
                     ' This flag is set only after a row has been read. Any columns that fail to
                     ' read after this point still leave it True.
                     Try
-                        modLinFac = darOpe.GetString(65).Trim
+                        modLinFac = darOpe.GetString(OpePrm.LinFac).Trim
                     Catch ex As Exception
                         modLinFac = ""
                     End Try
 
                     Try
                         ' A missing or non-integer value falls back to 8.
-                        modintDigFac = darOpe.GetInt32(72)
+                        modintDigFac = darOpe.GetInt32(OpePrm.DigFac)
                     Catch ex As Exception
                         modintDigFac = 8
                     End Try
@@ -294,63 +294,63 @@ Partial Public Class frmFac_Facturar
 
                     '****************************************************************
                     Try
-                        mFeSer = darOpe.GetString(82).Trim
+                        mFeSer = darOpe.GetString(OpePrm.mFeSer).Trim
                     Catch ex As Exception
                         mFeSer = ""
                     End Try
                     Try
-                        mFeRutSel = darOpe.GetString(83).Trim
+                        mFeRutSel = darOpe.GetString(OpePrm.mFeRutSel).Trim
                     Catch ex As Exception
                         mFeRutSel = ""
                     End Try
                     Try
-                        mFeSelPsw = darOpe.GetString(84).Trim
+                        mFeSelPsw = darOpe.GetString(OpePrm.mFeSelPsw).Trim
                     Catch ex As Exception
                         mFeSelPsw = ""
                     End Try
                     Try
-                        mFeRutCer = darOpe.GetString(85).Trim
+                        mFeRutCer = darOpe.GetString(OpePrm.mFeRutCer).Trim
                     Catch ex As Exception
                         mFeRutCer = ""
                     End Try
                     Try
-                        mFeNumCer = darOpe.GetString(86).Trim
+                        mFeNumCer = darOpe.GetString(OpePrm.mFeNumCer).Trim
                     Catch ex As Exception
                         mFeNumCer = ""
                     End Try
                     Try
-                        mFeCadCer = darOpe.GetString(87).Trim
+                        mFeCadCer = darOpe.GetString(OpePrm.mFeCadCer).Trim
                     Catch ex As Exception
                         mFeCadCer = ""
                     End Try
                     Try
-                        mFeNumApr = darOpe.GetString(88).Trim
+                        mFeNumApr = darOpe.GetString(OpePrm.mFeNumApr).Trim
                     Catch ex As Exception
                         mFeNumApr = ""
                     End Try
                     Try
-                        mFeAnoApr = darOpe.GetString(89).Trim
+                        mFeAnoApr = darOpe.GetString(OpePrm.mFeAnoApr).Trim
                     Catch ex As Exception
                         mFeAnoApr = ""
                     End Try
 
                     Try
-                        modNum = darOpe.GetString(90).Trim
+                        modNum = darOpe.GetString(OpePrm.Num).Trim
                     Catch ex As Exception
                         modNum = ""
                     End Try
                     Try
-                        modCodPos = darOpe.GetString(91).Trim
+                        modCodPos = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCodPos = ""
                     End Try
                     Try
-                        modMun = darOpe.GetString(92).Trim
+                        modMun = darOpe.GetString(OpePrm.mun).Trim
                     Catch ex As Exception
                         modMun = ""
                     End Try
                     Try
-                        strCveCiu = darOpe.GetString(93).Trim
+                        strCveCiu = darOpe.GetString(OpePrm.CveCiu).Trim
                         modCveCiu = strCveCiu
                     Catch ex As Exception
                         ' When column 93 cannot be read, the city read from column 11 is cleared
@@ -362,7 +362,7 @@ Partial Public Class frmFac_Facturar
                         modPai = ""
                     End Try
                     Try
-                        mSvrSmtp = darOpe.GetString(94).Trim
+                        mSvrSmtp = darOpe.GetString(OpePrm.mSvrSmtp).Trim
 
                     Catch ex As Exception
                         mSvrSmtp = "smtp.live.com"
@@ -370,7 +370,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mCveSmtp = darOpe.GetString(95).Trim
+                        mCveSmtp = darOpe.GetString(OpePrm.mCveSmtp).Trim
 
                     Catch ex As Exception
                         mCveSmtp = ""
@@ -378,7 +378,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mSegSmtp = darOpe.GetString(96).Trim
+                        mSegSmtp = darOpe.GetString(OpePrm.mSegSmtp).Trim
 
                     Catch ex As Exception
                         mSegSmtp = "0"
@@ -386,7 +386,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mPtoSmtp = darOpe.GetString(97).Trim
+                        mPtoSmtp = darOpe.GetString(OpePrm.mPtoSmtp).Trim
 
                     Catch ex As Exception
                         mPtoSmtp = "587"
@@ -395,7 +395,7 @@ Partial Public Class frmFac_Facturar
 
 
                     Try
-                        mDeEmi = darOpe.GetString(98).Trim
+                        mDeEmi = darOpe.GetString(OpePrm.mDeEmi).Trim
 
                     Catch ex As Exception
                         mDeEmi = ""
@@ -403,7 +403,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mPswEmi = darOpe.GetString(99).Trim
+                        mPswEmi = darOpe.GetString(OpePrm.mPswEmi).Trim
 
                     Catch ex As Exception
                         mPswEmi = ""
@@ -411,7 +411,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mAsuEmi = darOpe.GetString(100).Trim
+                        mAsuEmi = darOpe.GetString(OpePrm.mAsuEmi).Trim
 
                     Catch ex As Exception
                         mAsuEmi = ""
@@ -419,7 +419,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mMsgEmi = darOpe.GetString(101).Trim
+                        mMsgEmi = darOpe.GetString(OpePrm.mMsgEmi).Trim
 
                     Catch ex As Exception
                         mMsgEmi = ""
@@ -427,7 +427,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mCopia = darOpe.GetString(102).Trim
+                        mCopia = darOpe.GetString(OpePrm.mCopia).Trim
 
                     Catch ex As Exception
                         mCopia = ""
@@ -437,7 +437,7 @@ Partial Public Class frmFac_Facturar
 
                     ' Columns 103 to 106 fall back to 16, 11, 0 and 0 in that order.
                     Try
-                        mIva0 = darOpe.GetDecimal(103)
+                        mIva0 = darOpe.GetDecimal(OpePrm.mIva0)
 
                     Catch ex As Exception
                         mIva0 = 16
@@ -445,7 +445,7 @@ Partial Public Class frmFac_Facturar
                     End Try
 
                     Try
-                        mIva1 = darOpe.GetDecimal(104)
+                        mIva1 = darOpe.GetDecimal(OpePrm.mIva1)
 
                     Catch ex As Exception
                         mIva1 = 11
@@ -454,7 +454,7 @@ Partial Public Class frmFac_Facturar
 
                     Try
 
-                        mIva2 = darOpe.GetDecimal(105)
+                        mIva2 = darOpe.GetDecimal(OpePrm.mIva2)
 
                     Catch ex As Exception
                         mIva2 = 0
@@ -463,7 +463,7 @@ Partial Public Class frmFac_Facturar
 
                     Try
 
-                        mIva3 = darOpe.GetDecimal(106)
+                        mIva3 = darOpe.GetDecimal(OpePrm.mIva3)
 
                     Catch ex As Exception
                         mIva3 = 0
@@ -473,7 +473,7 @@ Partial Public Class frmFac_Facturar
                     Try
                         ' Also used as the list index for cmbRegFis below, so a missing value
                         ' selects the first item.
-                        intRegFisEmp = darOpe.GetInt32(116)
+                        intRegFisEmp = darOpe.GetInt32(OpePrm.mintRegFis)
                     Catch ex As Exception
                         intRegFisEmp = "0"
                     End Try
@@ -568,12 +568,12 @@ Partial Public Class frmFac_Facturar
                 ' before.
                 If darOpe.Read Then
                     Try
-                        modVecCom = darOpe.GetString(26)
+                        modVecCom = darOpe.GetString(OpePrm.VecCom)
                     Catch ex As Exception
                         modVecCom = StrDup(250, "0")
                     End Try
                     Try
-                        modVecFac = darOpe.GetString(32)
+                        modVecFac = darOpe.GetString(OpePrm.VecFac)
                     Catch ex As Exception
                         modVecFac = StrDup(250, "0")
                     End Try

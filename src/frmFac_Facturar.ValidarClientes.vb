@@ -360,42 +360,42 @@ Partial Public Class frmFac_Facturar
                     Try
                         ' Columns are read by position from SELECT *, so these ordinals depend on
                         ' the OpePrm column order.
-                        modDom = darOpe.GetString(9).Trim
+                        modDom = darOpe.GetString(OpePrm.Dom).Trim
                     Catch ex As Exception
                         modDom = ""
                     End Try
                     Try
-                        modCol = darOpe.GetString(10).Trim
+                        modCol = darOpe.GetString(OpePrm.Col).Trim
                     Catch ex As Exception
                         modCol = ""
                     End Try
                     Try
-                        modCiu = darOpe.GetString(11).Trim
+                        modCiu = darOpe.GetString(OpePrm.Ciu).Trim
                     Catch ex As Exception
                         modCiu = ""
                     End Try
                     Try
-                        modRfc = darOpe.GetString(12).Trim
+                        modRfc = darOpe.GetString(OpePrm.Rfc).Trim
                     Catch ex As Exception
                         modRfc = ""
                     End Try
                     Try
-                        modNum = darOpe.GetString(90).Trim
+                        modNum = darOpe.GetString(OpePrm.Num).Trim
                     Catch ex As Exception
                         modNum = ""
                     End Try
                     Try
-                        modCp = darOpe.GetString(91).Trim
+                        modCp = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCp = ""
                     End Try
                     Try
-                        modCodPos = darOpe.GetString(91).Trim
+                        modCodPos = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCodPos = ""
                     End Try
                     Try
-                        modMun = darOpe.GetString(92).Trim
+                        modMun = darOpe.GetString(OpePrm.mun).Trim
                     Catch ex As Exception
                         modMun = ""
                     End Try

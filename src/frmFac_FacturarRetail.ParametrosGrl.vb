@@ -23,7 +23,7 @@ Partial Public Class frmFac_FacturarRetail
                     ' reordering columns in OpePrm shifts every ordinal in this block. A NULL or
                     ' wrongly typed column throws on GetString/GetDecimal/GetInt32, and each field
                     ' falls back to the default in its own catch.
-                    modMesOpe = darOpe.GetString(7).Trim()
+                    modMesOpe = darOpe.GetString(OpePrm.Mes).Trim()
                     ' A month value longer than two characters gives StrDup a negative count,
                     ' which throws, so the catch below stores "01". Example: "3" becomes "03" and
                     ' "12" stays "12".
@@ -33,25 +33,25 @@ Partial Public Class frmFac_FacturarRetail
                 End Try
                 'OpePrm_Dom - DomicilioFis
                 Try
-                    modDom = darOpe.GetString(9).Trim()
+                    modDom = darOpe.GetString(OpePrm.Dom).Trim()
                 Catch Exc As Exception
                     modDom = ""
                 End Try
                 'OpePrm_Col - Colonia
                 Try
-                    modCol = darOpe.GetString(10).Trim()
+                    modCol = darOpe.GetString(OpePrm.Col).Trim()
                 Catch Exc As Exception
                     modCol = ""
                 End Try
                 'OpePrm_Ciu - Ciudad
                 Try
-                    modCiu = darOpe.GetString(11).Trim()
+                    modCiu = darOpe.GetString(OpePrm.Ciu).Trim()
                 Catch Exc As Exception
                     modCiu = ""
                 End Try
                 'OpePrm_Rfc - RFC
                 Try
-                    modRfc = darOpe.GetString(12).Trim()
+                    modRfc = darOpe.GetString(OpePrm.Rfc).Trim()
                 Catch Exc As Exception
                     modRfc = ""
                 End Try
@@ -59,166 +59,166 @@ Partial Public Class frmFac_FacturarRetail
                 Try
                     ' Column 91 is read again into modCodPos below, so changing this ordinal
                     ' affects both values.
-                    modCp = darOpe.GetString(91).Trim()
+                    modCp = darOpe.GetString(OpePrm.Cod_Pos).Trim()
                 Catch Exc As Exception
                     modCp = ""
                 End Try
                 Try
-                    modTca = darOpe.GetDecimal(13)
+                    modTca = darOpe.GetDecimal(OpePrm.Tca)
                 Catch Exc As Exception
                     modTca = 1
                 End Try
                 Try
-                    modMensaje = darOpe.GetString(14).Trim()
+                    modMensaje = darOpe.GetString(OpePrm.Mensaje).Trim()
                 Catch Exc As Exception
                     modMensaje = ""
                 End Try
                 Try
-                    modInteres = darOpe.GetDecimal(15)
+                    modInteres = darOpe.GetDecimal(OpePrm.Interes)
                 Catch Exc As Exception
                     modInteres = 0
                 End Try
                 Try
-                    modRevAut = darOpe.GetString(16).Trim()
+                    modRevAut = darOpe.GetString(OpePrm.Rev_Aut).Trim()
                 Catch Exc As Exception
                     modRevAut = ""
                 End Try
                 Try
-                    modAlmCom = darOpe.GetString(18)
+                    modAlmCom = darOpe.GetString(OpePrm.Alm_Com)
                 Catch Exc As Exception
                     modAlmCom = "001"
                 End Try
                 Try
-                    modAlmVta = darOpe.GetString(19)
+                    modAlmVta = darOpe.GetString(OpePrm.Alm_Vta)
                 Catch Exc As Exception
                     modAlmVta = "001"
                 End Try
                 Try
-                    modAdu = darOpe.GetString(20)
+                    modAdu = darOpe.GetString(OpePrm.Aduana)
                 Catch Exc As Exception
                     modAdu = ""
                 End Try
                 Try
-                    modCtaIva = darOpe.GetString(21)
+                    modCtaIva = darOpe.GetString(OpePrm.CtaIva)
                 Catch Exc As Exception
                     modCtaIva = ""
                 End Try
                 Try
-                    modNomCtaIva = darOpe.GetString(22)
+                    modNomCtaIva = darOpe.GetString(OpePrm.NomCtaIva)
                 Catch Exc As Exception
                     modNomCtaIva = ""
                 End Try
                 Try
-                    modTipo = darOpe.GetString(23)
+                    modTipo = darOpe.GetString(OpePrm.Tipo)
                 Catch Exc As Exception
                     modTipo = ""
                 End Try
                 Try
-                    modCtaComPrv = darOpe.GetString(24)
+                    modCtaComPrv = darOpe.GetString(OpePrm.CtaComPrv)
                 Catch Exc As Exception
                     modCtaComPrv = ""
                 End Try
                 Try
-                    modNomComPrv = darOpe.GetString(25)
+                    modNomComPrv = darOpe.GetString(OpePrm.NomComPrv)
                 Catch Exc As Exception
                     modNomComPrv = ""
                 End Try
                 Try
-                    modVecCom = darOpe.GetString(26)
+                    modVecCom = darOpe.GetString(OpePrm.VecCom)
                 Catch Exc As Exception
                     ' The default is 250 "0" flags. Registra_Upc tests position 16 of modVecFac,
                     ' so an all-zero vector means zero prices are rejected.
                     modVecCom = StrDup(250, "0")
                 End Try
                 Try
-                    modCtaIvaF = darOpe.GetString(27)
+                    modCtaIvaF = darOpe.GetString(OpePrm.CtaIvaF)
                 Catch Exc As Exception
                     modCtaIvaF = ""
                 End Try
                 Try
-                    modNomCtaIvaF = darOpe.GetString(28)
+                    modNomCtaIvaF = darOpe.GetString(OpePrm.NomCtaIvaF)
                 Catch Exc As Exception
                     modNomCtaIvaF = ""
                 End Try
                 Try
-                    modTipoF = darOpe.GetString(29)
+                    modTipoF = darOpe.GetString(OpePrm.TipoF)
                 Catch Exc As Exception
                     modTipoF = ""
                 End Try
                 Try
-                    modCtaComCliF = darOpe.GetString(30)
+                    modCtaComCliF = darOpe.GetString(OpePrm.CtaComCliF)
                 Catch Exc As Exception
                     modCtaComCliF = ""
                 End Try
                 Try
-                    modNomComCliF = darOpe.GetString(31)
+                    modNomComCliF = darOpe.GetString(OpePrm.NomComCliF)
                 Catch Exc As Exception
                     modNomComCliF = ""
                 End Try
                 Try
-                    modVecFac = darOpe.GetString(32)
+                    modVecFac = darOpe.GetString(OpePrm.VecFac)
                 Catch Exc As Exception
                     modVecFac = StrDup(250, "0")
                 End Try
                 Try
-                    modCtaVta = darOpe.GetString(33)
+                    modCtaVta = darOpe.GetString(OpePrm.CtaVta)
                 Catch Exc As Exception
                     modCtaVta = ""
                 End Try
                 Try
-                    modCtaVtaNom = darOpe.GetString(34)
+                    modCtaVtaNom = darOpe.GetString(OpePrm.CtaVtaNom)
                 Catch Exc As Exception
                     modCtaVtaNom = ""
                 End Try
                 '1.1.9.7
                 Try
-                    mLugExp = darOpe.GetString(39).Trim()
+                    mLugExp = darOpe.GetString(OpePrm.LugExp).Trim()
                 Catch Exc As Exception
                     mLugExp = ""
                 End Try
                 Try
-                    modMensaje2 = darOpe.GetString(40).Trim()
+                    modMensaje2 = darOpe.GetString(OpePrm.Mensaje2).Trim()
                 Catch Exc As Exception
                     modMensaje2 = ""
                 End Try
                 Try
-                    modImpNot = darOpe.GetString(41).Trim()
+                    modImpNot = darOpe.GetString(OpePrm.ImpNot).Trim()
                 Catch Exc As Exception
                     modImpNot = ""
                 End Try
                 Try
-                    modCliPub = darOpe.GetString(42).Trim()
+                    modCliPub = darOpe.GetString(OpePrm.CliPub).Trim()
                 Catch Exc As Exception
                     modCliPub = ""
                 End Try
                 Try
-                    modComent = darOpe.GetString(43).Trim()
+                    modComent = darOpe.GetString(OpePrm.Coment).Trim()
                 Catch Exc As Exception
                     modComent = ""
                 End Try
                 Try
-                    modForFac = darOpe.GetString(44).Trim()
+                    modForFac = darOpe.GetString(OpePrm.ForFac).Trim()
                 Catch Exc As Exception
                     modForFac = ""
                 End Try
                 Try
-                    modForPre = darOpe.GetString(45).Trim()
+                    modForPre = darOpe.GetString(OpePrm.ForPre).Trim()
                 Catch Exc As Exception
                     modForPre = ""
                 End Try
                 Try
-                    modForNot = darOpe.GetString(46).Trim()
+                    modForNot = darOpe.GetString(OpePrm.ForNot).Trim()
                 Catch Exc As Exception
                     modForNot = ""
                 End Try
                 Try
-                    ModAge = darOpe.GetString(47).Trim()
+                    ModAge = darOpe.GetString(OpePrm.Age).Trim()
                 Catch Exc As Exception
                     ModAge = ""
                 End Try
                 'OpePrm_CarLin
                 Try
-                    modCarLin = darOpe.GetString(64).Trim()
+                    modCarLin = darOpe.GetString(OpePrm.CarLin).Trim()
                 Catch Exc As Exception
                     modCarLin = ""
                 End Try
@@ -227,69 +227,69 @@ Partial Public Class frmFac_FacturarRetail
                 bolExisteRegistro = True
                 'OpePrm_LinFac
                 Try
-                    modLinFac = darOpe.GetString(65).Trim()
+                    modLinFac = darOpe.GetString(OpePrm.LinFac).Trim()
                 Catch Exc As Exception
                     modLinFac = ""
                 End Try
                 'OpePrm_DigCant
                 Try
-                    modintDigFac = darOpe.GetInt32(72)
+                    modintDigFac = darOpe.GetInt32(OpePrm.DigFac)
                 Catch Exc As Exception
                     modintDigFac = 8
                 End Try
                 '1.1.9.10
                 Try
-                    mFeSer = darOpe.GetString(82).Trim()
+                    mFeSer = darOpe.GetString(OpePrm.mFeSer).Trim()
                 Catch Exc As Exception
                     mFeSer = ""
                 End Try
                 Try
-                    mFeRutSel = darOpe.GetString(83).Trim()
+                    mFeRutSel = darOpe.GetString(OpePrm.mFeRutSel).Trim()
                 Catch Exc As Exception
                     mFeRutSel = ""
                 End Try
                 Try
-                    mFeSelPsw = darOpe.GetString(84).Trim()
+                    mFeSelPsw = darOpe.GetString(OpePrm.mFeSelPsw).Trim()
                 Catch Exc As Exception
                     mFeSelPsw = ""
                 End Try
                 Try
-                    mFeRutCer = darOpe.GetString(85).Trim()
+                    mFeRutCer = darOpe.GetString(OpePrm.mFeRutCer).Trim()
                 Catch Exc As Exception
                     mFeRutCer = ""
                 End Try
                 Try
-                    mFeNumCer = darOpe.GetString(86).Trim()
+                    mFeNumCer = darOpe.GetString(OpePrm.mFeNumCer).Trim()
                 Catch Exc As Exception
                     mFeNumCer = ""
                 End Try
                 Try
-                    mFeCadCer = darOpe.GetString(87).Trim()
+                    mFeCadCer = darOpe.GetString(OpePrm.mFeCadCer).Trim()
                 Catch Exc As Exception
                     mFeCadCer = ""
                 End Try
                 Try
-                    mFeNumApr = darOpe.GetString(88).Trim()
+                    mFeNumApr = darOpe.GetString(OpePrm.mFeNumApr).Trim()
                 Catch Exc As Exception
                     mFeNumApr = ""
                 End Try
                 Try
-                    mFeAnoApr = darOpe.GetString(89).Trim()
+                    mFeAnoApr = darOpe.GetString(OpePrm.mFeAnoApr).Trim()
                 Catch Exc As Exception
                     mFeAnoApr = ""
                 End Try
                 Try
-                    modNum = darOpe.GetString(90).Trim()
+                    modNum = darOpe.GetString(OpePrm.Num).Trim()
                 Catch Exc As Exception
                     modNum = ""
                 End Try
                 Try
-                    modCodPos = darOpe.GetString(91).Trim()
+                    modCodPos = darOpe.GetString(OpePrm.Cod_Pos).Trim()
                 Catch Exc As Exception
                     modCodPos = ""
                 End Try
                 Try
-                    modMun = darOpe.GetString(92).Trim()
+                    modMun = darOpe.GetString(OpePrm.mun).Trim()
                 Catch Exc As Exception
                     modMun = ""
                 End Try
@@ -297,7 +297,7 @@ Partial Public Class frmFac_FacturarRetail
                 ' even though it was already loaded from column 11 above. modEdo and modPai are
                 ' cleared too.
                 Try
-                    strCveCiu = darOpe.GetString(93).Trim()
+                    strCveCiu = darOpe.GetString(OpePrm.CveCiu).Trim()
                     modCveCiu = strCveCiu
                     strCiu = modCveCiu
                     Leer_Ciudad()
@@ -308,47 +308,47 @@ Partial Public Class frmFac_FacturarRetail
                     modPai = ""
                 End Try
                 Try
-                    mSvrSmtp = darOpe.GetString(94).Trim()
+                    mSvrSmtp = darOpe.GetString(OpePrm.mSvrSmtp).Trim()
                 Catch Exc As Exception
                     mSvrSmtp = "smtp.live.com"
                 End Try
                 Try
-                    mCveSmtp = darOpe.GetString(95).Trim()
+                    mCveSmtp = darOpe.GetString(OpePrm.mCveSmtp).Trim()
                 Catch Exc As Exception
                     mCveSmtp = ""
                 End Try
                 Try
-                    mSegSmtp = darOpe.GetString(96).Trim()
+                    mSegSmtp = darOpe.GetString(OpePrm.mSegSmtp).Trim()
                 Catch Exc As Exception
                     mSegSmtp = "0"
                 End Try
                 Try
-                    mPtoSmtp = darOpe.GetString(97).Trim()
+                    mPtoSmtp = darOpe.GetString(OpePrm.mPtoSmtp).Trim()
                 Catch Exc As Exception
                     mPtoSmtp = "587"
                 End Try
                 Try
-                    mDeEmi = darOpe.GetString(98).Trim()
+                    mDeEmi = darOpe.GetString(OpePrm.mDeEmi).Trim()
                 Catch Exc As Exception
                     mDeEmi = ""
                 End Try
                 Try
-                    mPswEmi = darOpe.GetString(99).Trim()
+                    mPswEmi = darOpe.GetString(OpePrm.mPswEmi).Trim()
                 Catch Exc As Exception
                     mPswEmi = ""
                 End Try
                 Try
-                    mAsuEmi = darOpe.GetString(100).Trim()
+                    mAsuEmi = darOpe.GetString(OpePrm.mAsuEmi).Trim()
                 Catch Exc As Exception
                     mAsuEmi = ""
                 End Try
                 Try
-                    mMsgEmi = darOpe.GetString(101).Trim()
+                    mMsgEmi = darOpe.GetString(OpePrm.mMsgEmi).Trim()
                 Catch Exc As Exception
                     mMsgEmi = ""
                 End Try
                 Try
-                    mCopia = darOpe.GetString(102).Trim()
+                    mCopia = darOpe.GetString(OpePrm.mCopia).Trim()
                 Catch Exc As Exception
                     mCopia = ""
                 End Try
@@ -356,22 +356,22 @@ Partial Public Class frmFac_FacturarRetail
                 Try
                     ' These four rates are used only when their columns are NULL or not decimal. A
                     ' stored 0 is kept as 0.
-                    mIva0 = darOpe.GetDecimal(103)
+                    mIva0 = darOpe.GetDecimal(OpePrm.mIva0)
                 Catch Exc As Exception
                     mIva0 = 16
                 End Try
                 Try
-                    mIva1 = darOpe.GetDecimal(104)
+                    mIva1 = darOpe.GetDecimal(OpePrm.mIva1)
                 Catch Exc As Exception
                     mIva1 = 11
                 End Try
                 Try
-                    mIva2 = darOpe.GetDecimal(105)
+                    mIva2 = darOpe.GetDecimal(OpePrm.mIva2)
                 Catch Exc As Exception
                     mIva2 = 0
                 End Try
                 Try
-                    mIva3 = darOpe.GetDecimal(106)
+                    mIva3 = darOpe.GetDecimal(OpePrm.mIva3)
                 Catch Exc As Exception
                     mIva3 = 0
                 End Try
@@ -402,12 +402,12 @@ Partial Public Class frmFac_FacturarRetail
             darOpe = cmdOpe.ExecuteReader()
             If darOpe.HasRows AndAlso darOpe.Read() Then
                 Try
-                    modVecCom = darOpe.GetString(26)
+                    modVecCom = darOpe.GetString(OpePrm.VecCom)
                 Catch Exc As Exception
                     modVecCom = StrDup(250, "0")
                 End Try
                 Try
-                    modVecFac = darOpe.GetString(32)
+                    modVecFac = darOpe.GetString(OpePrm.VecFac)
                 Catch Exc As Exception
                     modVecFac = StrDup(250, "0")
                 End Try

@@ -34,7 +34,7 @@ Partial Public Class frmFac_ManCancFac
                     ' Try, so one bad column only falls back to its default and the remaining
                     ' columns are still read.
                     Try
-                        modMesOpe = darOpe.GetString(7).Trim 'Mes para Cancelar
+                        modMesOpe = darOpe.GetString(OpePrm.Mes).Trim 'Mes para Cancelar
                         ' Left-pads the month to two digits, so "3" becomes "03". For a value
                         ' longer than two characters, StrDup gets a negative count and throws, and
                         ' the month falls back to "01".
@@ -45,28 +45,28 @@ Partial Public Class frmFac_ManCancFac
                     End Try
 
                     Try
-                        modDom = darOpe.GetString(9).Trim 'Domicilio Fiscal
+                        modDom = darOpe.GetString(OpePrm.Dom).Trim 'Domicilio Fiscal
                     Catch ex As Exception
                         'Domicilio Fiscal
                         modDom = ""
                     End Try
 
                     Try
-                        modCol = darOpe.GetString(10).Trim 'Col Fiscal
+                        modCol = darOpe.GetString(OpePrm.Col).Trim 'Col Fiscal
                     Catch ex As Exception
                         'Col Fiscal
                         modCol = ""
                     End Try
 
                     Try
-                        modCiu = darOpe.GetString(11).Trim 'Ciudad
+                        modCiu = darOpe.GetString(OpePrm.Ciu).Trim 'Ciudad
                     Catch ex As Exception
                         'Ciudad
                         modCiu = ""
                     End Try
 
                     Try
-                        modRfc = darOpe.GetString(12).Trim 'RFC Fiscal
+                        modRfc = darOpe.GetString(OpePrm.Rfc).Trim 'RFC Fiscal
                     Catch ex As Exception
                         'RFC Fiscal
                         modRfc = ""
@@ -75,7 +75,7 @@ Partial Public Class frmFac_ManCancFac
                     Try
                         ' Column 91 is read again into modCodPos below. Both variables always end
                         ' up with the same trimmed value or both with "".
-                        modCp = darOpe.GetString(91).Trim ' Cod Postal
+                        modCp = darOpe.GetString(OpePrm.Cod_Pos).Trim ' Cod Postal
                     Catch ex As Exception
                         ' Cod Postal
                         modCp = ""
@@ -83,28 +83,28 @@ Partial Public Class frmFac_ManCancFac
 
                     Try
                         ' A missing or non-decimal value falls back to 1.
-                        modTca = darOpe.GetDecimal(13) 'TcDef
+                        modTca = darOpe.GetDecimal(OpePrm.Tca) 'TcDef
                     Catch ex As Exception
                         'TcDef
                         modTca = 1D
                     End Try
 
                     Try
-                        modMensaje = darOpe.GetString(14).Trim 'mensaje facturar
+                        modMensaje = darOpe.GetString(OpePrm.Mensaje).Trim 'mensaje facturar
                     Catch ex As Exception
                         'mensaje facturar
                         modMensaje = ""
                     End Try
 
                     Try
-                        modInteres = darOpe.GetDecimal(15) 'intereses sobre saldos
+                        modInteres = darOpe.GetDecimal(OpePrm.Interes) 'intereses sobre saldos
                     Catch ex As Exception
                         'intereses sobre saldos
                         modInteres = 0
                     End Try
 
                     Try
-                        modRevAut = darOpe.GetString(16).Trim 'revision de autorizar entrada
+                        modRevAut = darOpe.GetString(OpePrm.Rev_Aut).Trim 'revision de autorizar entrada
                     Catch ex As Exception
                         'revision de autorizar entrada
                         modRevAut = ""
@@ -114,56 +114,56 @@ Partial Public Class frmFac_ManCancFac
                         ' Columns 18 to 34 are stored without Trim, so any padding from the
                         ' database stays in these values. Comparisons against them must allow for
                         ' that.
-                        modAlmCom = darOpe.GetString(18) 'almacen compras
+                        modAlmCom = darOpe.GetString(OpePrm.Alm_Com) 'almacen compras
                     Catch ex As Exception
                         'almacen compras
                         modAlmCom = "001"
                     End Try
 
                     Try
-                        modAlmVta = darOpe.GetString(19) 'almacen ventas
+                        modAlmVta = darOpe.GetString(OpePrm.Alm_Vta) 'almacen ventas
                     Catch ex As Exception
                         'almacen ventas
                         modAlmVta = "001"
                     End Try
 
                     Try
-                        modAdu = darOpe.GetString(20) 'leyenda para pedimentos de aduana
+                        modAdu = darOpe.GetString(OpePrm.Aduana) 'leyenda para pedimentos de aduana
                     Catch ex As Exception
                         'leyenda para pedimentos de aduana
                         modAdu = ""
                     End Try
 
                     Try
-                        modCtaIva = darOpe.GetString(21) 'cuenta contable para iva
+                        modCtaIva = darOpe.GetString(OpePrm.CtaIva) 'cuenta contable para iva
                     Catch ex As Exception
                         'cuenta contable para iva
                         modCtaIva = ""
                     End Try
 
                     Try
-                        modNomCtaIva = darOpe.GetString(22) 'nombre de cuenta contable para iva
+                        modNomCtaIva = darOpe.GetString(OpePrm.NomCtaIva) 'nombre de cuenta contable para iva
                     Catch ex As Exception
                         'nombre de cuenta contable para iva
                         modNomCtaIva = ""
                     End Try
 
                     Try
-                        modTipo = darOpe.GetString(23) 'tipo de poliza
+                        modTipo = darOpe.GetString(OpePrm.Tipo) 'tipo de poliza
                     Catch ex As Exception
                         'tipo de poliza
                         modTipo = ""
                     End Try
 
                     Try
-                        modCtaComPrv = darOpe.GetString(24) 'cuenta global de compras proveedor
+                        modCtaComPrv = darOpe.GetString(OpePrm.CtaComPrv) 'cuenta global de compras proveedor
                     Catch ex As Exception
                         'cuenta global de compras proveedor
                         modCtaComPrv = ""
                     End Try
 
                     Try
-                        modNomComPrv = darOpe.GetString(25) 'nombre de cuenta global de compras proveedor
+                        modNomComPrv = darOpe.GetString(OpePrm.NomComPrv) 'nombre de cuenta global de compras proveedor
                     Catch ex As Exception
                         'nombre de cuenta global de compras proveedor
                         modNomComPrv = ""
@@ -171,42 +171,42 @@ Partial Public Class frmFac_ManCancFac
 
                     Try
                         ' The fallback is 250 "0" characters, not an empty string.
-                        modVecCom = darOpe.GetString(26) 'vector de compras proveedor
+                        modVecCom = darOpe.GetString(OpePrm.VecCom) 'vector de compras proveedor
                     Catch ex As Exception
                         'vector de compras proveedor
                         modVecCom = StrDup(250, "0")
                     End Try
 
                     Try
-                        modCtaIvaF = darOpe.GetString(27) 'cuenta contable para iva facturas
+                        modCtaIvaF = darOpe.GetString(OpePrm.CtaIvaF) 'cuenta contable para iva facturas
                     Catch ex As Exception
                         'cuenta contable para iva facturas
                         modCtaIvaF = ""
                     End Try
 
                     Try
-                        modNomCtaIvaF = darOpe.GetString(28) 'nombre de cuenta contable para iva facturas
+                        modNomCtaIvaF = darOpe.GetString(OpePrm.NomCtaIvaF) 'nombre de cuenta contable para iva facturas
                     Catch ex As Exception
                         'nombre de cuenta contable para iva facturas
                         modNomCtaIvaF = ""
                     End Try
 
                     Try
-                        modTipoF = darOpe.GetString(29) 'tipo de poliza
+                        modTipoF = darOpe.GetString(OpePrm.TipoF) 'tipo de poliza
                     Catch ex As Exception
                         'tipo de poliza
                         modTipoF = ""
                     End Try
 
                     Try
-                        modCtaComCliF = darOpe.GetString(30) 'cuenta global de compras
+                        modCtaComCliF = darOpe.GetString(OpePrm.CtaComCliF) 'cuenta global de compras
                     Catch ex As Exception
                         'cuenta global de compras
                         modCtaComCliF = ""
                     End Try
 
                     Try
-                        modNomComCliF = darOpe.GetString(31) 'nombre de cuenta global de compras
+                        modNomComCliF = darOpe.GetString(OpePrm.NomComCliF) 'nombre de cuenta global de compras
                     Catch ex As Exception
                         'nombre de cuenta global de compras
                         modNomComCliF = ""
@@ -214,91 +214,91 @@ Partial Public Class frmFac_ManCancFac
 
                     Try
                         ' Same 250-character fallback as modVecCom.
-                        modVecFac = darOpe.GetString(32) 'vector de compras cliente
+                        modVecFac = darOpe.GetString(OpePrm.VecFac) 'vector de compras cliente
                     Catch ex As Exception
                         'vector de compras cliente
                         modVecFac = StrDup(250, "0")
                     End Try
 
                     Try
-                        modCtaVta = darOpe.GetString(33) 'cuenta contable para ventas contables
+                        modCtaVta = darOpe.GetString(OpePrm.CtaVta) 'cuenta contable para ventas contables
                     Catch ex As Exception
                         'cuenta contable para ventas contables
                         modCtaVta = ""
                     End Try
 
                     Try
-                        modCtaVtaNom = darOpe.GetString(34) 'nombre de cuenta contable para ventas contables
+                        modCtaVtaNom = darOpe.GetString(OpePrm.CtaVtaNom) 'nombre de cuenta contable para ventas contables
                     Catch ex As Exception
                         'nombre de cuenta contable para ventas contables
                         modCtaVtaNom = ""
                     End Try
 
                     Try
-                        mLugExp = darOpe.GetString(39).Trim 'lugar de expedicion
+                        mLugExp = darOpe.GetString(OpePrm.LugExp).Trim 'lugar de expedicion
                     Catch ex As Exception
                         'lugar de expedicion
                         mLugExp = ""
                     End Try
 
                     Try
-                        modMensaje2 = darOpe.GetString(40).Trim 'mensaje a facturas
+                        modMensaje2 = darOpe.GetString(OpePrm.Mensaje2).Trim 'mensaje a facturas
                     Catch ex As Exception
                         'mensaje a facturas
                         modMensaje2 = ""
                     End Try
 
                     Try
-                        modImpNot = darOpe.GetString(41).Trim 'Imprimir notas de credito separadas
+                        modImpNot = darOpe.GetString(OpePrm.ImpNot).Trim 'Imprimir notas de credito separadas
                     Catch ex As Exception
                         'Imprimir notas de credito separadas
                         modImpNot = ""
                     End Try
 
                     Try
-                        modCliPub = darOpe.GetString(42).Trim 'Leyenda de Clientes Publico General
+                        modCliPub = darOpe.GetString(OpePrm.CliPub).Trim 'Leyenda de Clientes Publico General
                     Catch ex As Exception
                         'Leyenda de Clientes Publico General
                         modCliPub = ""
                     End Try
 
                     Try
-                        modComent = darOpe.GetString(43).Trim 'Comentario para facturas adjunto electrónico
+                        modComent = darOpe.GetString(OpePrm.Coment).Trim 'Comentario para facturas adjunto electrónico
                     Catch ex As Exception
                         'Comentario para facturas adjunto electrónico
                         modComent = ""
                     End Try
 
                     Try
-                        modForFac = darOpe.GetString(44).Trim 'Formato de facturas adjunto electrónico
+                        modForFac = darOpe.GetString(OpePrm.ForFac).Trim 'Formato de facturas adjunto electrónico
                     Catch ex As Exception
                         'Formato de facturas adjunto electrónico
                         modForFac = ""
                     End Try
 
                     Try
-                        modForPre = darOpe.GetString(45).Trim 'Formato facturas preimpresas
+                        modForPre = darOpe.GetString(OpePrm.ForPre).Trim 'Formato facturas preimpresas
                     Catch ex As Exception
                         'Formato facturas preimpresas
                         modForPre = ""
                     End Try
 
                     Try
-                        modForNot = darOpe.GetString(46).Trim 'Formato Notas de Crédito
+                        modForNot = darOpe.GetString(OpePrm.ForNot).Trim 'Formato Notas de Crédito
                     Catch ex As Exception
                         'Formato Notas de Crédito
                         modForNot = ""
                     End Try
 
                     Try
-                        ModAge = darOpe.GetString(47).Trim 'Proveedor de Autorización
+                        ModAge = darOpe.GetString(OpePrm.Age).Trim 'Proveedor de Autorización
                     Catch ex As Exception
                         'Proveedor de Autorización
                         ModAge = ""
                     End Try
 
                     Try
-                        modCarLin = darOpe.GetString(64).Trim 'Carácter de corte de Línea
+                        modCarLin = darOpe.GetString(OpePrm.CarLin).Trim 'Carácter de corte de Línea
                     Catch ex As Exception
                         'Carácter de corte de Línea
                         modCarLin = ""
@@ -310,7 +310,7 @@ Partial Public Class frmFac_ManCancFac
                     bolExisteRegistro = True
 
                     Try
-                        modLinFac = darOpe.GetString(65).Trim 'Líneas máximas de facturas
+                        modLinFac = darOpe.GetString(OpePrm.LinFac).Trim 'Líneas máximas de facturas
                     Catch ex As Exception
                         'Líneas máximas de facturas
                         modLinFac = ""
@@ -318,70 +318,70 @@ Partial Public Class frmFac_ManCancFac
 
                     Try
                         ' Falls back to 8 when the column is NULL or not an integer.
-                        modintDigFac = darOpe.GetInt32(72) 'Cantidad de decimales máximos
+                        modintDigFac = darOpe.GetInt32(OpePrm.DigFac) 'Cantidad de decimales máximos
                     Catch ex As Exception
                         'Cantidad de decimales máximos
                         modintDigFac = 8
                     End Try
 
                     Try
-                        mFeSer = darOpe.GetString(82).Trim 'Usar Folio como serie
+                        mFeSer = darOpe.GetString(OpePrm.mFeSer).Trim 'Usar Folio como serie
                     Catch ex As Exception
                         'Usar Folio como serie
                         mFeSer = ""
                     End Try
 
                     Try
-                        mFeRutSel = darOpe.GetString(83).Trim 'Ruta de carpeta de archivos .cer y .key
+                        mFeRutSel = darOpe.GetString(OpePrm.mFeRutSel).Trim 'Ruta de carpeta de archivos .cer y .key
                     Catch ex As Exception
                         'Ruta de carpeta de archivos .cer y .key
                         mFeRutSel = ""
                     End Try
 
                     Try
-                        mFeSelPsw = darOpe.GetString(84).Trim 'Contraseña de certificado
+                        mFeSelPsw = darOpe.GetString(OpePrm.mFeSelPsw).Trim 'Contraseña de certificado
                     Catch ex As Exception
                         'Contraseña de certificado
                         mFeSelPsw = ""
                     End Try
 
                     Try
-                        mFeRutCer = darOpe.GetString(85).Trim 'Ruta de certificado (.CER)
+                        mFeRutCer = darOpe.GetString(OpePrm.mFeRutCer).Trim 'Ruta de certificado (.CER)
                     Catch ex As Exception
                         'Ruta de certificado (.CER)
                         mFeRutCer = ""
                     End Try
 
                     Try
-                        mFeNumCer = darOpe.GetString(86).Trim 'Número de certificado
+                        mFeNumCer = darOpe.GetString(OpePrm.mFeNumCer).Trim 'Número de certificado
                     Catch ex As Exception
                         'Número de certificado
                         mFeNumCer = ""
                     End Try
 
                     Try
-                        mFeCadCer = darOpe.GetString(87).Trim 'Cadena original del certificado
+                        mFeCadCer = darOpe.GetString(OpePrm.mFeCadCer).Trim 'Cadena original del certificado
                     Catch ex As Exception
                         'Cadena original del certificado
                         mFeCadCer = ""
                     End Try
 
                     Try
-                        mFeNumApr = darOpe.GetString(88).Trim 'Número de aprobación de folios
+                        mFeNumApr = darOpe.GetString(OpePrm.mFeNumApr).Trim 'Número de aprobación de folios
                     Catch ex As Exception
                         'Número de aprobación de folios
                         mFeNumApr = ""
                     End Try
 
                     Try
-                        mFeAnoApr = darOpe.GetString(89).Trim 'Ańo de aprobación de folios
+                        mFeAnoApr = darOpe.GetString(OpePrm.mFeAnoApr).Trim 'Ańo de aprobación de folios
                     Catch ex As Exception
                         'Ańo de aprobación de folios
                         mFeAnoApr = ""
                     End Try
 
                     Try
-                        modNum = darOpe.GetString(90).Trim 'Número 
+                        modNum = darOpe.GetString(OpePrm.Num).Trim 'Número 
                     Catch ex As Exception
                         'Número
                         modNum = ""
@@ -389,21 +389,21 @@ Partial Public Class frmFac_ManCancFac
 
 
                     Try
-                        modCodPos = darOpe.GetString(91).Trim 'Código Postal
+                        modCodPos = darOpe.GetString(OpePrm.Cod_Pos).Trim 'Código Postal
                     Catch ex As Exception
                         'Código Postal
                         modCodPos = ""
                     End Try
 
                     Try
-                        modMun = darOpe.GetString(92).Trim 'Municipio
+                        modMun = darOpe.GetString(OpePrm.mun).Trim 'Municipio
                     Catch ex As Exception
                         'Municipio
                         modMun = ""
                     End Try
 
                     Try
-                        strCveCiu = darOpe.GetString(93).Trim 'Clave de ciudad
+                        strCveCiu = darOpe.GetString(OpePrm.CveCiu).Trim 'Clave de ciudad
                         modCveCiu = strCveCiu
                         ' If Leer_Ciudad throws, the handler below clears the city, state and
                         ' country.
@@ -421,112 +421,112 @@ Partial Public Class frmFac_ManCancFac
                     End Try
 
                     Try
-                        mSvrSmtp = darOpe.GetString(94).Trim 'Servidor SMTP
+                        mSvrSmtp = darOpe.GetString(OpePrm.mSvrSmtp).Trim 'Servidor SMTP
                     Catch ex As Exception
                         'Servidor SMTP
                         mSvrSmtp = "smtp.live.com"
                     End Try
 
                     Try
-                        mCveSmtp = darOpe.GetString(95).Trim 'Clave SMTP
+                        mCveSmtp = darOpe.GetString(OpePrm.mCveSmtp).Trim 'Clave SMTP
                     Catch ex As Exception
                         'Clave SMTP
                         mCveSmtp = ""
                     End Try
 
                     Try
-                        mSegSmtp = darOpe.GetString(96).Trim 'settingSSL SMTP
+                        mSegSmtp = darOpe.GetString(OpePrm.mSegSmtp).Trim 'settingSSL SMTP
                     Catch ex As Exception
                         'settingSSL SMTP
                         mSegSmtp = "0"
                     End Try
 
                     Try
-                        mPtoSmtp = darOpe.GetString(97).Trim 'Puerto SMTP
+                        mPtoSmtp = darOpe.GetString(OpePrm.mPtoSmtp).Trim 'Puerto SMTP
                     Catch ex As Exception
                         'Puerto SMTP
                         mPtoSmtp = "587"
                     End Try
 
                     Try
-                        mDeEmi = darOpe.GetString(98).Trim 'Dirección de correo electrónico de emisor
+                        mDeEmi = darOpe.GetString(OpePrm.mDeEmi).Trim 'Dirección de correo electrónico de emisor
                     Catch ex As Exception
                         'Dirección de correo electrónico de emisor
                         mDeEmi = ""
                     End Try
 
                     Try
-                        mPswEmi = darOpe.GetString(99).Trim 'Contraseńa de usuario de correo electrónico de emisor
+                        mPswEmi = darOpe.GetString(OpePrm.mPswEmi).Trim 'Contraseńa de usuario de correo electrónico de emisor
                     Catch ex As Exception
                         'Contraseńa de usuario de correo electrónico de emisor
                         mPswEmi = ""
                     End Try
 
                     Try
-                        mAsuEmi = darOpe.GetString(100).Trim 'Asunto de correo electrónico de emisor
+                        mAsuEmi = darOpe.GetString(OpePrm.mAsuEmi).Trim 'Asunto de correo electrónico de emisor
                     Catch ex As Exception
                         'Asunto de correo electrónico de emisor
                         mAsuEmi = ""
                     End Try
 
                     Try
-                        mMsgEmi = darOpe.GetString(101).Trim 'Mensaje para correo electrónico de emisor
+                        mMsgEmi = darOpe.GetString(OpePrm.mMsgEmi).Trim 'Mensaje para correo electrónico de emisor
                     Catch ex As Exception
                         'Mensaje para correo electrónico de emisor
                         mMsgEmi = ""
                     End Try
 
                     Try
-                        mCopia = darOpe.GetString(102).Trim 'Copia a facturas electrónicas
+                        mCopia = darOpe.GetString(OpePrm.mCopia).Trim 'Copia a facturas electrónicas
                     Catch ex As Exception
                         'Copia a facturas electrónicas
                         mCopia = ""
                     End Try
 
                     Try
-                        mIva0 = darOpe.GetDecimal(103) ' IVA predeterminado
+                        mIva0 = darOpe.GetDecimal(OpePrm.mIva0) ' IVA predeterminado
                     Catch ex As Exception
                         'IVA predeterminado
                         mIva0 = 16
                     End Try
 
                     Try
-                        mIva1 = darOpe.GetDecimal(104) ' IVA SUPERREDUCIDO
+                        mIva1 = darOpe.GetDecimal(OpePrm.mIva1) ' IVA SUPERREDUCIDO
                     Catch ex As Exception
                         'IVA SUPERREDUCIDO
                         mIva1 = 11
                     End Try
 
                     Try
-                        mIva2 = darOpe.GetDecimal(105) ' IVA REDUCIDO
+                        mIva2 = darOpe.GetDecimal(OpePrm.mIva2) ' IVA REDUCIDO
                     Catch ex As Exception
                         'IVA REDUCIDO
                         mIva2 = 0
                     End Try
 
                     Try
-                        mIva3 = darOpe.GetDecimal(106) ' EXENTO
+                        mIva3 = darOpe.GetDecimal(OpePrm.mIva3) ' EXENTO
                     Catch ex As Exception
                         'EXENTO
                         mIva3 = 0
                     End Try
 
                     Try
-                        mNumPac = darOpe.GetInt32(107) 'Número de Proveedor Autorizado designado
+                        mNumPac = darOpe.GetInt32(OpePrm.mNumPac) 'Número de Proveedor Autorizado designado
                     Catch ex As Exception
                         'Número de Proveedor Autorizado designado
                         mNumPac = 0
                     End Try
 
                     Try
-                        mUsuPac = darOpe.GetString(108).Trim 'Usuario de servidor PAC
+                        mUsuPac = darOpe.GetString(OpePrm.mUsuPac).Trim 'Usuario de servidor PAC
                     Catch ex As Exception
                         'Usuario de servidor PAC
                         mUsuPac = ""
                     End Try
 
                     Try
-                        mPswPac = darOpe.GetString(109).Trim 'Clave de servidor PAC
+                        mPswPac = darOpe.GetString(OpePrm.mPswPac).Trim 'Clave de servidor PAC
                     Catch ex As Exception
                         'Clave de servidor PAC
                         mPswPac = ""
@@ -534,25 +534,25 @@ Partial Public Class frmFac_ManCancFac
 
 
                     Try
-                        mDomExe = darOpe.GetString(110).Trim 'Domicilio fiscal
+                        mDomExe = darOpe.GetString(OpePrm.mDomExe).Trim 'Domicilio fiscal
                     Catch ex As Exception
                         'Domicilio fiscal
                         mDomExe = ""
                     End Try
                     Try
-                        mNumExe = darOpe.GetString(111).Trim 'Número de domicilio
+                        mNumExe = darOpe.GetString(OpePrm.mNumExe).Trim 'Número de domicilio
                     Catch ex As Exception
                         'Número de domicilio
                         mNumExe = ""
                     End Try
                     Try
-                        mColExe = darOpe.GetString(112).Trim 'Colonia
+                        mColExe = darOpe.GetString(OpePrm.mColExe).Trim 'Colonia
                     Catch ex As Exception
                         'Colonia
                         mColExe = ""
                     End Try
                     Try
-                        mExpEn = darOpe.GetString(113).Trim 'Clave de ciudad
+                        mExpEn = darOpe.GetString(OpePrm.mExpEn).Trim 'Clave de ciudad
                     Catch ex As Exception
                         'CIUDAD
                         mExpEn = ""
@@ -590,20 +590,20 @@ Partial Public Class frmFac_ManCancFac
                     modPai = strPaiA
 
                     Try
-                        mCpExe = darOpe.GetString(114).Trim 'Código postal del domicilio fiscal
+                        mCpExe = darOpe.GetString(OpePrm.mCpExe).Trim 'Código postal del domicilio fiscal
                     Catch ex As Exception
                         'Código postal del domicilio fiscal
                         mCpExe = ""
                     End Try
 
                     Try
-                        mMunExe = darOpe.GetString(115).Trim 'Municipio del domicilio fiscal
+                        mMunExe = darOpe.GetString(OpePrm.mMunExe).Trim 'Municipio del domicilio fiscal
                     Catch ex As Exception
                         'Municipio del domicilio fiscal
                         mMunExe = ""
                     End Try
                     Try
-                        mintRegFis = darOpe.GetInt32(116) 'Régimen Fiscal
+                        mintRegFis = darOpe.GetInt32(OpePrm.mintRegFis) 'Régimen Fiscal
                     Catch ex As Exception
                         'Régimen Fiscal
                         mintRegFis = 0
@@ -616,7 +616,7 @@ Partial Public Class frmFac_ManCancFac
                     cmbRegFis.SelectedIndex = mintRegFis
                     mRegFis = CStr(cmbRegFis.SelectedItem)
                     Try
-                        mintForPag = darOpe.GetInt32(117) 'Forma de pago
+                        mintForPag = darOpe.GetInt32(OpePrm.mintForPag) 'Forma de pago
                     Catch ex As Exception
                         'Forma de pago
                         mintForPag = 0
@@ -626,7 +626,7 @@ Partial Public Class frmFac_ManCancFac
                     cmbForPag.SelectedIndex = mintForPag
                     mForPag = CStr(cmbForPag.SelectedItem)
                     Try
-                        mintMetPag = darOpe.GetInt32(118) 'Metodo de pago
+                        mintMetPag = darOpe.GetInt32(OpePrm.mintMetPag) 'Metodo de pago
                     Catch ex As Exception
                         'Metodo de pago
                         mintMetPag = 0

@@ -215,7 +215,7 @@ Public Class frmFac_ManCtaIva
                     ' order. Each read has its own Try: a NULL column makes GetString throw, and
                     ' that value then falls back to "" without losing the others.
                     Try
-                        strCtaIvaTra = darOpe.GetString(27).Trim
+                        strCtaIvaTra = darOpe.GetString(OpePrm.CtaIvaF).Trim
                     Catch ex As Exception
                         strCtaIvaTra = ""
                     End Try
@@ -224,35 +224,35 @@ Public Class frmFac_ManCtaIva
                     ' copies, not the labels.
                     modCtaIvaF = strCtaIvaTra
                     Try
-                        strDesIvaTra = darOpe.GetString(28).Trim
+                        strDesIvaTra = darOpe.GetString(OpePrm.NomCtaIvaF).Trim
                     Catch ex As Exception
                         strDesIvaTra = ""
                     End Try
                     Me.lblDesIvaTra.Text = strDesIvaTra
                     modNomCtaIvaF = strDesIvaTra
                     Try
-                        strCtaComDlsCli = darOpe.GetString(30).Trim
+                        strCtaComDlsCli = darOpe.GetString(OpePrm.CtaComCliF).Trim
                     Catch ex As Exception
                         strCtaComDlsCli = ""
                     End Try
                     Me.lblCtaComDlsCli.Text = strCtaComDlsCli
                     modCtaComCliF = strCtaComDlsCli
                     Try
-                        strDesComDlsCli = darOpe.GetString(31).Trim
+                        strDesComDlsCli = darOpe.GetString(OpePrm.NomComCliF).Trim
                     Catch ex As Exception
                         strDesComDlsCli = ""
                     End Try
                     Me.lblDesComDlsCli.Text = strDesComDlsCli
                     modNomComCliF = strDesComDlsCli
                     Try
-                        strCtaIng = darOpe.GetString(33).Trim
+                        strCtaIng = darOpe.GetString(OpePrm.CtaVta).Trim
                     Catch ex As Exception
                         strCtaIng = ""
                     End Try
                     Me.lblCtaIng.Text = strCtaIng
                     modCtaVta = strCtaIng
                     Try
-                        strDesIng = darOpe.GetString(34).Trim
+                        strDesIng = darOpe.GetString(OpePrm.CtaVtaNom).Trim
                     Catch ex As Exception
                         strDesIng = ""
                     End Try

@@ -30,27 +30,27 @@ Partial Public Class frmFac_ManDatGrl
                             ' Each field has its own Try because GetString throws on a NULL or
                             ' non-text column. One bad column then empties only that field and
                             ' does not stop the rest from loading.
-                            strDom = darPrm.GetString(9).Trim
+                            strDom = darPrm.GetString(OpePrm.Dom).Trim
                         Catch ex As Exception
                             strDom = ""
                         End Try
                         Try
-                            strCol = darPrm.GetString(10).Trim
+                            strCol = darPrm.GetString(OpePrm.Col).Trim
                         Catch ex As Exception
                             strCol = ""
                         End Try
                         Try
-                            strCiu = darPrm.GetString(11).Trim
+                            strCiu = darPrm.GetString(OpePrm.Ciu).Trim
                         Catch ex As Exception
                             strCiu = ""
                         End Try
                         Try
-                            strRfc = darPrm.GetString(12).Trim
+                            strRfc = darPrm.GetString(OpePrm.Rfc).Trim
                         Catch ex As Exception
                             strRfc = ""
                         End Try
                         Try
-                            txtSer.Text = darPrm.GetString(82).Trim
+                            txtSer.Text = darPrm.GetString(OpePrm.mFeSer).Trim
                         Catch ex As Exception
                             txtSer.Text = ""
                         End Try
@@ -58,31 +58,31 @@ Partial Public Class frmFac_ManDatGrl
                         ' refreshes them from the controls before building the update.
                         mFeSer = txtSer.Text.Trim
                         Try
-                            lblSel.Text = darPrm.GetString(83).Trim
+                            lblSel.Text = darPrm.GetString(OpePrm.mFeRutSel).Trim
                         Catch ex As Exception
                             lblSel.Text = ""
                         End Try
                         mFeRutSel = lblSel.Text.Trim
                         Try
-                            txtPsw.Text = darPrm.GetString(84).Trim
+                            txtPsw.Text = darPrm.GetString(OpePrm.mFeSelPsw).Trim
                         Catch ex As Exception
                             txtPsw.Text = ""
                         End Try
                         mFeSelPsw = txtPsw.Text.Trim
                         Try
-                            lblCer.Text = darPrm.GetString(85).Trim
+                            lblCer.Text = darPrm.GetString(OpePrm.mFeRutCer).Trim
                         Catch ex As Exception
                             lblCer.Text = ""
                         End Try
                         mFeRutCer = lblCer.Text.Trim
                         Try
-                            txtNumCer.Text = darPrm.GetString(86).Trim
+                            txtNumCer.Text = darPrm.GetString(OpePrm.mFeNumCer).Trim
                         Catch ex As Exception
                             txtNumCer.Text = ""
                         End Try
                         mFeNumCer = txtNumCer.Text.Trim
                         Try
-                            strCad = darPrm.GetString(87).Trim
+                            strCad = darPrm.GetString(OpePrm.mFeCadCer).Trim
                         Catch ex As Exception
                             strCad = ""
                         End Try
@@ -105,29 +105,29 @@ Partial Public Class frmFac_ManDatGrl
                         ' back to today.
                         mFeCadCer = strCad.Trim
                         Try
-                            mFeNumApr = darPrm.GetString(88).Trim
+                            mFeNumApr = darPrm.GetString(OpePrm.mFeNumApr).Trim
                         Catch ex As Exception
                             mFeNumApr = ""
                         End Try
                         Try
-                            mFeAnoApr = darPrm.GetString(89).Trim
+                            mFeAnoApr = darPrm.GetString(OpePrm.mFeAnoApr).Trim
                         Catch ex As Exception
                             mFeAnoApr = ""
                         End Try
                         Try
-                            modNum = darPrm.GetString(90).Trim
+                            modNum = darPrm.GetString(OpePrm.Num).Trim
                         Catch ex As Exception
                             modNum = ""
                         End Try
                         strNum = modNum
                         Try
-                            modCodPos = darPrm.GetString(91).Trim
+                            modCodPos = darPrm.GetString(OpePrm.Cod_Pos).Trim
                         Catch ex As Exception
                             modCodPos = ""
                         End Try
                         strCp = modCodPos
                         Try
-                            modMun = darPrm.GetString(92).Trim
+                            modMun = darPrm.GetString(OpePrm.mun).Trim
                         Catch ex As Exception
                             modMun = ""
                         End Try
@@ -136,7 +136,7 @@ Partial Public Class frmFac_ManDatGrl
                         ' country value is cleared together so no stale values remain from an
                         ' earlier load.
                         Try
-                            strCveCiu = darPrm.GetString(93).Trim
+                            strCveCiu = darPrm.GetString(OpePrm.CveCiu).Trim
                             modCveCiu = strCveCiu
                             Leer_Ciudad()
                         Catch ex As Exception
@@ -164,31 +164,31 @@ Partial Public Class frmFac_ManDatGrl
                         Try
                             ' This value is not trimmed here, unlike the other fields; mLugExp
                             ' holds the trimmed copy.
-                            txtLugExp.Text = darPrm.GetString(39)
+                            txtLugExp.Text = darPrm.GetString(OpePrm.LugExp)
                         Catch ex As Exception
                             txtLugExp.Text = ""
                         End Try
                         mLugExp = txtLugExp.Text.Trim
                         Try
-                            mDomExe = darPrm.GetString(110).Trim
+                            mDomExe = darPrm.GetString(OpePrm.mDomExe).Trim
                         Catch ex As Exception
                             mDomExe = ""
                         End Try
                         txtDomE.Text = mDomExe
                         Try
-                            mNumExe = darPrm.GetString(111).Trim
+                            mNumExe = darPrm.GetString(OpePrm.mNumExe).Trim
                         Catch ex As Exception
                             mNumExe = ""
                         End Try
                         txtNumE.Text = mNumExe
                         Try
-                            mColExe = darPrm.GetString(112).Trim
+                            mColExe = darPrm.GetString(OpePrm.mColExe).Trim
                         Catch ex As Exception
                             mColExe = ""
                         End Try
                         txtColE.Text = mColExe
                         Try
-                            mExpEn = darPrm.GetString(113).Trim
+                            mExpEn = darPrm.GetString(OpePrm.mExpEn).Trim
                         Catch ex As Exception
                             mExpEn = ""
                         End Try
@@ -200,20 +200,20 @@ Partial Public Class frmFac_ManDatGrl
                         mEdoExe = lblEdoE.Text.Trim
                         mPaiExe = lblPaiE.Text.Trim
                         Try
-                            mCpExe = darPrm.GetString(114).Trim
+                            mCpExe = darPrm.GetString(OpePrm.mCpExe).Trim
                         Catch ex As Exception
                             mCpExe = ""
                         End Try
                         txtCpE.Text = mCpExe
                         Try
-                            mMunExe = darPrm.GetString(115).Trim
+                            mMunExe = darPrm.GetString(OpePrm.mMunExe).Trim
                         Catch ex As Exception
                             mMunExe = ""
                         End Try
                         txtMunE.Text = mMunExe
                         Try
                             ' GetInt32 needs an integer column; a NULL gives 0, the first item.
-                            mintRegFis = darPrm.GetInt32(116)
+                            mintRegFis = darPrm.GetInt32(OpePrm.mintRegFis)
                         Catch ex As Exception
                             mintRegFis = 0
                         End Try
@@ -228,7 +228,7 @@ Partial Public Class frmFac_ManDatGrl
                         End Try
                         mRegFis = cmbRegFis.SelectedItem
                         Try
-                            mintForPag = darPrm.GetInt32(117)
+                            mintForPag = darPrm.GetInt32(OpePrm.mintForPag)
                         Catch ex As Exception
                             mintForPag = 0
                         End Try
@@ -239,7 +239,7 @@ Partial Public Class frmFac_ManDatGrl
                         End Try
                         mForPag = cmbForPag.SelectedItem
                         Try
-                            mintMetPag = darPrm.GetInt32(118)
+                            mintMetPag = darPrm.GetInt32(OpePrm.mintMetPag)
                         Catch ex As Exception
                             mintMetPag = 0
                         End Try

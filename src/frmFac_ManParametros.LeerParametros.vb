@@ -36,7 +36,7 @@ Partial Public Class frmFac_ManParametros
                 ' Only the first row is used; any further rows with the same key are ignored.
                 If darOpe.Read() Then
                     Try
-                        modMesOpe = darOpe.GetString(7)
+                        modMesOpe = darOpe.GetString(OpePrm.Mes)
                         ' Left-pads the month to two digits, e.g. "3" becomes "03". A trimmed
                         ' value longer than two characters gives StrDup a negative count, which
                         ' throws, and the month falls back to "01".
@@ -46,93 +46,93 @@ Partial Public Class frmFac_ManParametros
                     End Try
 
                     Try
-                        modTca = darOpe.GetDecimal(13)
+                        modTca = darOpe.GetDecimal(OpePrm.Tca)
                     Catch ex As Exception
                         modTca = 1
                     End Try
 
                     Try
-                        modInteres = darOpe.GetDecimal(15)
+                        modInteres = darOpe.GetDecimal(OpePrm.Interes)
                     Catch ex As Exception
                         modInteres = 0
                     End Try
 
                     Try
-                        modAlmCom = darOpe.GetString(18)
+                        modAlmCom = darOpe.GetString(OpePrm.Alm_Com)
                     Catch ex As Exception
                         modAlmCom = "001"
                     End Try
                     Try
-                        modAlmVta = darOpe.GetString(19)
+                        modAlmVta = darOpe.GetString(OpePrm.Alm_Vta)
                     Catch ex As Exception
                         modAlmVta = "001"
                     End Try
                     txtAlmVta.Text = modAlmVta
 
                     Try
-                        modAdu = darOpe.GetString(20)
+                        modAdu = darOpe.GetString(OpePrm.Aduana)
                     Catch ex As Exception
                         modAdu = ""
                     End Try
                     Try
-                        modCtaIva = darOpe.GetString(21)
+                        modCtaIva = darOpe.GetString(OpePrm.CtaIva)
                     Catch ex As Exception
                         modCtaIva = ""
                     End Try
                     Try
-                        modNomCtaIva = darOpe.GetString(22)
+                        modNomCtaIva = darOpe.GetString(OpePrm.NomCtaIva)
                     Catch ex As Exception
                         modNomCtaIva = ""
                     End Try
                     Try
-                        modTipo = darOpe.GetString(23)
+                        modTipo = darOpe.GetString(OpePrm.Tipo)
                     Catch ex As Exception
                         modTipo = ""
                     End Try
                     Try
-                        modCtaComPrv = darOpe.GetString(24)
+                        modCtaComPrv = darOpe.GetString(OpePrm.CtaComPrv)
                     Catch ex As Exception
                         modCtaComPrv = ""
                     End Try
                     Try
-                        modNomComPrv = darOpe.GetString(25)
+                        modNomComPrv = darOpe.GetString(OpePrm.NomComPrv)
                     Catch ex As Exception
                         modNomComPrv = ""
                     End Try
                     Try
-                        modVecCom = darOpe.GetString(26)
+                        modVecCom = darOpe.GetString(OpePrm.VecCom)
                     Catch ex As Exception
                         ' The fallback is a string of 250 "0" characters.
                         modVecCom = StrDup(250, "0")
                     End Try
 
                     Try
-                        modCtaIvaF = darOpe.GetString(27)
+                        modCtaIvaF = darOpe.GetString(OpePrm.CtaIvaF)
                     Catch ex As Exception
                         modCtaIvaF = ""
                     End Try
                     Try
-                        modNomCtaIvaF = darOpe.GetString(28)
+                        modNomCtaIvaF = darOpe.GetString(OpePrm.NomCtaIvaF)
                     Catch ex As Exception
                         modNomCtaIvaF = ""
                     End Try
                     Try
-                        modTipoF = darOpe.GetString(29)
+                        modTipoF = darOpe.GetString(OpePrm.TipoF)
                     Catch ex As Exception
                         modTipoF = ""
                     End Try
                     Try
-                        modCtaComCliF = darOpe.GetString(30)
+                        modCtaComCliF = darOpe.GetString(OpePrm.CtaComCliF)
                     Catch ex As Exception
                         modCtaComCliF = ""
                     End Try
                     Try
-                        modNomComCliF = darOpe.GetString(31)
+                        modNomComCliF = darOpe.GetString(OpePrm.NomComCliF)
                     Catch ex As Exception
                         modNomComCliF = ""
                     End Try
                     Try
-                        modVecFac = darOpe.GetString(32)
+                        modVecFac = darOpe.GetString(OpePrm.VecFac)
                         ' strVecSeg is set only when the column reads; if it fails, strVecSeg
                         ' keeps whatever value it had before.
                         strVecSeg = modVecFac
@@ -141,43 +141,43 @@ Partial Public Class frmFac_ManParametros
                     End Try
 
                     Try
-                        mLugExp = darOpe.GetString(39).Trim
+                        mLugExp = darOpe.GetString(OpePrm.LugExp).Trim
                     Catch ex As Exception
                         mLugExp = ""
                     End Try
 
                     Try
-                        modImpNot = darOpe.GetString(41).Trim
+                        modImpNot = darOpe.GetString(OpePrm.ImpNot).Trim
                     Catch ex As Exception
                         modImpNot = ""
                     End Try
                     Try
-                        modCliPub = darOpe.GetString(42).Trim
+                        modCliPub = darOpe.GetString(OpePrm.CliPub).Trim
                     Catch ex As Exception
                         modCliPub = ""
                     End Try
                     Try
-                        modComent = darOpe.GetString(43).Trim
+                        modComent = darOpe.GetString(OpePrm.Coment).Trim
                     Catch ex As Exception
                         modComent = ""
                     End Try
                     Try
-                        modForFac = darOpe.GetString(44).Trim
+                        modForFac = darOpe.GetString(OpePrm.ForFac).Trim
                     Catch ex As Exception
                         modForFac = ""
                     End Try
                     Try
-                        modForPre = darOpe.GetString(45).Trim
+                        modForPre = darOpe.GetString(OpePrm.ForPre).Trim
                     Catch ex As Exception
                         modForPre = ""
                     End Try
                     Try
-                        modForNot = darOpe.GetString(46).Trim
+                        modForNot = darOpe.GetString(OpePrm.ForNot).Trim
                     Catch ex As Exception
                         modForNot = ""
                     End Try
                     Try
-                        ModAge = darOpe.GetString(47).Trim
+                        ModAge = darOpe.GetString(OpePrm.Age).Trim
                     Catch ex As Exception
                         ModAge = ""
                     End Try
@@ -185,27 +185,27 @@ Partial Public Class frmFac_ManParametros
 
                     ' Fallback tax rates when a column can't be read are 16, 11, 0 and 0.
                     Try
-                        mIva0 = darOpe.GetDecimal(103)
+                        mIva0 = darOpe.GetDecimal(OpePrm.mIva0)
                     Catch ex As Exception
                         mIva0 = 16D
                     End Try
                     Try
-                        mIva1 = darOpe.GetDecimal(104)
+                        mIva1 = darOpe.GetDecimal(OpePrm.mIva1)
                     Catch ex As Exception
                         mIva1 = 11D
                     End Try
                     Try
-                        mIva2 = darOpe.GetDecimal(105)
+                        mIva2 = darOpe.GetDecimal(OpePrm.mIva2)
                     Catch ex As Exception
                         mIva2 = 0D
                     End Try
                     Try
-                        mIva3 = darOpe.GetDecimal(106)
+                        mIva3 = darOpe.GetDecimal(OpePrm.mIva3)
                     Catch ex As Exception
                         mIva3 = 0D
                     End Try
                     Try
-                        mNumPac = darOpe.GetInt32(107)
+                        mNumPac = darOpe.GetInt32(OpePrm.mNumPac)
                     Catch ex As Exception
                         mNumPac = 0
                     End Try
@@ -218,20 +218,20 @@ Partial Public Class frmFac_ManParametros
                     End If
                     cmbPac.SelectedIndex = mNumPac
                     Try
-                        mUsuPac = darOpe.GetString(108).Trim
+                        mUsuPac = darOpe.GetString(OpePrm.mUsuPac).Trim
                     Catch ex As Exception
                         mUsuPac = ""
                     End Try
                     txtUsuPac.Text = mUsuPac
                     Try
-                        mPswPac = darOpe.GetString(109).Trim
+                        mPswPac = darOpe.GetString(OpePrm.mPswPac).Trim
                     Catch ex As Exception
                         mPswPac = ""
                     End Try
                     txtPswPac.Text = mPswPac
 
                     Try
-                        mDeEmi = darOpe.GetString(98).Trim
+                        mDeEmi = darOpe.GetString(OpePrm.mDeEmi).Trim
                     Catch ex As Exception
                         mDeEmi = ""
                     End Try

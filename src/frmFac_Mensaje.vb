@@ -119,17 +119,17 @@ Public Class frmFac_Mensaje
                         ' Columns are read by position from SELECT *, so 14, 16 and 40 depend on
                         ' the column order of OpePrm. GetString throws on NULL or on a non-string
                         ' value, and each field then falls back to "".
-                        modMensaje = darOpe.GetString(14).Trim
+                        modMensaje = darOpe.GetString(OpePrm.Mensaje).Trim
                     Catch ex As Exception
                         modMensaje = ""
                     End Try
                     Try
-                        modRevAut = darOpe.GetString(16).Trim
+                        modRevAut = darOpe.GetString(OpePrm.Rev_Aut).Trim
                     Catch ex As Exception
                         modRevAut = ""
                     End Try
                     Try
-                        modMensaje2 = darOpe.GetString(40).Trim
+                        modMensaje2 = darOpe.GetString(OpePrm.Mensaje2).Trim
                     Catch ex As Exception
                         modMensaje2 = ""
                     End Try

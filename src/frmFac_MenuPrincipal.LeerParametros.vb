@@ -50,7 +50,7 @@ Partial Public Class frmFac_MenuPrincipal
                 If darOpe.Read Then
 
                     Try
-                        modMesOpe = darOpe.GetString(7).Trim
+                        modMesOpe = darOpe.GetString(OpePrm.Mes).Trim
                         ' Left-pads the month to two digits, e.g. "3" becomes "03". An empty value
                         ' gives "00". A value longer than two characters gives StrDup a negative
                         ' count, which throws, so the month becomes "01".
@@ -60,22 +60,22 @@ Partial Public Class frmFac_MenuPrincipal
                     End Try
 
                     Try
-                        modDom = darOpe.GetString(9).Trim
+                        modDom = darOpe.GetString(OpePrm.Dom).Trim
                     Catch ex As Exception
                         modDom = ""
                     End Try
                     Try
-                        modCol = darOpe.GetString(10).Trim
+                        modCol = darOpe.GetString(OpePrm.Col).Trim
                     Catch ex As Exception
                         modCol = ""
                     End Try
                     Try
-                        modCiu = darOpe.GetString(11).Trim
+                        modCiu = darOpe.GetString(OpePrm.Ciu).Trim
                     Catch ex As Exception
                         modCiu = ""
                     End Try
                     Try
-                        modRfc = darOpe.GetString(12).Trim
+                        modRfc = darOpe.GetString(OpePrm.Rfc).Trim
                     Catch ex As Exception
                         modRfc = ""
                     End Try
@@ -88,29 +88,29 @@ Partial Public Class frmFac_MenuPrincipal
                     Try
                         ' Column 91 is read twice, here and into modCodPos further down, so both
                         ' hold the same postal code.
-                        modCp = darOpe.GetString(91).Trim
+                        modCp = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCp = ""
                     End Try
                     Try
                         ' A NULL exchange rate falls back to 1.
-                        modTca = darOpe.GetDecimal(13)
+                        modTca = darOpe.GetDecimal(OpePrm.Tca)
                     Catch ex As Exception
                         modTca = 1
                     End Try
                     Try
-                        modMensaje = darOpe.GetString(14).Trim
+                        modMensaje = darOpe.GetString(OpePrm.Mensaje).Trim
                     Catch ex As Exception
                         modMensaje = ""
                     End Try
                     Try
-                        modInteres = darOpe.GetDecimal(15)
+                        modInteres = darOpe.GetDecimal(OpePrm.Interes)
                     Catch ex As Exception
                         modInteres = 0
                     End Try
 
                     Try
-                        modRevAut = darOpe.GetString(16).Trim
+                        modRevAut = darOpe.GetString(OpePrm.Rev_Aut).Trim
                     Catch ex As Exception
                         modRevAut = ""
                     End Try
@@ -118,42 +118,42 @@ Partial Public Class frmFac_MenuPrincipal
                     Try
                         ' Read without Trim, so any padding in the stored code is kept; the
                         ' default is "001".
-                        modAlmCom = darOpe.GetString(18)
+                        modAlmCom = darOpe.GetString(OpePrm.Alm_Com)
                     Catch ex As Exception
                         modAlmCom = "001"
                     End Try
                     Try
-                        modAlmVta = darOpe.GetString(19)
+                        modAlmVta = darOpe.GetString(OpePrm.Alm_Vta)
                     Catch ex As Exception
                         modAlmVta = "001"
                     End Try
                     Try
-                        modAdu = darOpe.GetString(20).Trim
+                        modAdu = darOpe.GetString(OpePrm.Aduana).Trim
                     Catch ex As Exception
                         modAdu = ""
                     End Try
                     Try
-                        modCtaIva = darOpe.GetString(21).Trim
+                        modCtaIva = darOpe.GetString(OpePrm.CtaIva).Trim
                     Catch ex As Exception
                         modCtaIva = ""
                     End Try
                     Try
-                        modNomCtaIva = darOpe.GetString(22).Trim
+                        modNomCtaIva = darOpe.GetString(OpePrm.NomCtaIva).Trim
                     Catch ex As Exception
                         modNomCtaIva = ""
                     End Try
                     Try
-                        modTipo = darOpe.GetString(23)
+                        modTipo = darOpe.GetString(OpePrm.Tipo)
                     Catch ex As Exception
                         modTipo = ""
                     End Try
                     Try
-                        modCtaComPrv = darOpe.GetString(24).Trim
+                        modCtaComPrv = darOpe.GetString(OpePrm.CtaComPrv).Trim
                     Catch ex As Exception
                         modCtaComPrv = ""
                     End Try
                     Try
-                        modNomComPrv = darOpe.GetString(25).Trim
+                        modNomComPrv = darOpe.GetString(OpePrm.NomComPrv).Trim
                     Catch ex As Exception
                         modNomComPrv = ""
                     End Try
@@ -162,7 +162,7 @@ Partial Public Class frmFac_MenuPrincipal
                     Try
                         ' A 250-character flag string. Each character is one purchasing option,
                         ' numbered 0 to 249; the default turns every option off.
-                        modVecCom = darOpe.GetString(26)
+                        modVecCom = darOpe.GetString(OpePrm.VecCom)
                     Catch ex As Exception
                         'p/compras todas las partidas con descripcion de la partida'
                         modVecCom = StrDup(250, "0")
@@ -170,34 +170,34 @@ Partial Public Class frmFac_MenuPrincipal
 
                     'Cta/Nom IvaF'
                     Try
-                        modCtaIvaF = darOpe.GetString(27).Trim
+                        modCtaIvaF = darOpe.GetString(OpePrm.CtaIvaF).Trim
                     Catch ex As Exception
                         modCtaIvaF = ""
                     End Try
                     Try
-                        modNomCtaIvaF = darOpe.GetString(28).Trim
+                        modNomCtaIvaF = darOpe.GetString(OpePrm.NomCtaIvaF).Trim
                     Catch ex As Exception
                         modNomCtaIvaF = ""
                     End Try
                     Try
-                        modTipoF = darOpe.GetString(29)
+                        modTipoF = darOpe.GetString(OpePrm.TipoF)
                     Catch ex As Exception
                         modTipoF = ""
                     End Try
                     Try
-                        modCtaComCliF = darOpe.GetString(30).Trim
+                        modCtaComCliF = darOpe.GetString(OpePrm.CtaComCliF).Trim
                     Catch ex As Exception
                         modCtaComCliF = ""
                     End Try
                     Try
-                        modNomComCliF = darOpe.GetString(31).Trim
+                        modNomComCliF = darOpe.GetString(OpePrm.NomComCliF).Trim
                     Catch ex As Exception
                         modNomComCliF = ""
                     End Try
                     'Variable de Parametros de Facturacion'
                     'Numeros 0 a 249, 250 Variables
                     Try
-                        modVecFac = darOpe.GetString(32)
+                        modVecFac = darOpe.GetString(OpePrm.VecFac)
                     Catch ex As Exception
                         modVecFac = StrDup(250, "0")
                     End Try
@@ -205,139 +205,139 @@ Partial Public Class frmFac_MenuPrincipal
                     Mid(modVecFac, 96, 1) = "1"
 
                     Try
-                        modCtaVta = darOpe.GetString(33).Trim
+                        modCtaVta = darOpe.GetString(OpePrm.CtaVta).Trim
                     Catch ex As Exception
                         modCtaVta = ""
                     End Try
 
                     Try
-                        modCtaVtaNom = darOpe.GetString(34).Trim
+                        modCtaVtaNom = darOpe.GetString(OpePrm.CtaVtaNom).Trim
                     Catch ex As Exception
                         modCtaVtaNom = ""
                     End Try
                     Try
-                        mLugExp = darOpe.GetString(39).Trim
+                        mLugExp = darOpe.GetString(OpePrm.LugExp).Trim
                     Catch ex As Exception
                         mLugExp = ""
                     End Try
                     ' Copied after trimming, so both variables start with the same place of issue.
                     mLugExp2 = mLugExp
                     Try
-                        modMensaje2 = darOpe.GetString(40).Trim
+                        modMensaje2 = darOpe.GetString(OpePrm.Mensaje2).Trim
                     Catch ex As Exception
                         modMensaje2 = ""
                     End Try
                     Try
-                        modImpNot = darOpe.GetString(41).Trim
+                        modImpNot = darOpe.GetString(OpePrm.ImpNot).Trim
                     Catch ex As Exception
                         modImpNot = ""
                     End Try
                     Try
-                        modCliPub = darOpe.GetString(42).Trim
+                        modCliPub = darOpe.GetString(OpePrm.CliPub).Trim
                     Catch ex As Exception
                         modCliPub = ""
                     End Try
                     Try
-                        modComent = darOpe.GetString(43).Trim
+                        modComent = darOpe.GetString(OpePrm.Coment).Trim
                     Catch ex As Exception
                         modComent = ""
                     End Try
                     Try
-                        modForFac = darOpe.GetString(44).Trim
+                        modForFac = darOpe.GetString(OpePrm.ForFac).Trim
                     Catch ex As Exception
                         modForFac = ""
                     End Try
                     Try
-                        modForPre = darOpe.GetString(45).Trim
+                        modForPre = darOpe.GetString(OpePrm.ForPre).Trim
                     Catch ex As Exception
                         modForPre = ""
                     End Try
                     Try
-                        modForNot = darOpe.GetString(46).Trim
+                        modForNot = darOpe.GetString(OpePrm.ForNot).Trim
                     Catch ex As Exception
                         modForNot = ""
                     End Try
                     Try
-                        ModAge = darOpe.GetString(47).Trim
+                        ModAge = darOpe.GetString(OpePrm.Age).Trim
                     Catch ex As Exception
                         ModAge = ""
                     End Try
                     Try
-                        modCarLin = darOpe.GetString(64).Trim
+                        modCarLin = darOpe.GetString(OpePrm.CarLin).Trim
                     Catch ex As Exception
                         modCarLin = ""
                     End Try
                     'Existe el Registro
                     bolExisteRegistro = True
                     Try
-                        modLinFac = darOpe.GetString(65).Trim
+                        modLinFac = darOpe.GetString(OpePrm.LinFac).Trim
                     Catch ex As Exception
                         modLinFac = ""
                     End Try
                     Try
                         ' A NULL or non-integer value falls back to 8 digits.
-                        modintDigFac = darOpe.GetInt32(72)
+                        modintDigFac = darOpe.GetInt32(OpePrm.DigFac)
                     Catch ex As Exception
                         modintDigFac = 8
                     End Try
                     Try
-                        mFeSer = darOpe.GetString(82).Trim
+                        mFeSer = darOpe.GetString(OpePrm.mFeSer).Trim
                     Catch ex As Exception
                         mFeSer = ""
                     End Try
                     Try
-                        mFeRutSel = darOpe.GetString(83).Trim
+                        mFeRutSel = darOpe.GetString(OpePrm.mFeRutSel).Trim
                     Catch ex As Exception
                         mFeRutSel = ""
                     End Try
                     Try
-                        mFeSelPsw = darOpe.GetString(84).Trim
+                        mFeSelPsw = darOpe.GetString(OpePrm.mFeSelPsw).Trim
                     Catch ex As Exception
                         mFeSelPsw = ""
                     End Try
                     Try
-                        mFeRutCer = darOpe.GetString(85).Trim
+                        mFeRutCer = darOpe.GetString(OpePrm.mFeRutCer).Trim
                     Catch ex As Exception
                         mFeRutCer = ""
                     End Try
                     Try
-                        mFeNumCer = darOpe.GetString(86).Trim
+                        mFeNumCer = darOpe.GetString(OpePrm.mFeNumCer).Trim
                     Catch ex As Exception
                         mFeNumCer = ""
                     End Try
 
                     Try
-                        mFeCadCer = darOpe.GetString(87).Trim
+                        mFeCadCer = darOpe.GetString(OpePrm.mFeCadCer).Trim
                     Catch ex As Exception
                         mFeCadCer = ""
                     End Try
 
                     Try
-                        mFeNumApr = darOpe.GetString(88).Trim
+                        mFeNumApr = darOpe.GetString(OpePrm.mFeNumApr).Trim
                     Catch ex As Exception
                         mFeNumApr = ""
                     End Try
 
                     Try
-                        mFeAnoApr = darOpe.GetString(89).Trim
+                        mFeAnoApr = darOpe.GetString(OpePrm.mFeAnoApr).Trim
                     Catch ex As Exception
                         mFeAnoApr = ""
                     End Try
 
                     Try
-                        modNum = darOpe.GetString(90).Trim
+                        modNum = darOpe.GetString(OpePrm.Num).Trim
                     Catch ex As Exception
                         modNum = ""
                     End Try
 
                     Try
-                        modCodPos = darOpe.GetString(91).Trim
+                        modCodPos = darOpe.GetString(OpePrm.Cod_Pos).Trim
                     Catch ex As Exception
                         modCodPos = ""
                     End Try
 
                     Try
-                        modMun = darOpe.GetString(92).Trim
+                        modMun = darOpe.GetString(OpePrm.mun).Trim
                     Catch ex As Exception
                         modMun = ""
                     End Try
@@ -345,7 +345,7 @@ Partial Public Class frmFac_MenuPrincipal
                     ' If the column or Leer_Ciudad fails, city, state and country are cleared.
                     ' This also discards the city already read from column 11.
                     Try
-                        strCveCiu = darOpe.GetString(93).Trim
+                        strCveCiu = darOpe.GetString(OpePrm.CveCiu).Trim
                         modCveCiu = strCveCiu
                         Leer_Ciudad()
                     Catch ex As Exception
@@ -357,58 +357,58 @@ Partial Public Class frmFac_MenuPrincipal
 
 
                     Try
-                        mSvrSmtp = darOpe.GetString(94).Trim
+                        mSvrSmtp = darOpe.GetString(OpePrm.mSvrSmtp).Trim
                     Catch ex As Exception
                         mSvrSmtp = "smtp.live.com"
                     End Try
 
                     Try
-                        mCveSmtp = darOpe.GetString(95).Trim
+                        mCveSmtp = darOpe.GetString(OpePrm.mCveSmtp).Trim
                     Catch ex As Exception
                         mCveSmtp = ""
                     End Try
 
                     Try
-                        mSegSmtp = darOpe.GetString(96).Trim
+                        mSegSmtp = darOpe.GetString(OpePrm.mSegSmtp).Trim
                     Catch ex As Exception
                         mSegSmtp = "0"
                     End Try
 
                     ' Port and security flag are kept as strings, and callers convert them.
                     Try
-                        mPtoSmtp = darOpe.GetString(97).Trim
+                        mPtoSmtp = darOpe.GetString(OpePrm.mPtoSmtp).Trim
                     Catch ex As Exception
                         mPtoSmtp = "587"
                     End Try
 
                     Try
-                        mDeEmi = darOpe.GetString(98).Trim
+                        mDeEmi = darOpe.GetString(OpePrm.mDeEmi).Trim
                     Catch ex As Exception
                         mDeEmi = ""
                     End Try
 
 
                     Try
-                        mPswEmi = darOpe.GetString(99).Trim
+                        mPswEmi = darOpe.GetString(OpePrm.mPswEmi).Trim
                     Catch ex As Exception
                         mPswEmi = ""
                     End Try
 
                     Try
-                        mAsuEmi = darOpe.GetString(100).Trim
+                        mAsuEmi = darOpe.GetString(OpePrm.mAsuEmi).Trim
                     Catch ex As Exception
                         mAsuEmi = ""
                     End Try
 
                     Try
-                        mMsgEmi = darOpe.GetString(101).Trim
+                        mMsgEmi = darOpe.GetString(OpePrm.mMsgEmi).Trim
                     Catch ex As Exception
                         mMsgEmi = ""
                     End Try
 
 
                     Try
-                        mCopia = darOpe.GetString(102).Trim
+                        mCopia = darOpe.GetString(OpePrm.mCopia).Trim
                     Catch ex As Exception
                         mCopia = ""
                     End Try
@@ -416,64 +416,64 @@ Partial Public Class frmFac_MenuPrincipal
                     Try
                         ' The defaults 16 and 11 are used only when the column is NULL or not
                         ' decimal.
-                        mIva0 = darOpe.GetDecimal(103)
+                        mIva0 = darOpe.GetDecimal(OpePrm.mIva0)
                     Catch ex As Exception
                         mIva0 = 16
                     End Try
 
                     Try
-                        mIva1 = darOpe.GetDecimal(104)
+                        mIva1 = darOpe.GetDecimal(OpePrm.mIva1)
                     Catch ex As Exception
                         mIva1 = 11
                     End Try
 
                     Try
-                        mIva2 = darOpe.GetDecimal(105)
+                        mIva2 = darOpe.GetDecimal(OpePrm.mIva2)
                     Catch ex As Exception
                         mIva2 = 0
                     End Try
 
                     Try
-                        mIva3 = darOpe.GetDecimal(106)
+                        mIva3 = darOpe.GetDecimal(OpePrm.mIva3)
                     Catch ex As Exception
                         mIva3 = 0
                     End Try
 
                     Try
-                        mNumPac = darOpe.GetInt32(107)
+                        mNumPac = darOpe.GetInt32(OpePrm.mNumPac)
                     Catch ex As Exception
                         mNumPac = 0
                     End Try
 
                     Try
-                        mUsuPac = darOpe.GetString(108).Trim
+                        mUsuPac = darOpe.GetString(OpePrm.mUsuPac).Trim
                     Catch ex As Exception
                         mUsuPac = ""
                     End Try
 
                     Try
-                        mPswPac = darOpe.GetString(109).Trim
+                        mPswPac = darOpe.GetString(OpePrm.mPswPac).Trim
                     Catch ex As Exception
                         mPswPac = ""
                     End Try
 
                     Try
-                        mDomExe = darOpe.GetString(110).Trim
+                        mDomExe = darOpe.GetString(OpePrm.mDomExe).Trim
                     Catch ex As Exception
                         mDomExe = ""
                     End Try
                     Try
-                        mNumExe = darOpe.GetString(111).Trim
+                        mNumExe = darOpe.GetString(OpePrm.mNumExe).Trim
                     Catch ex As Exception
                         mNumExe = ""
                     End Try
                     Try
-                        mColExe = darOpe.GetString(112).Trim
+                        mColExe = darOpe.GetString(OpePrm.mColExe).Trim
                     Catch ex As Exception
                         mColExe = ""
                     End Try
                     Try
-                        mExpEn = darOpe.GetString(113).Trim
+                        mExpEn = darOpe.GetString(OpePrm.mExpEn).Trim
                     Catch ex As Exception
                         mExpEn = ""
                     End Try
@@ -500,20 +500,20 @@ Partial Public Class frmFac_MenuPrincipal
                     modEdo = strEdoA
                     modPai = strPaiA
                     Try
-                        mCpExe = darOpe.GetString(114).Trim
+                        mCpExe = darOpe.GetString(OpePrm.mCpExe).Trim
                     Catch ex As Exception
                         mCpExe = ""
                     End Try
 
                     Try
-                        mMunExe = darOpe.GetString(115).Trim
+                        mMunExe = darOpe.GetString(OpePrm.mMunExe).Trim
                     Catch ex As Exception
                         mMunExe = ""
                     End Try
 
 
                     Try
-                        mintRegFis = darOpe.GetInt32(116)
+                        mintRegFis = darOpe.GetInt32(OpePrm.mintRegFis)
                     Catch ex As Exception
                         mintRegFis = 0
                     End Try
@@ -536,7 +536,7 @@ Partial Public Class frmFac_MenuPrincipal
                     mRegFisEmpNom = mRegFis
 
                     Try
-                        mintForPag = darOpe.GetInt32(117)
+                        mintForPag = darOpe.GetInt32(OpePrm.mintForPag)
                     Catch ex As Exception
                         mintForPag = 0
                     End Try
@@ -550,7 +550,7 @@ Partial Public Class frmFac_MenuPrincipal
                     mForPag = cmbForPag.SelectedItem
 
                     Try
-                        mintMetPag = darOpe.GetInt32(118)
+                        mintMetPag = darOpe.GetInt32(OpePrm.mintMetPag)
                     Catch ex As Exception
                         mintMetPag = 0
                     End Try

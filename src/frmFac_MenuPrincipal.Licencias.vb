@@ -185,13 +185,13 @@ Partial Public Class frmFac_MenuPrincipal
             If darOpe.HasRows Then
                 If darOpe.Read Then
                     Try
-                        modVecCom = darOpe.GetString(26)
+                        modVecCom = darOpe.GetString(OpePrm.VecCom)
                     Catch ex As Exception
                         ' A NULL or unreadable vector defaults to 250 "0" characters.
                         modVecCom = StrDup(250, "0")
                     End Try
                     Try
-                        modVecFac = darOpe.GetString(32)
+                        modVecFac = darOpe.GetString(OpePrm.VecFac)
                     Catch ex As Exception
                         modVecFac = StrDup(250, "0")
                     End Try

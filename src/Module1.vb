@@ -6,7 +6,7 @@ Module Module1
     ''' string. Integer and Decimal fields start at 0, and Booleans start at False.
     ''' </summary>
     Public modSvrSql, modNomSvrSql, modPswSql, modAccBD, modAccBD2, modCnx, modCnxPol As String
-    Public modPswSqlNew As String = "<SQL_PASSWORD>"
+    Public modPswSqlNew As String = My.Settings.ClaveAccesoSqlNueva
     Public modSa As String = "sa"
     Public modPathVenta As String = "C:\BDrive\ZBack"
     ''' <summary>

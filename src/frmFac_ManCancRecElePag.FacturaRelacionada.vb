@@ -63,7 +63,7 @@ Partial Public Class frmFac_ManCancRecElePag
         Beep()
         strPsw = InputBox("", "Clave de acceso para cerrar...")
         ' Exact, case-sensitive match on the InputBox text. Cancel returns "", which fails.
-        If strPsw = "SS2013" Then
+        If strPsw = My.Settings.ClaveAccesoPdfCancelado Then
 
             opfExplorador.Reset()
             opfExplorador.InitialDirectory = strPathPdf

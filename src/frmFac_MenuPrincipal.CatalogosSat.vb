@@ -492,7 +492,7 @@ sigue:
 
         If Respuesta = vbYes Then
             strPsw = InputBox("Para uso exclusivo de Zentara...", "Clave de acceso...")
-            If strPsw <> "1347" Then
+            If strPsw <> My.Settings.ClaveAccesoPrecios Then
                 Beep()
                 MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

@@ -4,7 +4,7 @@ Option Explicit On
 Namespace My
 
     'The program's settings (LorvaTo.exe.config, section applicationSettings): the SQL server, its sa
-    'access code and the licence server.
+    'access code and the licence server, and the access codes the program asks for.
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
@@ -47,6 +47,30 @@ Namespace My
         Public ReadOnly Property UrlBuzonFiscal() As String
             Get
                 Return CType(Me("UrlBuzonFiscal"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("<SQL_PASSWORD>")> _
+        Public ReadOnly Property ClaveAccesoSqlNueva() As String
+            Get
+                Return CType(Me("ClaveAccesoSqlNueva"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("1347")> _
+        Public ReadOnly Property ClaveAccesoPrecios() As String
+            Get
+                Return CType(Me("ClaveAccesoPrecios"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("SS2013")> _
+        Public ReadOnly Property ClaveAccesoPdfCancelado() As String
+            Get
+                Return CType(Me("ClaveAccesoPdfCancelado"), String)
             End Get
         End Property
     End Class

@@ -118,30 +118,29 @@ Partial Public Class frmFac_AltaCartaPorte
         ' code are on screen.
         Dim strReglaIns As String
         strReglaIns = Buscar_Insumo_Bd(txtTipIns.Text + txtIns.Text)
-        ' The rule string must hold at least 18 comma-separated fields, with no comma inside a
-        ' value, or the later indexes shift or throw. Field 0 is not read.
+        ' The rule string holds the 18 selected fields separated by tabs. Field 0 is not read.
         If Not String.IsNullOrEmpty(strReglaIns) Then
-            txtTipIns.Text = strReglaIns.Split(",")(1)
-            txtIns.Text = strReglaIns.Split(",")(2)
-            lblIns.Text = strReglaIns.Split(",")(3)
-            txtBieTra_Me.Text = strReglaIns.Split(",")(4)
-            txtBieTraDes_Me.Text = strReglaIns.Split(",")(5)
-            TxtDesMer_Me.Text = strReglaIns.Split(",")(6)
-            txtCveUni_Me.Text = strReglaIns.Split(",")(7)
-            TxtUniMer_Me.Text = strReglaIns.Split(",")(8)
-            txtDimMer_Me.Text = strReglaIns.Split(",")(9)
+            txtTipIns.Text = strReglaIns.Split(vbTab)(1)
+            txtIns.Text = strReglaIns.Split(vbTab)(2)
+            lblIns.Text = strReglaIns.Split(vbTab)(3)
+            txtBieTra_Me.Text = strReglaIns.Split(vbTab)(4)
+            txtBieTraDes_Me.Text = strReglaIns.Split(vbTab)(5)
+            TxtDesMer_Me.Text = strReglaIns.Split(vbTab)(6)
+            txtCveUni_Me.Text = strReglaIns.Split(vbTab)(7)
+            TxtUniMer_Me.Text = strReglaIns.Split(vbTab)(8)
+            txtDimMer_Me.Text = strReglaIns.Split(vbTab)(9)
             ' The check state is set before the hazardous-material text on purpose: unchecking
             ' runs chkMp_CheckedChanged, which resets cmbMatPel_Me to index 0, so setting the text
             ' first would lose it. Field 10 must be numeric; CInt maps 0, 1 and 2 to Unchecked,
             ' Checked and Indeterminate.
-            chkMp.CheckState = CInt(strReglaIns.Split(",")(10))
-            cmbMatPel_Me.Text = strReglaIns.Split(",")(11)
-            txtCveMpe_Me.Text = strReglaIns.Split(",")(12)
-            txtCveMpeDes_Me.Text = strReglaIns.Split(",")(13)
-            txtEmbMer_me.Text = strReglaIns.Split(",")(14)
-            txtEmbMerDes_me.Text = strReglaIns.Split(",")(15)
-            txtMonMer_Me.Text = strReglaIns.Split(",")(16)
-            txtMonMerDes_Me.Text = strReglaIns.Split(",")(17)
+            chkMp.CheckState = CInt(strReglaIns.Split(vbTab)(10))
+            cmbMatPel_Me.Text = strReglaIns.Split(vbTab)(11)
+            txtCveMpe_Me.Text = strReglaIns.Split(vbTab)(12)
+            txtCveMpeDes_Me.Text = strReglaIns.Split(vbTab)(13)
+            txtEmbMer_me.Text = strReglaIns.Split(vbTab)(14)
+            txtEmbMerDes_me.Text = strReglaIns.Split(vbTab)(15)
+            txtMonMer_Me.Text = strReglaIns.Split(vbTab)(16)
+            txtMonMerDes_Me.Text = strReglaIns.Split(vbTab)(17)
         End If
         ' Description boxes are only shown here, never hidden, so boxes already visible stay
         ' visible.
@@ -489,9 +488,9 @@ Partial Public Class frmFac_AltaCartaPorte
     End Sub
 
     ''' <summary>
-    ''' The saved-location picker runs with mTip = 1 and returns 22 comma-separated fields (0 to 21)
-    ''' in mRowData, with no comma allowed inside a value. If nothing comes back, the fields stay as
-    ''' they are and only their visibility is updated.
+    ''' The saved-location picker runs with mTip = 1 and returns 22 tab-separated fields (0 to 21)
+    ''' in mRowData. If nothing comes back, the fields stay as they are and only their visibility is
+    ''' updated.
     ''' </summary>
     Private Sub ToolStripMenuItem35_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click
         Cursor.Current = Cursors.WaitCursor
@@ -501,28 +500,28 @@ Partial Public Class frmFac_AltaCartaPorte
         frm.Dispose()
         Cursor.Current = Cursors.Default
         If Not String.IsNullOrEmpty(mRowData) Then
-            txtIdeUbi_Ub.Text = mRowData.Split(",")(0)
-            txtRfcDes_Ub.Text = mRowData.Split(",")(1)
-            txtNomdes_Ub.Text = mRowData.Split(",")(2)
-            txtNumRegIdTrib_Ub.Text = mRowData.Split(",")(3)
-            txtCveResFis_Ub.Text = mRowData.Split(",")(4)
-            txtDesResFis_Ub.Text = mRowData.Split(",")(5)
-            txtCalle_Ub.Text = mRowData.Split(",")(6)
-            txtNumExt_Ub.Text = mRowData.Split(",")(7)
-            txtNumInt_Ub.Text = mRowData.Split(",")(8)
-            txtCol_Ub.Text = mRowData.Split(",")(9)
-            txtColDes_Ub.Text = mRowData.Split(",")(10)
-            txtLoc_Ub.Text = mRowData.Split(",")(11)
-            txtLocDes_Ub.Text = mRowData.Split(",")(12)
-            txtRef_Ub.Text = mRowData.Split(",")(13)
-            txtMun_Ub.Text = mRowData.Split(",")(14)
-            txtMunDes_Ub.Text = mRowData.Split(",")(15)
-            txtEdo_Ub.Text = mRowData.Split(",")(16)
-            txtEdoDes_Ub.Text = mRowData.Split(",")(17)
-            txtPaiCve_Ub.Text = mRowData.Split(",")(18)
-            txtPaiDes_Ub.Text = mRowData.Split(",")(19)
-            txtCodPos_Ub.Text = mRowData.Split(",")(20)
-            txtCodPosDes_Ub.Text = mRowData.Split(",")(21)
+            txtIdeUbi_Ub.Text = mRowData.Split(vbTab)(0)
+            txtRfcDes_Ub.Text = mRowData.Split(vbTab)(1)
+            txtNomdes_Ub.Text = mRowData.Split(vbTab)(2)
+            txtNumRegIdTrib_Ub.Text = mRowData.Split(vbTab)(3)
+            txtCveResFis_Ub.Text = mRowData.Split(vbTab)(4)
+            txtDesResFis_Ub.Text = mRowData.Split(vbTab)(5)
+            txtCalle_Ub.Text = mRowData.Split(vbTab)(6)
+            txtNumExt_Ub.Text = mRowData.Split(vbTab)(7)
+            txtNumInt_Ub.Text = mRowData.Split(vbTab)(8)
+            txtCol_Ub.Text = mRowData.Split(vbTab)(9)
+            txtColDes_Ub.Text = mRowData.Split(vbTab)(10)
+            txtLoc_Ub.Text = mRowData.Split(vbTab)(11)
+            txtLocDes_Ub.Text = mRowData.Split(vbTab)(12)
+            txtRef_Ub.Text = mRowData.Split(vbTab)(13)
+            txtMun_Ub.Text = mRowData.Split(vbTab)(14)
+            txtMunDes_Ub.Text = mRowData.Split(vbTab)(15)
+            txtEdo_Ub.Text = mRowData.Split(vbTab)(16)
+            txtEdoDes_Ub.Text = mRowData.Split(vbTab)(17)
+            txtPaiCve_Ub.Text = mRowData.Split(vbTab)(18)
+            txtPaiDes_Ub.Text = mRowData.Split(vbTab)(19)
+            txtCodPos_Ub.Text = mRowData.Split(vbTab)(20)
+            txtCodPosDes_Ub.Text = mRowData.Split(vbTab)(21)
         End If
         If Not String.IsNullOrEmpty(txtDesResFis_Ub.Text) Then
             txtDesResFis_Ub.Visible = True

@@ -14,40 +14,39 @@ Partial Public Class frmFac_AltaCartaPorte
         FrmDatos.Dispose()
         '*******************************************
         Cursor.Current = Cursors.Default
-        ' mRowData holds the picked row as comma-separated fields and is empty when nothing was
+        ' mRowData holds the picked row as tab-separated fields and is empty when nothing was
         ' picked. The driver pick needs at least 26 fields, indexes 0 to 25 in the order assigned
-        ' below. Fewer fields raise IndexOutOfRangeException, and a comma inside a value shifts
-        ' every later field by one.
+        ' below. Fewer fields raise IndexOutOfRangeException.
         If (mRowData = "") = False Then
-            txtRfcFig_ft.Text = mRowData.Split(",")(0)
-            txtNomFig_ft.Text = mRowData.Split(",")(1)
-            txtNumLic_ft.Text = mRowData.Split(",")(2)
-            txtTipFig_ft.Text = mRowData.Split(",")(3)
-            txtTipFigDes_ft.Text = mRowData.Split(",")(4)
-            txtRegId_ft.Text = mRowData.Split(",")(5)
-            txtResFis_ft.Text = mRowData.Split(",")(6)
-            txtResFisDes_ft.Text = mRowData.Split(",")(7)
-            txtParTra_ft.Text = mRowData.Split(",")(8)
-            txtParTraDes_ft.Text = mRowData.Split(",")(9)
-            txtCalle_ft.Text = mRowData.Split(",")(10)
-            txtNumExt_ft.Text = mRowData.Split(",")(11)
-            txtNumInt_ft.Text = mRowData.Split(",")(12)
-            txtCol_ft.Text = mRowData.Split(",")(13)
-            txtColDes_ft.Text = mRowData.Split(",")(14)
+            txtRfcFig_ft.Text = mRowData.Split(vbTab)(0)
+            txtNomFig_ft.Text = mRowData.Split(vbTab)(1)
+            txtNumLic_ft.Text = mRowData.Split(vbTab)(2)
+            txtTipFig_ft.Text = mRowData.Split(vbTab)(3)
+            txtTipFigDes_ft.Text = mRowData.Split(vbTab)(4)
+            txtRegId_ft.Text = mRowData.Split(vbTab)(5)
+            txtResFis_ft.Text = mRowData.Split(vbTab)(6)
+            txtResFisDes_ft.Text = mRowData.Split(vbTab)(7)
+            txtParTra_ft.Text = mRowData.Split(vbTab)(8)
+            txtParTraDes_ft.Text = mRowData.Split(vbTab)(9)
+            txtCalle_ft.Text = mRowData.Split(vbTab)(10)
+            txtNumExt_ft.Text = mRowData.Split(vbTab)(11)
+            txtNumInt_ft.Text = mRowData.Split(vbTab)(12)
+            txtCol_ft.Text = mRowData.Split(vbTab)(13)
+            txtColDes_ft.Text = mRowData.Split(vbTab)(14)
             ' Index 15 is the locality code and 16 its description; 18 and 19 are the same pair
             ' for the municipality. txtLoc_ft and txtMun_ft therefore hold descriptions, not
             ' codes.
-            txtCveLoc_ft.Text = mRowData.Split(",")(15)
-            txtLoc_ft.Text = mRowData.Split(",")(16)
-            txtRef_ft.Text = mRowData.Split(",")(17)
-            txtCveMun_ft.Text = mRowData.Split(",")(18)
-            txtMun_ft.Text = mRowData.Split(",")(19)
-            txtEdo_ft.Text = mRowData.Split(",")(20)
-            txtEdoDes_ft.Text = mRowData.Split(",")(21)
-            txtPai_ft.Text = mRowData.Split(",")(22)
-            txtPaiDes_ft.Text = mRowData.Split(",")(23)
-            txtCp_ft.Text = mRowData.Split(",")(24)
-            txtCpDes_ft.Text = mRowData.Split(",")(25)
+            txtCveLoc_ft.Text = mRowData.Split(vbTab)(15)
+            txtLoc_ft.Text = mRowData.Split(vbTab)(16)
+            txtRef_ft.Text = mRowData.Split(vbTab)(17)
+            txtCveMun_ft.Text = mRowData.Split(vbTab)(18)
+            txtMun_ft.Text = mRowData.Split(vbTab)(19)
+            txtEdo_ft.Text = mRowData.Split(vbTab)(20)
+            txtEdoDes_ft.Text = mRowData.Split(vbTab)(21)
+            txtPai_ft.Text = mRowData.Split(vbTab)(22)
+            txtPaiDes_ft.Text = mRowData.Split(vbTab)(23)
+            txtCp_ft.Text = mRowData.Split(vbTab)(24)
+            txtCpDes_ft.Text = mRowData.Split(vbTab)(25)
         End If
         '*************************************************
         If Not (String.IsNullOrEmpty(txtTipFigDes_ft.Text)) Then
@@ -111,24 +110,24 @@ Partial Public Class frmFac_AltaCartaPorte
         If (mRowData = "") = False Then
             ' Fields are read by position, so the order below must match the order in which the
             ' vehicle row is built.
-            txtPlaVeh_Tr.Text = mRowData.Split(",")(0)
-            txtDescrp_Tr.Text = mRowData.Split(",")(1)
-            txtConVeh_Tr.Text = mRowData.Split(",")(2)
-            txtConVehDes_Tr.Text = mRowData.Split(",")(3)
+            txtPlaVeh_Tr.Text = mRowData.Split(vbTab)(0)
+            txtDescrp_Tr.Text = mRowData.Split(vbTab)(1)
+            txtConVeh_Tr.Text = mRowData.Split(vbTab)(2)
+            txtConVehDes_Tr.Text = mRowData.Split(vbTab)(3)
             ' The model year goes into the combo box Text, so the value is not looked up among its
             ' items here.
-            cmbAno_Tr.Text = mRowData.Split(",")(4)
-            txtPesoBrutoVeh_Tr.Text = mRowData.Split(",")(5)
-            txtAseRes_Tr.Text = mRowData.Split(",")(6)
-            txtPolRes_Tr.Text = mRowData.Split(",")(7)
-            txtAseMed_Tr.Text = mRowData.Split(",")(8)
-            txtPolMed_Tr.Text = mRowData.Split(",")(9)
-            txtAseCar_Tr.Text = mRowData.Split(",")(10)
-            txtPolCar_Tr.Text = mRowData.Split(",")(11)
+            cmbAno_Tr.Text = mRowData.Split(vbTab)(4)
+            txtPesoBrutoVeh_Tr.Text = mRowData.Split(vbTab)(5)
+            txtAseRes_Tr.Text = mRowData.Split(vbTab)(6)
+            txtPolRes_Tr.Text = mRowData.Split(vbTab)(7)
+            txtAseMed_Tr.Text = mRowData.Split(vbTab)(8)
+            txtPolMed_Tr.Text = mRowData.Split(vbTab)(9)
+            txtAseCar_Tr.Text = mRowData.Split(vbTab)(10)
+            txtPolCar_Tr.Text = mRowData.Split(vbTab)(11)
             ' An empty premium is shown as zero. CDec parses with the current culture and throws
             ' InvalidCastException on text that is not numeric. N2 gives two decimals with group
             ' separators, for example 1234.5 becomes 1,234.50 under an en-US style culture.
-            Dim auxPriSeg As String = mRowData.Split(",")(12)
+            Dim auxPriSeg As String = mRowData.Split(vbTab)(12)
             If (String.IsNullOrEmpty(auxPriSeg)) Then
                 auxPriSeg = "0"
             End If
@@ -152,10 +151,10 @@ Partial Public Class frmFac_AltaCartaPorte
         If (mRowData = "") = False Then
             ' Fields 0 and 1 are the trailer plate and its description; 2 and 3 are the subtype
             ' code and its description.
-            txtPlaRem_Tr.Text = mRowData.Split(",")(0)
-            txtPlaRemDes_Tr.Text = mRowData.Split(",")(1)
-            txtSubTip_Tr.Text = mRowData.Split(",")(2)
-            txtSubTipDes_Tr.Text = mRowData.Split(",")(3)
+            txtPlaRem_Tr.Text = mRowData.Split(vbTab)(0)
+            txtPlaRemDes_Tr.Text = mRowData.Split(vbTab)(1)
+            txtSubTip_Tr.Text = mRowData.Split(vbTab)(2)
+            txtSubTipDes_Tr.Text = mRowData.Split(vbTab)(3)
             txtSubTipDes_Tr.Visible = True
         End If
         '*******************************************
@@ -175,10 +174,10 @@ Partial Public Class frmFac_AltaCartaPorte
         Cursor.Current = Cursors.Default
         If (mRowData = "") = False Then
             ' The second trailer uses the same field order as the first.
-            txtPlaRem2_Tr.Text = mRowData.Split(",")(0)
-            txtPlaRemDes2_Tr.Text = mRowData.Split(",")(1)
-            txtSubTip2_Tr.Text = mRowData.Split(",")(2)
-            txtSubTipDes2_Tr.Text = mRowData.Split(",")(3)
+            txtPlaRem2_Tr.Text = mRowData.Split(vbTab)(0)
+            txtPlaRemDes2_Tr.Text = mRowData.Split(vbTab)(1)
+            txtSubTip2_Tr.Text = mRowData.Split(vbTab)(2)
+            txtSubTipDes2_Tr.Text = mRowData.Split(vbTab)(3)
             txtSubTipDes2_Tr.Visible = True
         End If
         '*******************************************

@@ -108,9 +108,8 @@ Partial Public Class frmFac_AltaCartaPorte
             End Using
             For Each dr As DataRow In dt.Rows
                 ' If several rows match, only the last one is returned. DBNull fields become empty
-                ' strings. Commas inside a value are not escaped, so splitting on commas can give
-                ' more than the 18 selected columns.
-                row = String.Join(",", Array.ConvertAll(dr.ItemArray, Function(item) item.ToString()))
+                ' strings. The fields are joined by tabs, so a comma inside a description stays in it.
+                row = String.Join(vbTab, Array.ConvertAll(dr.ItemArray, Function(item) item.ToString()))
             Next
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -273,11 +273,9 @@ Public Class frmFac_CartaPorteData
             ' DefaultView.
             Dim drv As DataRowView = CType(DataGridView1.Rows(intIndex).DataBoundItem, DataRowView)
             Dim dr As DataRow = drv.Row
-            ' Every column goes in, in the SELECT's order, joined by commas with no quoting; a
-            ' DBNull becomes an empty field. For example, Id 5, Rfc "ABC" and an empty Nombre give
-            ' "5,ABC,,...". A value containing a comma adds an extra field for whoever splits the
-            ' text.
-            mRowData = String.Join(",", Array.ConvertAll(Of Object, String)(dr.ItemArray,
+            ' Every column goes in, in the SELECT's order, joined by tabs, so a comma inside a name
+            ' or description stays in its field; a DBNull becomes an empty field.
+            mRowData = String.Join(vbTab, Array.ConvertAll(Of Object, String)(dr.ItemArray,
                 Function(item As Object) item.ToString()))
         Catch ex As Exception
         End Try

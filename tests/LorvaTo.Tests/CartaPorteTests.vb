@@ -70,7 +70,7 @@ Public Class CartaPorteTests
             frm.Show()
             frm.DataGridView1.Rows(0).Selected = True
         End Using
-        Assert.StartsWith("50132,", mRowData) ' read by the caller after the picker is disposed
+        Assert.StartsWith("50132" & vbTab, mRowData) ' read by the caller after the picker is disposed
     End Sub
 
     <Fact>
@@ -100,6 +100,16 @@ Public Class CartaPorteTests
             Assert.Equal(1, frm.DataGridView1.Rows.Count)
             frm.txtDes.Text = "Zz"
             Assert.Equal(0, frm.DataGridView1.Rows.Count)
+        End Using
+        ' A driver picked from it whose name holds a comma: each box gets its own field.
+        Ejecutar(modstrcnnBDOpe, "UPDATE Cp_Ft SET nombre_ft = 'Pérez, Juan'")
+        Using frm As New frmFac_AltaCartaPorte
+            Responder(Sub() frm.Show())
+            Atender(Sub() frm.ToolStripMenuItem36.PerformClick(), Sub(f)
+                                                                       Dim pick = TryCast(f, frmFac_CartaPorteData)
+                                                                       If pick IsNot Nothing Then pick.DataGridView1.Rows(0).Selected = True : pick.InsertarToolStripButton.PerformClick()
+                                                                   End Sub)
+            Assert.Equal({"Pérez, Juan", "000004"}, {frm.txtNomFig_ft.Text, frm.txtNumLic_ft.Text})
         End Using
     End Sub
 

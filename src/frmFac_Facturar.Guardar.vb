@@ -33,10 +33,13 @@ Partial Public Class frmFac_Facturar
             End Try
 
             ' Turns the net unit price back into the list price for printing. With a net of 90 and
-            ' a 10% discount, 90 / 0.9 = 100, so the extension for 3 units becomes 300. aPorDsc
-            ' must stay below 100, because at 100 the Decimal division has a zero divisor and
-            ' throws.
-            davCdxIns(intI).Item("aUni") = decUni / (1 - (decDsc / 100)) ' Para Imprimir
+            ' a 10% discount, 90 / 0.9 = 100, so the extension for 3 units becomes 300. At a 100%
+            ' discount the division by zero is caught and the price stays decUni, as in
+            ' Registra_EnGrid.
+            Try
+                davCdxIns(intI).Item("aUni") = decUni / (1 - (decDsc / 100)) ' Para Imprimir
+            Catch ex As DivideByZeroException
+            End Try
             ' This must come after the line above because it multiplies by the aUni value just
             ' written, not by the net price.
             davCdxIns(intI).Item("aExt") = davCdxIns(intI).Item("aUni") * decCan
@@ -99,7 +102,10 @@ Partial Public Class frmFac_Facturar
                 decDsc = 0
             End Try
 
-            davCdx(intI).Item("aUni") = decUni / (1 - (decDsc / 100)) ' Para Imprimir
+            Try ' A 100% discount leaves the price at decUni, as in Registra_EnGrid.
+                davCdx(intI).Item("aUni") = decUni / (1 - (decDsc / 100)) ' Para Imprimir
+            Catch ex As DivideByZeroException
+            End Try
             davCdx(intI).Item("aExt") = davCdx(intI).Item("aUni") * decCan ' Extendido
 
         Next intI

@@ -111,6 +111,27 @@ Public Class FacturarTests
         Assert.Single(Directory.GetFiles(mPathPdf, "* CLIENTE PRUEBA.pdf"))
     End Sub
 
+    ' Imprimir with a free item (100% discount) beside a priced one: the invoice is saved, stamped and printed with that line at 0.
+    <Fact>
+    Public Sub FreeItemAtFullDiscountIsInvoiced()
+        Dim frm As frmFac_Facturar = Nothing
+        Dim lstMsg = Responder(Sub()
+                                   Configurar()
+                                   Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00072') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom, OpeCli_Dom, OpeCli_Col, OpeCli_Ciu, OpeCli_Cp, OpeCli_Num, OpeCli_Mun, OpeCli_RegFis, OpeCli_ForPag, OpeCli_MetPag, OpeCli_UsoCfdi) VALUES ('00072', 'XAXX010101000', 'CLIENTE REGALO', 'JUAREZ', 'CENTRO', '001', '06000', '2', 'CUAUHTEMOC', 0, 0, 0, 0)")
+                                   frm = New frmFac_Facturar
+                                   frm.Show()
+                                   frm.txtAlm.Text = "001" : frm.txtCli.Text = "00072" : frm.txtAge.Text = "0001"
+                                   frm.cmbTipoFac.SelectedIndex = 1
+                                   Renglon(frm, "00001", "2", "100")
+                                   frm.txtDsc.Text = "100"
+                                   Renglon(frm, "00002", "1", "50")
+                                   frm.ImprimirToolStripButton.PerformClick()
+                               End Sub, "Yes")
+        frm.Close()
+        Assert.Contains(lstMsg, Function(m) m.Contains("Factura timbrada con exito"))
+        Assert.Equal({"100", "0"}, frm.davCdxIns.Cast(Of DataRowView).Select(Function(r) CDec(r("aUni")).ToString("0")).ToArray())
+    End Sub
+
     ' An invoice in dollars is saved in pesos; its printed lines are converted back to dollars at the invoice's rate.
     <Fact>
     Public Sub DollarInvoiceIsPrintedInDollars()

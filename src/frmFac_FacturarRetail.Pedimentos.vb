@@ -246,7 +246,10 @@ Partial Public Class frmFac_FacturarRetail
             End Try
             lblUni.Text = davCdx(grdCdx.CurrentRowIndex).Item("aUco").ToString.Trim
             txtUni.Enabled = True
-            txtUni.Text = Format(CDec(davCdx(grdCdx.CurrentRowIndex).Item("aUni")), "##0.0000").ToString
+            ' The grid's unit includes VAT; the box shows it without, as Proceso_Registrar does,
+            ' because Registra_EnGrid adds the VAT again when the line is saved.
+            Definir_DecIvaIns()
+            txtUni.Text = Format(CDec(davCdx(grdCdx.CurrentRowIndex).Item("aUni")) / (1 + (decIvaIns / 100)), "##0.0000").ToString
             Try
                 decUni = CDec(txtUni.Text)
             Catch ex As Exception

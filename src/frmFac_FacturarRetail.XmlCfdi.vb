@@ -47,7 +47,8 @@ Partial Public Class frmFac_FacturarRetail
         Try
         xmlCdi.WriteStartDocument() 'Escribir Documento
         xmlCdi.WriteStartElement("Comprobante") 'Crear Comprobante
-        xmlCdi.WriteStartAttribute("xmlns:cfdi")
+        ' The elements are written without a prefix, so the schema's namespace is the default one.
+        xmlCdi.WriteStartAttribute("xmlns")
         xmlCdi.WriteValue("http://www.sat.gob.mx/cfd")
         xmlCdi.WriteEndAttribute()
         xmlCdi.WriteStartAttribute("xmlns:xsi")

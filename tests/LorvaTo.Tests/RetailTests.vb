@@ -108,7 +108,7 @@ Public Class RetailTests
         End Using
     End Sub
 
-    ' Borrar on the only line leaves nothing to pay: the total is not the removed line's amount.
+    ' Grabar on the only line, unchanged, keeps its price; Borrar on it leaves nothing to pay: the total is not the removed line's amount.
     <Fact>
     Public Sub DeletingTheOnlyLineLeavesNothingToPay()
         Preparar()
@@ -117,9 +117,18 @@ Public Class RetailTests
             frm.chkUpc.Checked = True
             Escanear(frm, "750100000001")
             Assert.Equal("116.00", frm.lblTotal.Text)
+            Dim clic = Sub()
+                           frm.grdCdx.CurrentRowIndex = 0
+                           GetType(frmFac_FacturarRetail).GetMethod("grdCdx_Click", Privado).Invoke(frm, {frm.grdCdx, EventArgs.Empty})
+                       End Sub
+            ' Grabar on the clicked line, unchanged, keeps its price: the VAT is not added twice.
             Responder(Sub()
-                          frm.grdCdx.CurrentRowIndex = 0
-                          GetType(frmFac_FacturarRetail).GetMethod("grdCdx_Click", Privado).Invoke(frm, {frm.grdCdx, EventArgs.Empty})
+                          clic()
+                          frm.btnGrabar.PerformClick()
+                      End Sub)
+            Assert.Equal("116.00", frm.lblTotal.Text)
+            Responder(Sub()
+                          clic()
                           frm.btnBorrar.PerformClick()
                       End Sub)
             Assert.Equal(0, CType(frm.grdCdx.DataSource, DataView).Count)

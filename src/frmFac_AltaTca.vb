@@ -70,10 +70,11 @@ Public Class frmFac_AltaTca
     End Sub
     Private Sub Grabar_Tca()
         Try
-            ' Text that cannot be converted becomes a rate of 1, and that value is saved.
+            ' Text that cannot be converted is refused, and the saved rate stays as it was.
             modTca = txtTca.Text
         Catch ex As Exception
-            modTca = 1
+            MessageBox.Show("Tipo de cambio inválido", "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
             ' This writes OpePrm_Tca, which must be the same column read by position 13 in

@@ -1109,12 +1109,14 @@ Public Class frmFac_ManCtaIva
     End Sub
 
     Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReg.Click
+        ' With the accounting interface on, only an existing last-level account is registered.
+        If staCnx = "1" AndAlso ValidaCtaContab() = False Then Exit Sub
         Call Proceso_Registrar()
     End Sub
 
     ''' <summary>
-    ''' Copies the typed account and the name in lblCC1 into the row chosen in cmbSel. No catalog
-    ''' check happens here, and nothing is stored until Guardar. Trim drops the separators left by
+    ''' Copies the typed account and the name in lblCC1 into the row chosen in cmbSel. The catalog
+    ''' check is btnReg_Click's, and nothing is stored until Guardar. Trim drops the separators left by
     ''' empty trailing segments: "1102 0001  " becomes "1102 0001".
     ''' </summary>
     Private Sub Proceso_Registrar()

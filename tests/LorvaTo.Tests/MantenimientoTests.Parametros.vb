@@ -64,10 +64,34 @@ Partial Public Class MantenimientoTests
                 Responder(Sub() frm.Show())
                 Responder(Sub() frm.GuardarToolStripButton.PerformClick())
             End Using
+            ' With the interface on (flag 10), Registrar refuses a major account that has subaccounts.
+            Ejecutar(modstrcnnBDCnt, "IF NOT EXISTS (SELECT * FROM CntCat WHERE CntCat_Clave = '1102') INSERT INTO CntCat (CntCat_Clave, CntCat_Nom) VALUES ('1102', 'BANCOS'), ('1102 0001', 'BANCO UNO')")
+            Mid(modVecFac, 10, 1) = "1"
+            Using frm As New frmFac_ManCtaIva
+                Responder(Sub() frm.Show())
+                Assert.Contains(Responder(Sub()
+                                              frm.cmbSel.SelectedIndex = 0 : frm.txtCc1.Text = "1102"
+                                              frm.btnReg.PerformClick()
+                                          End Sub), Function(m) m.Contains("ltimo nivel"))
+                Assert.NotEqual("1102", frm.lblCtaIvaTra.Text.Trim)
+            End Using
         Finally
             modVecFac = strVec
         End Try
         Assert.Equal("2110 0001", CStr(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_CtaIvaF FROM OpePrm WHERE OpePrm_Cve = '0001'").Rows(0)(0)).Trim)
+    End Sub
+
+    ' Tipo de cambio: a blank rate is refused and the saved rate stays.
+    <Fact>
+    Public Sub BlankExchangeRateIsRefusedAndTheSavedOneStays()
+        Conectar()
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpePrm SET OpePrm_Tca = 19.5 WHERE OpePrm_Cve = '0001'")
+        Using frm As New frmFac_AltaTca
+            Responder(Sub() frm.Show())
+            frm.txtTca.Text = ""
+            Assert.Contains(Responder(Sub() frm.btnAceptar.PerformClick()), Function(m) m.Contains("Tipo de cambio"))
+        End Using
+        Assert.Equal(19.5D, CDec(Ejecutar(modstrcnnBDOpe, "SELECT OpePrm_Tca FROM OpePrm WHERE OpePrm_Cve = '0001'").Rows(0)(0)))
     End Sub
 
     ' Actualizar precios: a 10% margin on sale asked for one group reprices that group's items and no other.

@@ -85,16 +85,17 @@ Public Class frmFac_ManEmail2
             ErrorProv.SetError(txtPara, "")
             ' A PDF path routes to Enviar_Email2, which also adds the CSV if one was chosen. With
             ' no PDF, Enviar_Email3 sends text only, and a chosen CSV is not attached.
+            bolEnviado = False
             If Len(lblPdf.Text.Trim) > 0 Then
                 Enviar_Email2()
             Else
                 Enviar_Email3()
             End If
-            ' The send routines catch and show their own errors, so this confirmation appears
-            ' whenever they return.
-            If Len(txtCopia.Text.Trim) > 0 Then
+            ' The send routines catch and show their own errors; the confirmation appears only
+            ' when the server took the message.
+            If bolEnviado AndAlso Len(txtCopia.Text.Trim) > 0 Then
                 MessageBox.Show("Mensaje enviado a " & txtPara.Text.Trim & vbCr & "Con copia a " & txtCopia.Text.Trim, "Mensaje Enviado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Else
+            ElseIf bolEnviado Then
                 MessageBox.Show("Mensaje enviado a " & txtPara.Text.Trim & ".", "Mensaje Enviado...", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
@@ -142,7 +143,6 @@ Public Class frmFac_ManEmail2
     Friend Sub Enviar_Email()
         Cursor.Current = Cursors.WaitCursor
         Dim attachment As System.Net.Mail.Attachment
-        attachment = New System.Net.Mail.Attachment(lblPdf.Text.Trim)
         Dim smtpserver As New SmtpClient()
         Dim msgCorreo As New MailMessage
 
@@ -157,6 +157,8 @@ Public Class frmFac_ManEmail2
                 bolSsl = True
         End Select
         Try
+            ' A file moved, deleted or locked since it was chosen fails here and is reported below.
+            attachment = New System.Net.Mail.Attachment(lblPdf.Text.Trim)
             smtpserver.Credentials = New Net.NetworkCredential(mDeEmi, mPswEmi)
             smtpserver.Port = mPtoSmtp
             smtpserver.Host = mSvrSmtp
@@ -191,11 +193,6 @@ Public Class frmFac_ManEmail2
         Dim attachment As System.Net.Mail.Attachment
         Dim attachment2 As System.Net.Mail.Attachment = Nothing
 
-        attachment = New System.Net.Mail.Attachment(lblPdf.Text.Trim)
-        If Len(lblCsv.Text.Trim) > 0 Then
-            attachment2 = New System.Net.Mail.Attachment(lblCsv.Text.Trim)
-        End If
-
         Dim smtpserver As New SmtpClient()
         Dim msgCorreo As New MailMessage
 
@@ -209,6 +206,10 @@ Public Class frmFac_ManEmail2
                 bolSsl = True
         End Select
         Try
+            attachment = New System.Net.Mail.Attachment(lblPdf.Text.Trim)
+            If Len(lblCsv.Text.Trim) > 0 Then
+                attachment2 = New System.Net.Mail.Attachment(lblCsv.Text.Trim)
+            End If
             smtpserver.Credentials = New Net.NetworkCredential(mDeEmi, mPswEmi)
             smtpserver.Port = mPtoSmtp
             smtpserver.Host = mSvrSmtp
@@ -280,6 +281,7 @@ Public Class frmFac_ManEmail2
 
 
             smtpserver.Send(msgCorreo)
+            bolEnviado = True
             msgCorreo.Attachments.Dispose()
 
         Catch ex As Exception

@@ -62,4 +62,22 @@ Public Class CorreoTests
         Assert.Contains("A00000007 14-12-2026 CLIENTE DEMO.pdf", correo)
         Assert.DoesNotContain(".xml", correo)
     End Sub
+
+    ' Enviar with a chosen PDF no longer there, or a server that does not answer: the error is shown and no "Mensaje enviado".
+    <Fact>
+    Public Sub EnvioFallidoNoSeDaPorEnviado()
+        Dim lis As New TcpListener(IPAddress.Loopback, 0)
+        lis.Start() : mPtoSmtp = CType(lis.LocalEndpoint, IPEndPoint).Port.ToString : lis.Stop()
+        mSvrSmtp = "127.0.0.1" : mSegSmtp = "1" : mDeEmi = "facturas@emisor.test" : mPswEmi = "clave"
+        Using frm As New frmFac_ManEmail2
+            Responder(Sub() frm.Show())
+            frm.txtPara.Text = "cliente@receptor.test"
+            For Each strPdf In {Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf"), ""}
+                frm.lblPdf.Text = strPdf
+                Dim lstMsg = Responder(Sub() frm.btnEnviar.PerformClick())
+                Assert.NotEmpty(lstMsg)
+                Assert.DoesNotContain(lstMsg, Function(m) m.Contains("Mensaje enviado"))
+            Next
+        End Using
+    End Sub
 End Class

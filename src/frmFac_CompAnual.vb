@@ -206,8 +206,10 @@ Public Class frmFac_CompAnual
 
         End If
 Fin:
-        ' The bar is reset on every outcome: cancelled, failed or finished.
+        ' The bar is reset on every outcome: cancelled, failed or finished, and the chosen filter
+        ' applies again.
         PBar1.Value = 0
+        Procesa_grid()
         Exit Sub
     End Sub
 
@@ -957,6 +959,9 @@ Fin:
             ' CancelAsync throw InvalidOperationException.
             Bw1.WorkerReportsProgress = True
             Bw1.WorkerSupportsCancellation = True
+            ' The status clause waits for the end of the run: every row starts at aSta 0, and a row
+            ' that a year raises to 1 must stay in the walk for the other years.
+            davCdx.RowFilter = IIf(txtGpoCli.Text <> "", strFilGpo, "")
             Bw1.RunWorkerAsync()
         End If
         Exit Sub

@@ -290,6 +290,17 @@ Public Class ConsultasTests
             frm.cmbOpc.SelectedIndex = 1
             Assert.Equal("00783=200.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
         End Using
+        ' "= 0" chosen before Calcular: the client that had sales is still calculated, and the option shows the other one.
+        Using frm As New frmFac_CompAnual
+            Assert.Empty(Responder(Sub() frm.Show()))
+            frm.cmbAno.SelectedItem = "2026"
+            frm.txtGpoCli.Text = "779"
+            frm.cmbOpc.SelectedIndex = 0
+            Assert.Empty(Responder(Sub() Esperar(Sub() frm.CalcularToolStripButton1.PerformClick(), Function() frm.ImprimirToolStripButton.Enabled)))
+            Assert.Equal("00784=0.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
+            frm.cmbOpc.SelectedIndex = 2
+            Assert.Equal("00783=200.00;00784=0.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
+        End Using
     End Sub
 
     <Fact>

@@ -124,7 +124,7 @@ Public Class frmFac_ConsultarRecPag
 
     Private Sub Asigna_campos()
         ' The row is read through davCdx, so the grid index follows the view's filter and sort.
-        modClaveConcepto = davCdx(grdCdx.CurrentRowIndex)("RfcConceptos_ClaveConcepto").ToString.Trim 'Modulo 1
+        modClaveConcepto = davCdx(grdCdx.CurrentRowIndex)("aFol").ToString.Trim 'Modulo 1
     End Sub
 
     Private Sub Tool_tips()
@@ -219,6 +219,8 @@ Public Class frmFac_ConsultarRecPag
         Else
             strFiltro = strFilFecha & " AND " & strFilRep
         End If
+        ' A customer key in txtCli keeps only that customer's receipts.
+        If txtCli.Text <> "" Then strFiltro = strFiltro & " AND (aCli = " & PreparaStr(txtCli.Text) & ")"
 
         davCdx.RowFilter = strFiltro
         lblReg.Text = davCdx.Count.ToString

@@ -160,7 +160,7 @@ Public Class frmFac_ConsultarSaldo
     End Sub
 
     Private Sub Asigna_campos()
-        modClaveConcepto = davCdx(grdCdx.CurrentRowIndex).Item("RfcConceptos_ClaveConcepto").ToString.Trim
+        modClaveConcepto = davCdx(grdCdx.CurrentRowIndex).Item("aCve").ToString.Trim
     End Sub
 
     Private Sub Tool_tips()
@@ -239,7 +239,8 @@ Public Class frmFac_ConsultarSaldo
         ' a bound of aFec < 16/03 00:00.
         dtpFecFin2.Value = dtpFecFin.Value.AddDays(1)
         strFilFecha = "(aFec >= " & PreparaStr(dtpFecIni.Value.ToShortDateString) & " AND aFec < " & PreparaStr(dtpFecFin2.Value.ToShortDateString) & ")"
-        davCdx.RowFilter = strFilFecha
+        ' A customer key in txtCli keeps only that customer's invoices.
+        davCdx.RowFilter = strFilFecha & If(txtCli.Text <> "", " AND (aNum = " & PreparaStr(txtCli.Text) & ")", "")
         lblReg.Text = davCdx.Count.ToString
         modStrFiltro = strFiltro
     End Sub

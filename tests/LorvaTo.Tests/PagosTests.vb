@@ -104,11 +104,41 @@ Public Class PagosTests
                          frm.Show()
                          frm.ImprimirToolStripButton.PerformClick()
                      End Sub)
+            ' A double-click hands the invoice picked on and closes the query.
+            frm.grdCdx.CurrentRowIndex = 0
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCdx, {EventArgs.Empty})
+            Assert.Equal(CStr(modDataView(0)("aCve")).Trim, modClaveConcepto)
+        End Using
+        ' A customer key typed keeps only that customer's invoices: 00002 has none (this query finds the key in OpeCli_Cli).
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00002') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('00002', 'XAXX010101000', 'CLIENTE DOS')")
+        Ejecutar(modstrcnnBDOpe, "UPDATE OpeCli SET OpeCli_Cli = OpeCli_Cve WHERE OpeCli_Cve = '00002'")
+        Using frm As New frmFac_ConsultarSaldo
+            Responder(Sub() frm.Show())
+            Assert.Empty(Responder(Sub() frm.txtCli.Text = "00002"))
+            Assert.Equal("0", frm.lblReg.Text)
         End Using
         Dim drv = modDataView.Cast(Of DataRowView).Single(Function(r) CStr(r("aFac")).Trim = "00000203")
         Assert.Equal(2, CInt(drv("aNumPag")))
         Assert.Equal(1160D, CDec(drv("aSumPag")))
         Assert.Equal(0D, CDec(drv("aSalPag")))
+    End Sub
+
+    ' Consulta de recibos: a customer key typed keeps only that customer's receipts; a double-click hands the receipt on.
+    <Fact>
+    Public Sub ConsultarRecPagKeepsTheCustomerTyped()
+        FacturarPpd("PAG-5", "00000205")
+        Recibo(9006, "00000205", 1160, 1, 100)
+        Ejecutar(modstrcnnBDOpe, "IF NOT EXISTS (SELECT * FROM OpeCli WHERE OpeCli_Cve = '00002') INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Rfc, OpeCli_Nom) VALUES ('00002', 'XAXX010101000', 'CLIENTE DOS')")
+        Ejecutar(modstrcnnBDOpe, "INSERT INTO OpeDocPag (OpeDocPag_Fol, OpeDocPag_Ser, OpeDocPag_Fec, OpeDocPag_Cli, OpeDocPag_Imp) VALUES (9007, 'P', '20260310 12:00:00', '00002', 50)")
+        Using frm As New frmFac_ConsultarRecPag
+            Responder(Sub() frm.Show())
+            Assert.Empty(Responder(Sub() frm.txtCli.Text = "00002"))
+            Dim dav = CType(frm.grdCdx.DataSource, DataView)
+            Assert.Equal({"9007"}, dav.Cast(Of DataRowView).Select(Function(r) CStr(r("aFol"))).ToArray())
+            frm.grdCdx.CurrentRowIndex = 0
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.grdCdx, {EventArgs.Empty})
+            Assert.Equal("9007", modClaveConcepto)
+        End Using
     End Sub
 
     <Fact>

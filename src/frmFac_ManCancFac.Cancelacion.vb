@@ -435,6 +435,14 @@ Partial Public Class frmFac_ManCancFac
                 Proceso_Inicial()
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
+                ' A previous-year document that failed midway gets back the year, PDF path and
+                ' connection it was shown with, whichever of them the steps above had switched.
+                If bolFacAnoAnt Then
+                    modAno = modAnoAnt
+                    Asignar_ConexionAno()
+                    modAno = modAnoAct
+                    Reasignar_PathPdf()
+                End If
             Finally
                 ' dapDoc is disposed here even when a statement above throws.
                 dapDoc.Dispose()

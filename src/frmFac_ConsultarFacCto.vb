@@ -943,7 +943,7 @@ Public Class frmFac_ConsultarFacCto
                                     "Confirmar...", "Confirmar!", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If Respuesta = MsgBoxResult.Yes Then
             strPsw = InputBox("Para uso exclusivo de Contoso...", "Clave de acceso...")
-            If strPsw <> "CLAVE_DE_ACCESO" Then
+            If strPsw <> My.Settings.ClaveAccesoCostos Then
                 Beep()
                 MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

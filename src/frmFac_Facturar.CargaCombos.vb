@@ -203,7 +203,7 @@ Partial Public Class frmFac_Facturar
 
     Private Sub PicLogo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicLogo.Click
         strPsw = InputBox("Para uso exclusivo de Sistemas Delta...", "Clave de acceso...")
-        If strPsw <> "<CLAVE_ACCESO>" Then
+        If strPsw <> My.Settings.ClaveAccesoFormasPago Then
             Beep()
             MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolPsw = False

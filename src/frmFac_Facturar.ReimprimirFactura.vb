@@ -289,7 +289,7 @@ Salir:
         'Rutina para auditar iva en facturas
         '------------------------------------------------------------------------
         strPsw = InputBox("Para uso exclusivo de Nortec...", "Clave de acceso...")
-        If strPsw <> "CLAVE_DE_SOPORTE" Then
+        If strPsw <> My.Settings.ClaveAccesoSoporte Then
             Beep()
             MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             bolPsw = False

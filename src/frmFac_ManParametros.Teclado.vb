@@ -90,7 +90,7 @@ Partial Public Class frmFac_ManParametros
                                     Chr(13) & "Confirmar...", "Confirmar!", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If Respuesta = vbYes Then
             strPsw = InputBox("Para uso exclusivo de Norvalle...", "Clave de acceso...")
-            If strPsw <> "<CLAVE_ACCESO>" Then
+            If strPsw <> My.Settings.ClaveAccesoPreciosParametros Then
                 Beep()
                 MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

@@ -73,6 +73,38 @@ Namespace My
                 Return CType(Me("ClaveAccesoPdfCancelado"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("CLAVE_DE_ACCESO")> _
+        Public ReadOnly Property ClaveAccesoCostos() As String
+            Get
+                Return CType(Me("ClaveAccesoCostos"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("CLAVE_DE_SOPORTE")> _
+        Public ReadOnly Property ClaveAccesoSoporte() As String
+            Get
+                Return CType(Me("ClaveAccesoSoporte"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("<CLAVE_ACCESO>")> _
+        Public ReadOnly Property ClaveAccesoFormasPago() As String
+            Get
+                Return CType(Me("ClaveAccesoFormasPago"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("<CLAVE_ACCESO>")> _
+        Public ReadOnly Property ClaveAccesoPreciosParametros() As String
+            Get
+                Return CType(Me("ClaveAccesoPreciosParametros"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _

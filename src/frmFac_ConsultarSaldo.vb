@@ -518,7 +518,7 @@ Public Class frmFac_ConsultarSaldo
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

@@ -301,6 +301,18 @@ Public Class ConsultasTests
             frm.cmbOpc.SelectedIndex = 2
             Assert.Equal("00783=200.00;00784=0.00", Renglones(frm.grdCdx.DataSource, "aCve", "a05"))
         End Using
+        ' A group looked up while the server refuses the connection shows the error, on first use of either box.
+        Dim strCnn = modstrcnnBDOpe
+        Using frm As New frmFac_CompAnual
+            Assert.Empty(Responder(Sub() frm.Show()))
+            modstrcnnBDOpe = strCnn.Replace("Password=Prueba.1", "Password=Otra")
+            Try
+                Assert.Contains(Responder(Sub() frm.txtGpoCli.Text = "779"), Function(m) m.Contains("Login failed"))
+                Assert.Contains(Responder(Sub() frm.txtAgr.Text = "001"), Function(m) m.Contains("Login failed"))
+            Finally
+                modstrcnnBDOpe = strCnn
+            End Try
+        End Using
     End Sub
 
     <Fact>

@@ -30,7 +30,7 @@ Partial Class frmFac_ConsultarFacCto
     Friend WithEvents cmnuConGpo As System.Windows.Forms.ContextMenu
     Friend WithEvents cmnuGpo As System.Windows.Forms.MenuItem
     Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
-    Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
+    Friend WithEvents grdCdx As clase_DataGrid
     Friend WithEvents Factura As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents Nume As LorvaTo.DataGridTextBoxColumnNoActiveCell
     Friend WithEvents SubTotal As LorvaTo.DataGridTextBoxColumnNoActiveCell
@@ -122,7 +122,7 @@ Partial Class frmFac_ConsultarFacCto
         Me.mnuConGpoCli = New System.Windows.Forms.MenuItem
         Me.fraNombre = New System.Windows.Forms.GroupBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.grdCdx = New System.Windows.Forms.DataGrid
+        Me.grdCdx = New clase_DataGrid
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle
         Me.FechaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell
         Me.FacturaX = New LorvaTo.DataGridTextBoxColumnNoActiveCell

@@ -709,7 +709,7 @@ Public Class frmFac_ConsultarFacCto
         Finally
             cmdGpo.Dispose()    'se libera de las memoria por el metodo Dispose()
             dapGpo.Dispose()    'se libera de las memoria por el metodo Dispose()
-            darGpo.Close()      'Libera el objeto DataReader y la conexiòn Cerrar_Conexion()
+            If darGpo IsNot Nothing Then darGpo.Close()      'Libera el objeto DataReader y la conexiòn Cerrar_Conexion()
             cnnBDOpe.Close()    'Cierre formal la conexion
             cnnBDOpe.Dispose()  'Se libera la memoria que ocupa la conexión
         End Try
@@ -1093,8 +1093,11 @@ Public Class frmFac_ConsultarFacCto
     End Sub
     Private Sub txtGpo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGpo.TextChanged
         ' The lookup runs only when all three characters are present. A code that does not exist
-        ' is reported through ErrorProv and the box is cleared.
-        If Len(txtGpo.Text) = txtGpo.MaxLength Then
+        ' is reported through ErrorProv and the box is cleared; a box that is not full holds no
+        ' group, so the filter drops the group condition.
+        If Len(txtGpo.Text) <> txtGpo.MaxLength Then
+            strCveGpo = ""
+        Else
             strCveGpo = txtGpo.Text
             Leer_Grupo()
             If bolExisteGpo Then
@@ -1143,7 +1146,7 @@ Public Class frmFac_ConsultarFacCto
         Finally
             cmdGpo.Dispose() 'se libera de las memoria por el metodo Dispose()
             dapGpo.Dispose() 'se libera de las memoria por el metodo Dispose()
-            darGpo.Close() 'Libera el objeto DataReader y la conexiòn Cerrar_Conexion()
+            If darGpo IsNot Nothing Then darGpo.Close() 'Libera el objeto DataReader y la conexiòn Cerrar_Conexion()
             cnnBDOpe.Close() 'Cierre formal la conexion
             cnnBDOpe.Dispose() 'Se libera la memoria que ocupa la conexión
         End Try
@@ -1223,9 +1226,14 @@ Public Class frmFac_ConsultarFacCto
 
         ' If the button is still enabled, the filters changed since the last calculation or
         ' Calcular was pressed last. In that case the report is rebuilt to match the shown filters
-        ' before it is printed.
+        ' before it is printed: the reload blanks the sign and cost and its query has no group, so
+        ' the sign and cost are put back and the shown filters are applied to the new view.
         If CalcularToolStripButton1.Enabled Then
+            Dim intSigno As Integer = cmbSigno.SelectedIndex, strCto As String = txtCto.Text
             Carga_Reporte()
+            txtCto.Text = strCto
+            cmbSigno.SelectedIndex = intSigno
+            Procesa_grid()
         End If
         modDataView = davCdx
         modRep = 83

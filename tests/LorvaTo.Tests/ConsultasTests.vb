@@ -70,6 +70,19 @@ Public Class ConsultasTests
             Assert.Equal("300.00", frm.lblFacTot.Text)
             Assert.Equal("160.00", frm.lblCtoTot.Text)
             Assert.Equal("140.00", frm.lblUtiBru.Text)
+            ' Printing keeps the cost condition shown in the header: only the document costing more than 100.
+            frm.txtCto.Text = "100" : frm.cmbSigno.SelectedIndex = 1
+            Reporte(Sub() frm.ImprimirToolStripButton.PerformClick())
+            Assert.EndsWith("Costo >100.00", modFiltros)
+            Assert.Equal("CTO00001=232.00", Filas(modDataView))
+            ' A group that does not exist clears the box, and the next filter change no longer uses it.
+            frm.txtGpo.Text = "999"
+            frm.chkUpc.Checked = False
+            Assert.Equal("CTO00001=232.00", Filas(CType(frm.grdCdx.DataSource, DataView)))
+            ' Through a filter with no rows and back, the grid shows the row again and takes the focus.
+            frm.cmbTipo.SelectedIndex = 1 : frm.cmbTipo.SelectedIndex = 0
+            frm.grdCdx.Focus()
+            Assert.Equal(1, frm.grdCdx.VisibleRowCount)
         End Using
     End Sub
 

@@ -188,12 +188,13 @@ Partial Public Class frmFac_ConsultarPresupuestos
     Private Sub Carga_Status()
         If davCoc.Count > 0 Then
             For intJ = 0 To davCoc.Count - 1
-                ' A row whose values cannot be compared is skipped and keeps its previous aSta.
+                ' A quantity that is not recorded counts as 0. A row whose values cannot be compared
+                ' is skipped and keeps its previous aSta.
                 Try
                     dr1 = dasCoc.Tables("tabCoc").Rows(intJ)
                     ' A line gets "0" when aSur is at least aCan and "1" otherwise. chkR in
                     ' Ejecuta_FiltroCoc keeps only "1", so this must run before that filter.
-                    If dr1("aSur") >= dr1("aCan") Then
+                    If If(IsDBNull(dr1("aSur")), 0, dr1("aSur")) >= If(IsDBNull(dr1("aCan")), 0, dr1("aCan")) Then
                         strSta = "0"
                     Else
                         strSta = "1"

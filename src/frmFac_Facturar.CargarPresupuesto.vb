@@ -637,8 +637,9 @@ Partial Public Class frmFac_Facturar
                     dr1 = dasCoc.Tables("tabCoc").Rows(intJ)
 
                     ' A document is pending ("1") as soon as any line has less supplied than
-                    ' ordered. Otherwise it is "0". With no rows, strSta is left unchanged.
-                    If dr1("aSur") < dr1("aCan") Then
+                    ' ordered; a quantity not recorded counts as 0. Otherwise it is "0". With no
+                    ' rows, strSta is left unchanged.
+                    If If(IsDBNull(dr1("aSur")), 0, dr1("aSur")) < If(IsDBNull(dr1("aCan")), 0, dr1("aCan")) Then
 
                         strSta = "1"
                         Exit For

@@ -537,8 +537,9 @@ Partial Public Class frmFac_FacturarRetail
                     dr1 = dasCoc.Tables("tabCoc").Rows(intJ)
 
                     ' A single line with less supplied than ordered marks the whole document as
-                    ' pending ("1"). With no lines, strSta is left as it was.
-                    If dr1("aSur") < dr1("aCan") Then
+                    ' pending ("1"); a quantity not recorded counts as 0, as Registra_Cdx takes it.
+                    ' With no lines, strSta is left as it was.
+                    If If(IsDBNull(dr1("aSur")), 0, dr1("aSur")) < If(IsDBNull(dr1("aCan")), 0, dr1("aCan")) Then
                         strSta = "1"
                         Exit For
                     Else

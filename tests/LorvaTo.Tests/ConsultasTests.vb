@@ -99,6 +99,10 @@ Public Class ConsultasTests
             Dim dav = CType(frm.grdDoc.DataSource, DataView)
             Assert.Equal(1, dav.Count)
             Assert.Equal(116D, CDec(dav(0)("aTot")))
+            ' Its line has no supplied quantity recorded: the report of pending quotations lists it.
+            Responder(Sub() frm.chkR.Checked = True)
+            Reporte(Sub() frm.ImprimirTodToolStripButton.PerformClick())
+            Assert.Contains(modDataView.Cast(Of DataRowView), Function(r) CStr(r("aCve")).Trim = "2026077401")
             Assert.Contains(Responder(Sub() frm.BorrarToolStripButton.PerformClick(), "Yes"), Function(m) m.Contains("Desea borrar presupuesto"))
         End Using
         Assert.Equal(0, Ejecutar(modstrcnnBDOpe, "SELECT * FROM OpePre WHERE OpePre_Cve = '2026077401'").Rows.Count)

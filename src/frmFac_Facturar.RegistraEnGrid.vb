@@ -307,9 +307,9 @@ Partial Public Class frmFac_Facturar
             decDsc = 0
         End Try
 
-        ' The discount is added per unit, not times quantity. For example, a unit price of 100 at
-        ' 10% adds 10 to decTotDsc and leaves decUni at 90.
-        decTotDsc += decUni * decDsc / 100
+        ' The discount is added for the whole quantity. For example, 2 at a unit price of 100 at
+        ' 10% adds 20 to decTotDsc and leaves decUni at 90.
+        decTotDsc += decCan * decUni * decDsc / 100
         decUni *= (1 - (decDsc / 100))
         ' txtUni now shows the net unit price.
         txtUni.Text = Format(decUni, "#,##0.0000").ToString
